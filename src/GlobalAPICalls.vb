@@ -1,0 +1,50 @@
+Option Strict On
+Option Explicit On
+Imports System.Data.SqlClient
+Imports QSSSystem.QSSNetBase.QSSGlobal
+Imports QSSSystem.ConstantsAndStructures.QSSEnumerations
+Imports QSSSystem.ConstantsAndStructures.QSSDataStructures
+Imports QSSSystem.ConstantsAndStructures
+Imports QSSSystem.QSSNetBase.QSSClass
+Imports System.Linq
+Imports QSSNetRestClients
+
+Public Class GlobalAPICalls
+    ''' <summary>
+    ''' Private constructor: only the shared members are usable.
+    ''' </summary>
+    Private Sub New()
+    End Sub
+    Public Shared Function GetLogonDistrict() As String
+        Return UserDiNo
+    End Function
+    Public Shared Function GetLogonDistrictAsInteger() As Integer
+        ' Convert.ToInt32 throws on non-numeric or out-of-range text.
+        Return Convert.ToInt32(UserDiNo)
+    End Function
+    Public Shared Function GetDistrictAsInteger(diNo As String) As Integer
+        Return Convert.ToInt32(diNo)
+    End Function
+    Public Shared Sub InitializeRestClientBaseUrl()
+        ' VB Trim turns Nothing into "", so an unset value counts as empty.
+        Dim baseApiUrl As String = Trim(WEBAPIURL)
+
+        ' No base URL is set when it is empty, "not set", or the placeholder address, compared
+        ' case-insensitively.
+        If Not ((baseApiUrl.Length < 1) Or (baseApiUrl.ToLower = "https://webapi-ms.com/api") Or (baseApiUrl.ToLower = "not set")) Then
+            If Debugger.IsAttached AndAlso (MessageBox.Show("Connect to local WebAPI instance?", "Web API", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes) Then
+                baseApiUrl = "https://localhost:5443/api"
+            End If
+            Try
+                QSSNetRestClients.Globals.GlobalAPICalls.SetBaseUrl(baseApiUrl, UserName)
+            Catch ex As Exception
+                ' The failure is reported only when the URL has a colon followed by a digit
+                ' (e.g. ":5" in ":5443"); otherwise it is ignored.
+                If {":0", ":1", ":2", ":3", ":4", ":5", ":6", ":7", ":8", ":9"}.Any(Function(s As String) baseApiUrl.Contains(s)) Then
+                    MessageBox.Show("Failed login to the API, Please contact your IT staff if you feel this is an error. " & vbCrLf & vbCrLf & "Exception: " & ex.Message)
+                End If
+            End Try
+        End If
+
+    End Sub
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmChangeHeader
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtEndText As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel35 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd5 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel36 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents tabExtraAdd As System.Windows.Forms.TabPage
+    Friend WithEvents txtAddNum As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tsAddAddress As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsFirstAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsPrevAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsNextAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsLastAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsReturnAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TeltanorLabel9 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtBrowseAddress As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtAltAddress As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents cboEnd4 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel37 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd3 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel38 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd2 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel39 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents tsEndMess As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsFirstEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsPrevEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsNextEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsLastEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txtEndID As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tslStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tslAudit As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tslCancelled As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ssStatus As System.Windows.Forms.StatusStrip
+    Friend WithEvents tslChangeOrder As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tslDatePaid As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tslPrinted As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tsbPrintScreen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txtBegID As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tsBegMess As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsFirstBeg As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsPrevBeg As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsNextBeg As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsLastBeg As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBeg1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBeg2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBeg3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBeg4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBeg5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TeltanorLabel34 As TELTANORSystem.GUI.Controls.TELTANORLabel
+End Class

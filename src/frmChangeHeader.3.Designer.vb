@@ -1,0 +1,54 @@
+Partial Class frmChangeHeader
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cboBeg5 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents tabEnd As System.Windows.Forms.TabPage
+    Friend WithEvents cboEnd1 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsMain As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents btnVendorLookup As TELTANORSystem.GUI.Controls.TELTANORCommandButton
+    Friend WithEvents mnuReturnAddr As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbOptionsSep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txtBegText As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtShipping As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtBuyer As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtSite As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents lblPercent As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblDiscount As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtDiscount As TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl
+    Friend WithEvents TeltanorLabel41 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtShipPercent As TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl
+    Friend WithEvents lblMisc As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtMisc As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents cboRouting As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents lblRouting As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboCommodity As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel28 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtProg As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel27 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtRoom As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtRm As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtFOB As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel26 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtTerms As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel25 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtPOType As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel24 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboPOType As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents cboReleased As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents lblReleased As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboShipLoc As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel22 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel18 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboSite As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents txtSubmittedBy As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel17 As TELTANORSystem.GUI.Controls.TELTANORLabel
+End Class

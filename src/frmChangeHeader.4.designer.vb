@@ -1,0 +1,56 @@
+Partial Class frmChangeHeader
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtTax As TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl
+    Friend WithEvents TeltanorLabel16 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel21 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents dtpMiscDate As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+    Friend WithEvents dtpDelDate As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+    Friend WithEvents TeltanorLabel7 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboBuyer As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents grpMain As System.Windows.Forms.GroupBox
+    Friend WithEvents TeltanorLabel6 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboConfirm As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel19 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtWarehouse As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel14 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtControl As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel13 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtStores As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel10 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtReqNum As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel12 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboAddressNum As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents dtpRemoteDate As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+    Friend WithEvents txtPONumber As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel5 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel4 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtVendor As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel3 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtDescription As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel2 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblPONum As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblMiscDate As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents tsReturnShip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txtBrowseShip As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tabBegin As System.Windows.Forms.TabPage
+    Friend WithEvents TeltanorLabel33 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboBeg4 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel32 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboBeg3 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel31 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboBeg2 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel30 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboBeg1 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents tsLastShip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsNextShip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tabSiteShip As System.Windows.Forms.TabPage
+    Friend WithEvents txtShipNum As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tsShip As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsFirstShip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsPrevShip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TeltanorLabel8 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel1 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtRemitAddress As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
+End Class

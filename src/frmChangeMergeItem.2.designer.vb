@@ -1,0 +1,54 @@
+Partial Class frmChangeMergeItem
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuPrevious As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txtTotalTax As TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl
+    Friend WithEvents mnuFirst As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNext As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TeltanorLabel1 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents mnuLast As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblPONum As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents mnuPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txtItem As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents mnuGridOutput As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDescSize As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSmall As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMedium As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLarge As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cboPrint As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel16 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtDesc As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents grpItem As System.Windows.Forms.GroupBox
+    Friend WithEvents lblDescription As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblLinesRemaining As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents pnlItems As TELTANORSystem.GUI.Controls.TELTANORPanel
+    Friend WithEvents cboSplit As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel12 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtQuantity As TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl
+    Friend WithEvents TeltanorLabel2 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtUnit As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel6 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel18 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboFA As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents txtTotalCost As TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl
+    Friend WithEvents txtStockNum As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel3 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel5 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboTax As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel4 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtUnitCost As TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl
+    Friend WithEvents pnlDiscount As TELTANORSystem.GUI.Controls.TELTANORPanel
+    Friend WithEvents lblDiscountAmount As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtDiscountAmount As TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl
+    Friend WithEvents cboDiscountFlag As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents lblPercent As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblDiscountFlag As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblDiscount As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtDiscountPercent As TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl
+    Friend WithEvents mnuMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmChangeUncancel
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tsPrevEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsNextEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsLastEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TeltanorLabel35 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd5 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel36 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd4 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel37 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd3 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel38 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd2 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel39 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd1 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents tslStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ssStatus As System.Windows.Forms.StatusStrip
+    Friend WithEvents tslCancelled As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tslChangeOrder As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tslDatePaid As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tslPrinted As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tslAudit As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents BackgroundWorker1 As ComponentModel.BackgroundWorker
+    Friend WithEvents Label1 As Label
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents TeltanorLabel15 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtCancelDesc As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents cboCancel As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents tmrGridAcctFocus As Timer
+    Friend WithEvents txtMisc As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents cboRouting As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents lblRouting As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboCommodity As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents tsbPrintScreen As ToolStripButton
+    Friend WithEvents grpMain As GroupBox
+    Friend WithEvents txtShipping As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtBuyer As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtSite As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents lblPercent As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblDiscount As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtDiscount As TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl
+    Friend WithEvents TeltanorLabel41 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtShipPercent As TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl
+    Friend WithEvents lblMisc As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel28 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtProg As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel27 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtRoom As TELTANORSystem.GUI.Controls.TELTANORTextBox
+End Class

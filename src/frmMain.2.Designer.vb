@@ -1,0 +1,52 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStrip2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbQueueMgt As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbRequisition As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbPurchaseOrder As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsMain As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbSearch As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbApprove As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbApproveWithNote As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbRefer As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbReRoute As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbInspect As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbView As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbAssnPO As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbShow As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbCancel As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbGridOutput As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbPrintScreen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbFirst As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbPrevious As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbNext As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbLast As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShowStatus As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuClearSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSearch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuApprove As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuApproveWithNote As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRefer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReRoute As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuInspect As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAssnPO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCancel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuGridOutput As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrintScreen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFirst As System.Windows.Forms.ToolStripMenuItem
+End Class

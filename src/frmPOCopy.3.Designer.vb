@@ -1,0 +1,57 @@
+Partial Class frmPOCopy
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TeltanorLabel17 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtTax As TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl
+    Friend WithEvents TeltanorLabel16 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel21 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents dtpMiscDate As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+    Friend WithEvents dtpDelDate As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+    Friend WithEvents TeltanorLabel7 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboBuyer As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel6 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboConfirm As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel19 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtWarehouse As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel14 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtControl As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel13 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtStores As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel10 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtReqNum As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel12 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboAddressNum As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents dtpRemoteDate As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+    Friend WithEvents TeltanorLabel5 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel4 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtVendor As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel3 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtDescription As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel2 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblPONum As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblMiscDate As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents tsReturnShip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txtShipNum As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tsPrevShip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsFirstShip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TeltanorLabel8 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents tsShip As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsNextShip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsLastShip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TeltanorLabel1 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtRemitAddress As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtVenAddress As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tabMainAdd As System.Windows.Forms.TabPage
+    Friend WithEvents TabAddresses As System.Windows.Forms.TabControl
+    Friend WithEvents tabExtraAdd As System.Windows.Forms.TabPage
+    Friend WithEvents txtAddNum As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tsAddAddress As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsFirstAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsPrevAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsNextAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsLastAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsReturnAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TeltanorLabel9 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtBrowseAddress As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtAltAddress As TELTANORSystem.GUI.Controls.TELTANORTextBox
+End Class

@@ -1,0 +1,54 @@
+Partial Class frmPOCopy
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tabSiteShip As System.Windows.Forms.TabPage
+    Friend WithEvents txtBrowseShip As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tabBegin As System.Windows.Forms.TabPage
+    Friend WithEvents txtBegID As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tsBegMess As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsFirstBeg As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsPrevBeg As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsNextBeg As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsLastBeg As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBeg1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBeg2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBeg3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBeg4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBeg5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TeltanorLabel34 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboBeg5 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel33 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboBeg4 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel32 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboBeg3 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel31 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboBeg2 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel30 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboBeg1 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents tabEnd As System.Windows.Forms.TabPage
+    Friend WithEvents txtEndID As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tsEndMess As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsFirstEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsPrevEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsNextEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsLastEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TeltanorLabel35 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd5 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel36 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd4 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel37 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd3 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel38 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd2 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel39 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents tslCancelled As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ssStatus As System.Windows.Forms.StatusStrip
+    Friend WithEvents tslStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tslChangeOrder As System.Windows.Forms.ToolStripStatusLabel
+End Class

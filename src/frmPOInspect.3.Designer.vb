@@ -1,0 +1,51 @@
+Partial Class frmPOInspect
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuDeleteRow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeletePO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbDeletePO As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tabExtraAdd As System.Windows.Forms.TabPage
+    Friend WithEvents tabMainAdd As System.Windows.Forms.TabPage
+    Friend WithEvents TabAddresses As System.Windows.Forms.TabControl
+    Friend WithEvents txtBrowseAddress As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtAltAddress As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtRemitAddress As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtVenAddress As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtDatePaid As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents dtpPODate As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+    Friend WithEvents TeltanorLabel8 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel1 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel9 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents btnVendorLookup As TELTANORSystem.GUI.Controls.TELTANORCommandButton
+    Friend WithEvents tsAddAddress As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsPrevAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsNextAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsReturnAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents cboAddressNum As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents tsFirstAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsLastAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txtAddNum As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents mnuReturnAddr As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbSaveAndReturn As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbNotes As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents tsGrid As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbDeleteRow As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TeltanorPanel1 As TELTANORSystem.GUI.Controls.TELTANORPanel
+    Friend WithEvents TeltanorLabel18 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtTotalPO As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents BackgroundWorker2 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents MnuPONote As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuRQNote As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuPMNote As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbPOQuickView As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPOQuickView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPOQuickViewSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuClearPOQuickViewSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents inpMain As TELTANORSystem.TELTANORInstaPrint
+    Friend WithEvents grdMain As TELTANORSystem.GUI.Controls.TELTANORGridNET
+    Friend WithEvents tsbAddAccount As System.Windows.Forms.ToolStripButton
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmRQInspect
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtPOType As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel24 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboPOType As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents txtFOB As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel26 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtTerms As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel25 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboCommodity As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel28 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtProg As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel27 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtRoom As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtRm As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboRouting As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents lblRouting As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblMisc As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtMisc As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tabBegin As System.Windows.Forms.TabPage
+    Friend WithEvents tabEnd As System.Windows.Forms.TabPage
+    Friend WithEvents TeltanorLabel33 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboBeg4 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel32 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboBeg3 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel31 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboBeg2 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel30 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboBeg1 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents txtBegID As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tsBegMess As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsFirstBeg As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsPrevBeg As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsNextBeg As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsLastBeg As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBeg1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBeg2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBeg3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBeg4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBeg5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txtBegText As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel34 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboBeg5 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents txtEndID As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tsEndMess As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsFirstEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsPrevEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsNextEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsLastEnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd2 As System.Windows.Forms.ToolStripButton
+End Class

@@ -1,0 +1,51 @@
+Partial Class frmRQInspect
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tsEnd3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEnd5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txtEndText As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel35 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd5 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel36 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd4 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel37 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd3 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel38 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd2 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel39 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboEnd1 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel41 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtShipPercent As TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl
+    Friend WithEvents txtShipNum As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tsShip As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsFirstShip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsPrevShip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsNextShip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsLastShip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsReturnShip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txtBrowseShip As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents mnuItems As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbItems As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblPercent As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblDiscount As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtDiscount As TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl
+    Friend WithEvents txtSite As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtBuyer As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tsbOptions As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents tsbAssignPOToReq As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbCancelReq As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbDeleteReq As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbResetPrintDate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbSignOffToPurch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbTransferBack As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbOptionsSep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbStatus As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txtShipping As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tsbBoardActionUpdate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbHoldReq As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbBudgetAction As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbHoldUnapprove As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbInspectBBP As System.Windows.Forms.ToolStripMenuItem
+End Class

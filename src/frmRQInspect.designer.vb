@@ -1,0 +1,55 @@
+Partial Class frmRQInspect
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tabExtraAdd As System.Windows.Forms.TabPage
+    Friend WithEvents txtAddNum As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents tsAddAddress As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsFirstAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsPrevAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsNextAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsLastAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsReturnAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TeltanorLabel9 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtBrowseAddress As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtAltAddress As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents mnuPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnVendorLookup As TELTANORSystem.GUI.Controls.TELTANORCommandButton
+    Friend WithEvents MnuPONote As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbNotes As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents MnuRQNote As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuPMNote As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cboAddressNum As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents grpMain As System.Windows.Forms.GroupBox
+    Friend WithEvents dtpRemoteDate As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+    Friend WithEvents txtPONumber As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel5 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel4 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtVendor As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel3 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtDescription As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel2 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblPONum As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents tsGrid As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbDeleteRow As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BackgroundWorker2 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents TabAddresses As System.Windows.Forms.TabControl
+    Friend WithEvents tabMainAdd As System.Windows.Forms.TabPage
+    Friend WithEvents TeltanorLabel8 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel1 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtRemitAddress As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents txtVenAddress As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbPOQuickView As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbPrintScreen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPOQuickView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFirst As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrevious As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNext As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ssStatus As System.Windows.Forms.StatusStrip
+    Friend WithEvents tslStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tsbPrevious As System.Windows.Forms.ToolStripButton
+End Class
