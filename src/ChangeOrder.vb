@@ -2066,7 +2066,7 @@ Public Class ChangeOrder
 
         _MySocket.TaskInfo = New ServerTaskInfo("GLD", "POCO", "GENERAL")
         Dim CommandInfo As New ServerCommandInfo(_MySocket.TaskInfo, "06", "02", "00", "N", holdRequest)
-        _ChangeHistory = Nothing
+        _ChangeAccounts = Nothing
         With _MySocket
             .CommandInfo = CommandInfo
             .SendCommand(.TaskInfo, .CommandInfo)

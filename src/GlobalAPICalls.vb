@@ -1,13 +1,13 @@
 Option Strict On
 Option Explicit On
 Imports System.Data.SqlClient
-Imports QSSSystem.QSSNetBase.QSSGlobal
-Imports QSSSystem.ConstantsAndStructures.QSSEnumerations
-Imports QSSSystem.ConstantsAndStructures.QSSDataStructures
-Imports QSSSystem.ConstantsAndStructures
-Imports QSSSystem.QSSNetBase.QSSClass
+Imports TELTANORSystem.TELTANORNetBase.TELTANORGlobal
+Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
+Imports TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures
+Imports TELTANORSystem.ConstantsAndStructures
+Imports TELTANORSystem.TELTANORNetBase.TELTANORClass
 Imports System.Linq
-Imports QSSNetRestClients
+Imports TELTANORNetRestClients
 
 Public Class GlobalAPICalls
     ''' <summary>
@@ -36,7 +36,7 @@ Public Class GlobalAPICalls
                 baseApiUrl = "https://localhost:5443/api"
             End If
             Try
-                QSSNetRestClients.Globals.GlobalAPICalls.SetBaseUrl(baseApiUrl, UserName)
+                TELTANORNetRestClients.Globals.GlobalAPICalls.SetBaseUrl(baseApiUrl, UserName)
             Catch ex As Exception
                 ' The failure is reported only when the URL has a colon followed by a digit
                 ' (e.g. ":5" in ":5443"); otherwise it is ignored.

@@ -766,7 +766,7 @@ Partial Public Class Requisition
         End Set
     End Property
 
-    Public ReadOnly Property ItemDiscountPercent(intItemPointer As Integer) As String
+    Public Property ItemDiscountPercent(intItemPointer As Integer) As String
         Get
             Try
                 Return _DLXRecord(intItemPointer).DiscountPct.ToString
@@ -777,6 +777,23 @@ Partial Public Class Requisition
                 Return "0.00"
             End Try
         End Get
+        Set(ByVal value As String)
+
+            Try
+
+                ' Under Option Strict Off the string is converted on assignment. If that throws,
+                ' for example on non-numeric text, the percent becomes zero instead of keeping its
+                ' old value.
+                _DLXRecord(intItemPointer).DiscountPct = value
+
+            Catch ex As Exception
+
+                _DLXRecord(intItemPointer).DiscountPct = 0.0#
+
+            End Try
+
+        End Set
+
     End Property
 
 End Class

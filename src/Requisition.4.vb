@@ -43,27 +43,6 @@ Partial Public Class Requisition
     '      ItemDisplayedCount
     '      ItemNumberOfAccounts
 
-    WriteOnly Property ItemDiscountPercent(ByVal intItemPointer As Integer) As String
-
-        Set(ByVal value As String)
-
-            Try
-
-                ' Under Option Strict Off the string is converted on assignment. If that throws,
-                ' for example on non-numeric text, the percent becomes zero instead of keeping its
-                ' old value.
-                _DLXRecord(intItemPointer).DiscountPct = value
-
-            Catch ex As Exception
-
-                _DLXRecord(intItemPointer).DiscountPct = 0.0#
-
-            End Try
-
-        End Set
-
-    End Property
-
     Property ItemDiscountAmount(ByVal intItemPointer As Integer) As String
 
         Get

@@ -50,11 +50,11 @@ Partial Public Class frmChangeCancel
 
 #Region "MISC Private Variables"
     Friend ReadOnly _Vendor As New GLDSYS.VENDOR("Initialize")
-    Friend Property CurrVendorAddtlAddresses() As Dictionary(Of String, VendorAddtlAddressRecord)
+    Friend Property CurrVendorAddtlAddresses() As Dictionary(Of String, GlobalServerCalls.VendorAddtlAddressRecord)
         Get
             Return _currVendorAddtlAddresses
         End Get
-        Set(ByVal value As Dictionary(Of String, VendorAddtlAddressRecord))
+        Set(ByVal value As Dictionary(Of String, GlobalServerCalls.VendorAddtlAddressRecord))
             _currVendorAddtlAddresses = value
         End Set
     End Property

@@ -119,7 +119,7 @@ Partial Public Class frmChangeDelete
         End If
     End Sub
 
-    Private Sub mnuLast_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbLast.Click
+    Private Sub mnuLast_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbLast.Click, mnuLast.Click
         If _IsDirty = False OrElse CommitData() = True Then
             GoToLastItem()
         End If

@@ -22,11 +22,6 @@ Partial Public Class frmChangeDescription
 #End Region
 
 #Region "Public Properties"
-    ''' <summary>
-    ''' Index of the edited item in CurrentCO's item lists.
-    ''' </summary>
-    Public Property ItemPointer() As Integer
-    Public Property Mode() As DATA_FORM_MODE
 #End Region
 
 #Region "Methods"
@@ -247,7 +242,7 @@ Partial Public Class frmChangeDescription
         End If
     End Sub
 
-    Private Sub mnuLast_Click(sender As Object, e As EventArgs) Handles tsbLast.Click
+    Private Sub mnuLast_Click(sender As Object, e As EventArgs) Handles tsbLast.Click, mnuLast.Click
         If _IsDirty Then
             If CommitData() Then
                 GoToLastItem()

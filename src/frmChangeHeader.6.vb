@@ -5,19 +5,6 @@ Partial Public Class frmChangeHeader
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' In add mode the message panel shows no order details. The mode is also handed to the status
-    ''' strip setup.
-    ''' </summary>
-    Public Property Mode() As TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE
-        Get
-            Return _Mode
-        End Get
-        Set(Value As TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE)
-            _Mode = Value
-        End Set
-    End Property
-
-    ''' <summary>
     ''' Checks the header fields in a fixed order: control number, date, fiscal year, vendor,
     ''' shipping location, site, buyer, commodity. It stops at the first failure, shows a message,
     ''' moves focus to the control at fault and returns False. It returns True only when every check

@@ -455,7 +455,7 @@ Partial Public Class frmChangeItem
     End If
   End Sub
 
-  Private Sub mnuLast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbLast.Click
+  Private Sub mnuLast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbLast.Click, mnuLast.Click
     If Not _IsDirty OrElse CommitData() Then
       GoToLastItem()
     End If

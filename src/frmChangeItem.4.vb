@@ -67,17 +67,17 @@ Partial Public Class frmChangeItem
 
         ' Nothing is written until VerifyData passes, so a rejected item leaves the change order
         ' untouched.
-        CurrentCO.set_ItemDiscountFlag(ItemPointer, cboDiscountFlag.SelectedValue.ToString)
-        CurrentCO.set_ItemDiscountPercent(ItemPointer, txtDiscountPercent.Text)
-        CurrentCO.set_ItemDiscountAmount(ItemPointer, txtDiscountAmount.Text)
-        CurrentCO.set_ItemPrint(ItemPointer, cboPrint.SelectedValue.ToString)
-        CurrentCO.set_ItemSplit(ItemPointer, cboSplit.SelectedValue.ToString)
-        CurrentCO.set_ItemQuantity(ItemPointer, txtQuantity.Text)
-        CurrentCO.set_ItemUnit(ItemPointer, txtUnit.Text)
-        CurrentCO.set_ItemUnitCost(ItemPointer, txtUnitCost.Text)
-        CurrentCO.set_ItemTax(ItemPointer, cboTax.SelectedValue.ToString)
-        CurrentCO.set_ItemStockNumber(ItemPointer, txtStockNum.Text)
-        CurrentCO.set_ItemAsset(ItemPointer, cboFA.SelectedValue.ToString)
+        CurrentCO.ItemDiscountFlag(ItemPointer) = cboDiscountFlag.SelectedValue.ToString
+        CurrentCO.ItemDiscountPercent(ItemPointer) = txtDiscountPercent.Text
+        CurrentCO.ItemDiscountAmount(ItemPointer) = txtDiscountAmount.Text
+        CurrentCO.ItemPrint(ItemPointer) = cboPrint.SelectedValue.ToString
+        CurrentCO.ItemSplit(ItemPointer) = cboSplit.SelectedValue.ToString
+        CurrentCO.ItemQuantity(ItemPointer) = txtQuantity.Text
+        CurrentCO.ItemUnit(ItemPointer) = txtUnit.Text
+        CurrentCO.ItemUnitCost(ItemPointer) = txtUnitCost.Text
+        CurrentCO.ItemTax(ItemPointer) = cboTax.SelectedValue.ToString
+        CurrentCO.ItemStockNumber(ItemPointer) = txtStockNum.Text
+        CurrentCO.ItemAsset(ItemPointer) = cboFA.SelectedValue.ToString
         CurrentCO.UpdateItemDescritpion(ItemPointer, _strHoldArray) '--for comments
 
         ' A numeric split also passes through here with the grid amounts. The item block further

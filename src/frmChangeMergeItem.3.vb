@@ -137,7 +137,7 @@ Partial Public Class frmChangeMergeItem
         GoToNextItem()
     End Sub
 
-    Private Sub mnuLast_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbLast.Click
+    Private Sub mnuLast_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbLast.Click, mnuLast.Click
         GoToLastItem()
     End Sub
 

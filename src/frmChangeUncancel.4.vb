@@ -8,8 +8,6 @@ Imports TELTANORSystem
 Partial Public Class frmChangeUncancel
     Inherits System.Windows.Forms.Form
 
-    Public Property Mode As TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE
-
 #Region "Methods"
 
     ''' <summary>

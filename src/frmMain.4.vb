@@ -83,7 +83,7 @@ Partial Public Class frmMain
         Next
       End If
 
-      If MainMode = LayoutMode.PO Then
+      If MainMode = LayoutMode.PurchaseOrder Then
         Dim allControlsCol As ArrayList = getAllControlsOnContainer(TeltanorPurchaseOrderLayout1, False)
         If allControlsCol Is Nothing Then Exit Sub
 
@@ -349,7 +349,7 @@ Partial Public Class frmMain
 
   Private Sub ContextMenu1_Opening(sender As Object, e As CancelEventArgs) Handles ContextMenu1.Opening
     If Not EntryPoint._MySocketProxy.ServerDataType.Trim = "MPE" Then
-      If MainMode = LayoutMode.PO Then
+      If MainMode = LayoutMode.PurchaseOrder Then
         ' The list is kept only when both the PO and the requisition match the last loaded pair. A
         ' change in either one rebuilds it.
         If _LastLoaded1PO = POGridSelectedPO And _LastLoaded1Req = POGridSelectedReq Then Exit Sub

@@ -465,7 +465,7 @@ Partial Public Class frmMain
             Cursor = Cursors.WaitCursor
             ' The menu checks and screen state change only if the profile switch is accepted.
             ' Otherwise the current profile stays checked.
-            If CanSwitchProfile(_MySocketProxy, 1) Then
+            If GlobalServerCalls.CanSwitchProfile(_MySocketProxy, 1) Then
                 mnuProfile1.Checked = True
                 mnuProfile2.Checked = False
                 mnuProfile3.Checked = False
@@ -487,7 +487,7 @@ Partial Public Class frmMain
         If Cursor = Cursors.WaitCursor Then Return
         Try
             Cursor = Cursors.WaitCursor
-            If CanSwitchProfile(_MySocketProxy, 2) Then
+            If GlobalServerCalls.CanSwitchProfile(_MySocketProxy, 2) Then
                 mnuProfile1.Checked = False
                 mnuProfile2.Checked = True
                 mnuProfile3.Checked = False
@@ -507,7 +507,7 @@ Partial Public Class frmMain
         If Cursor = Cursors.WaitCursor Then Return
         Try
             Cursor = Cursors.WaitCursor
-            If CanSwitchProfile(_MySocketProxy, 3) Then
+            If GlobalServerCalls.CanSwitchProfile(_MySocketProxy, 3) Then
                 mnuProfile1.Checked = False
                 mnuProfile2.Checked = False
                 mnuProfile3.Checked = True

@@ -23,7 +23,7 @@ Partial Public Class frmMain
         Try
             _booLoadingGrid = True
 
-            If (Me.MainMode = LayoutMode.Purchasing) AndAlso (Information.IsNothing(_POSearchResults) = False) Then
+            If (Me.MainMode = LayoutMode.PurchaseOrder) AndAlso (Information.IsNothing(_POSearchResults) = False) Then
                 ' UBound of an empty array is -1, so the loop below runs zero times and the grid
                 ' gets no rows.
                 intTotalRows = UBound(_POSearchResults)
@@ -433,7 +433,7 @@ Partial Public Class frmMain
         Try
             ' Only the purchase order and requisition grids are coloured. Queue rows never pass
             ' through here.
-            If Me.MainMode = LayoutMode.Purchasing Then
+            If Me.MainMode = LayoutMode.PurchaseOrder Then
                 strDisplayMessage = grdPOResults.GetCellValue(13, row)
                 If IsNothing(strDisplayMessage) Then strDisplayMessage = ""
                 ' A cell holding Nothing converts to False. A value that cannot convert throws and

@@ -136,7 +136,7 @@ Partial Public Class frmMain
     ''' needs its own branch here before its grid can be exported.
     ''' </summary>
     Private Sub GridOutput()
-        If Me.MainMode = LayoutMode.PO Then
+        If Me.MainMode = LayoutMode.PurchaseOrder Then
             grdPOResults.OutputGrid()
         End If
 

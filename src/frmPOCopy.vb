@@ -165,7 +165,7 @@ Partial Public Class frmPOCopy
     '''     An object representing the rules around the site sort of the program
     ''' </summary>
     ''' <remarks>Added 1/30/18</remarks>
-    Private _USERSEC_PXSITE As USERSEC_PXSITE
+    Private _USERSEC_PXSITE As UserSecurityManager.USERSEC_PXSITE
     ''' <summary>
     ''' A DataTable field is Nothing until it is filled. Columns added to it stay for the life of
     ''' the instance, so adding the same column name again throws.

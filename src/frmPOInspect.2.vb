@@ -35,12 +35,12 @@ Partial Public Class frmPOInspect
     Private _tabVendorDisplayed As Boolean = True
     Private _tabRemitDisplayed As Boolean = True
 
-    Private _USERSEC_APYPMT As Security.USERSEC 'APYPMT = Pay Voucher Access
-    Private _USERSEC_GLNOTEPO As Security.USERSEC 'GLNOTEPO = Purchase Order Notes
-    Private _USERSEC_GLNOTERQ As Security.USERSEC 'GLNOTERQ = Requisition Notes
-    Private _USERSEC_GLNOTEPM As Security.USERSEC 'GLNOTEPM = Payment Requests Form Notes
-    Private _USERSEC_GUIPURCH As Security.USERSEC 'GUIPURCH = GUI Purchasing Access
-    Private _USERSEC_PXENCM As Security.USERSEC 'PXENCM = Pre-Encumberance Access
+    Private _USERSEC_APYPMT As UserSecurityManager.USERSEC_APYPMT 'APYPMT = Pay Voucher Access
+    Private _USERSEC_GLNOTEPO As UserSecurityManager.USERSEC_GLNOTEPO 'GLNOTEPO = Purchase Order Notes
+    Private _USERSEC_GLNOTERQ As UserSecurityManager.USERSEC_GLNOTERQ 'GLNOTERQ = Requisition Notes
+    Private _USERSEC_GLNOTEPM As UserSecurityManager.USERSEC_GLNOTEPM 'GLNOTEPM = Payment Requests Form Notes
+    Private _USERSEC_GUIPURCH As UserSecurityManager.USERSEC_GUIPURCH 'GUIPURCH = GUI Purchasing Access
+    Private _USERSEC_PXENCM As UserSecurityManager.USERSEC_PXENCM 'PXENCM = Pre-Encumberance Access
 
     ' Additional addresses of the current vendor
 

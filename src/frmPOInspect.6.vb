@@ -49,7 +49,7 @@ Partial Public Class frmPOInspect
                 Try
                     ' If the cell cannot be read, strPay stays "" and the row is treated as having
                     ' no payment activity, so the delete goes on to the confirmation.
-                    strPay = CStr(grdMain.GetCellValue(INSPECT_PO_GRID.PAY_STATUS, grdMain.GetCurrentRow)).Trim
+                    strPay = CStr(grdMain.GetCellValue(CStatus, grdMain.GetCurrentRow)).Trim
                 Catch ex As Exception
 
                 End Try
@@ -73,7 +73,7 @@ Partial Public Class frmPOInspect
                             ' This column holds the row's index into CurrentPO.AccountClassInfo as
                             ' written by LoadGrid, not the PodxAtLine field, so DeleteAccount
                             ' receives a 0-based array index.
-                            PodxAtLine = CInt(grdMain.GetCellValue(INSPECT_PO_GRID.PODXATLINE, grdMain.GetCurrentRow))
+                            PodxAtLine = CInt(grdMain.GetCellValue(CRecordPointer, grdMain.GetCurrentRow))
                         Catch ex As Exception
                             DisplayStatus("Delete Account failed.")
                             Exit Sub
@@ -586,23 +586,23 @@ Partial Public Class frmPOInspect
         For i = 0 To UBound(CurrentPO.AccountClassInfo)
             With CurrentPO.AccountClassInfo(i)
                 grdMain.AddRow()
-                grdMain.SetCellValue(INSPECT_PO_GRID.LINE_NUMBER, i, CStr(i + 1) & ".")
+                grdMain.SetCellValue(CLineNum, i, CStr(i + 1) & ".")
                 ' A "0000" line still gets a row with only its line number; the other cells,
                 ' including PODXATLINE, stay empty.
                 If .PodxAtLine <> "0000" Then
                     internalAcctControl.ClipText = .PodxAtAcctclass.Trim
-                    grdMain.SetCellValue(INSPECT_PO_GRID.OBJECT, i, internalAcctControl.FormattedText)
-                    grdMain.SetCellValue(INSPECT_PO_GRID.DST, i, "L")
+                    grdMain.SetCellValue(CAccount, i, internalAcctControl.FormattedText)
+                    grdMain.SetCellValue(CAccountLookup, i, "L")
                     ' With these settings 1234.5 shows as "1,234.50", with no dollar sign and
                     ' negatives allowed.
                     myMoneyControl.Text = CStr(.PodxAtAmt)
-                    grdMain.SetCellValue(INSPECT_PO_GRID.AMOUNT, i, myMoneyControl.FormattedValue)
-                    grdMain.SetCellValue(INSPECT_PO_GRID.PAY_STATUS, i, .PodxAtStat.Trim)
-                    grdMain.SetCellValue(INSPECT_PO_GRID.KEEP, i, False)
-                    grdMain.SetCellValue(INSPECT_PO_GRID.CANCEL, i, "  ")
+                    grdMain.SetCellValue(CAmount, i, myMoneyControl.FormattedValue)
+                    grdMain.SetCellValue(CStatus, i, .PodxAtStat.Trim)
+                    grdMain.SetCellValue(CAcctVerified, i, False)
+                    grdMain.SetCellValue(CAmountVerified, i, "  ")
                     ' Stores the array index i, not .PodxAtLine; DeleteRowFromGrid passes this
                     ' value to DeleteAccount, so the two must stay in step.
-                    grdMain.SetCellValue(INSPECT_PO_GRID.PODXATLINE, i, i)
+                    grdMain.SetCellValue(CRecordPointer, i, i)
                 End If
             End With
         Next

@@ -267,7 +267,4 @@ Partial Public Class frmPOInspect
         End If
     End Function
 
-    Private Delegate Sub UpdateAcctClassClipText(ByVal clipText As String)
-    Private Delegate Sub UpdateVendorTextDelegate(ByVal VendorNumber As String)
-
 End Class

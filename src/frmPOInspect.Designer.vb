@@ -45,7 +45,7 @@ Partial Class frmPOInspect
         Me.mnuNext = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuLast = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.tsmQSSManual = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmTELTANORManual = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuAbout = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsbLast = New System.Windows.Forms.ToolStripButton()
         Me.tsbNext = New System.Windows.Forms.ToolStripButton()
@@ -80,48 +80,48 @@ Partial Class frmPOInspect
         Me.MnuPMNote = New System.Windows.Forms.ToolStripMenuItem()
         Me.grpMain = New System.Windows.Forms.GroupBox()
         Me.lnkAttachments = New System.Windows.Forms.LinkLabel()
-        Me.cboAddressNum = New QSSSystem.GUI.Controls.QSSComboBox()
-        Me.btnVendorLookup = New QSSSystem.GUI.Controls.QSSCommandButton()
-        Me.dtpPODate = New QSSSystem.GUI.Controls.QSSDateTimePicker2()
-        Me.txtDatePaid = New QSSSystem.GUI.Controls.QSSTextBox()
-        Me.txtPOType = New QSSSystem.GUI.Controls.QSSTextBox()
-        Me.txtPONumber = New QSSSystem.GUI.Controls.QSSTextBox()
-        Me.QssLabel7 = New QSSSystem.GUI.Controls.QSSLabel()
-        Me.lblDatePaid = New QSSSystem.GUI.Controls.QSSLabel()
-        Me.cboPOType = New QSSSystem.GUI.Controls.QSSComboBox()
-        Me.cboStatus = New QSSSystem.GUI.Controls.QSSComboBox()
-        Me.QssLabel5 = New QSSSystem.GUI.Controls.QSSLabel()
-        Me.QssLabel4 = New QSSSystem.GUI.Controls.QSSLabel()
-        Me.QssLabel6 = New QSSSystem.GUI.Controls.QSSLabel()
-        Me.txtVendor = New QSSSystem.GUI.Controls.QSSTextBox()
-        Me.QssLabel3 = New QSSSystem.GUI.Controls.QSSLabel()
-        Me.txtDescription = New QSSSystem.GUI.Controls.QSSTextBox()
-        Me.QssLabel2 = New QSSSystem.GUI.Controls.QSSLabel()
-        Me.lblPONum = New QSSSystem.GUI.Controls.QSSLabel()
+        Me.cboAddressNum = New TELTANORSystem.GUI.Controls.TELTANORComboBox()
+        Me.btnVendorLookup = New TELTANORSystem.GUI.Controls.TELTANORCommandButton()
+        Me.dtpPODate = New TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2()
+        Me.txtDatePaid = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
+        Me.txtPOType = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
+        Me.txtPONumber = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
+        Me.TeltanorLabel7 = New TELTANORSystem.GUI.Controls.TELTANORLabel()
+        Me.lblDatePaid = New TELTANORSystem.GUI.Controls.TELTANORLabel()
+        Me.cboPOType = New TELTANORSystem.GUI.Controls.TELTANORComboBox()
+        Me.cboStatus = New TELTANORSystem.GUI.Controls.TELTANORComboBox()
+        Me.TeltanorLabel5 = New TELTANORSystem.GUI.Controls.TELTANORLabel()
+        Me.TeltanorLabel4 = New TELTANORSystem.GUI.Controls.TELTANORLabel()
+        Me.TeltanorLabel6 = New TELTANORSystem.GUI.Controls.TELTANORLabel()
+        Me.txtVendor = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
+        Me.TeltanorLabel3 = New TELTANORSystem.GUI.Controls.TELTANORLabel()
+        Me.txtDescription = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
+        Me.TeltanorLabel2 = New TELTANORSystem.GUI.Controls.TELTANORLabel()
+        Me.lblPONum = New TELTANORSystem.GUI.Controls.TELTANORLabel()
         Me.grpReq = New System.Windows.Forms.GroupBox()
-        Me.txtSubmittedBy = New QSSSystem.GUI.Controls.QSSTextBox()
-        Me.QssLabel24 = New QSSSystem.GUI.Controls.QSSLabel()
-        Me.txtShipToAddress = New QSSSystem.GUI.Controls.QSSTextBox()
-        Me.txtReqNum = New QSSSystem.GUI.Controls.QSSTextBox()
-        Me.txtShipToNum = New QSSSystem.GUI.Controls.QSSTextBox()
-        Me.QssLabel29 = New QSSSystem.GUI.Controls.QSSLabel()
-        Me.QssLabel30 = New QSSSystem.GUI.Controls.QSSLabel()
+        Me.txtSubmittedBy = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
+        Me.TeltanorLabel24 = New TELTANORSystem.GUI.Controls.TELTANORLabel()
+        Me.txtShipToAddress = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
+        Me.txtReqNum = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
+        Me.txtShipToNum = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
+        Me.TeltanorLabel29 = New TELTANORSystem.GUI.Controls.TELTANORLabel()
+        Me.TeltanorLabel30 = New TELTANORSystem.GUI.Controls.TELTANORLabel()
         Me.tabExtraAdd = New System.Windows.Forms.TabPage()
-        Me.txtAddNum = New QSSSystem.GUI.Controls.QSSTextBox()
+        Me.txtAddNum = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
         Me.tsAddAddress = New System.Windows.Forms.ToolStrip()
         Me.tsFirstAdd = New System.Windows.Forms.ToolStripButton()
         Me.tsPrevAdd = New System.Windows.Forms.ToolStripButton()
         Me.tsNextAdd = New System.Windows.Forms.ToolStripButton()
         Me.tsLastAdd = New System.Windows.Forms.ToolStripButton()
         Me.tsReturnAdd = New System.Windows.Forms.ToolStripButton()
-        Me.QssLabel9 = New QSSSystem.GUI.Controls.QSSLabel()
-        Me.txtBrowseAddress = New QSSSystem.GUI.Controls.QSSTextBox()
-        Me.txtAltAddress = New QSSSystem.GUI.Controls.QSSTextBox()
+        Me.TeltanorLabel9 = New TELTANORSystem.GUI.Controls.TELTANORLabel()
+        Me.txtBrowseAddress = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
+        Me.txtAltAddress = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
         Me.tabMainAdd = New System.Windows.Forms.TabPage()
-        Me.QssLabel8 = New QSSSystem.GUI.Controls.QSSLabel()
-        Me.QssLabel1 = New QSSSystem.GUI.Controls.QSSLabel()
-        Me.txtRemitAddress = New QSSSystem.GUI.Controls.QSSTextBox()
-        Me.txtVenAddress = New QSSSystem.GUI.Controls.QSSTextBox()
+        Me.TeltanorLabel8 = New TELTANORSystem.GUI.Controls.TELTANORLabel()
+        Me.TeltanorLabel1 = New TELTANORSystem.GUI.Controls.TELTANORLabel()
+        Me.txtRemitAddress = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
+        Me.txtVenAddress = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
         Me.TabAddresses = New System.Windows.Forms.TabControl()
         Me.BackgroundWorker1 = New System.ComponentModel.BackgroundWorker()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
@@ -129,12 +129,12 @@ Partial Class frmPOInspect
         Me.tsbDeleteRow = New System.Windows.Forms.ToolStripButton()
         Me.tsbAddAccount = New System.Windows.Forms.ToolStripButton()
         Me.tsbChangeAccount = New System.Windows.Forms.ToolStripButton()
-        Me.QssPanel1 = New QSSSystem.GUI.Controls.QSSPanel()
-        Me.QssLabel18 = New QSSSystem.GUI.Controls.QSSLabel()
-        Me.txtTotalPO = New QSSSystem.GUI.Controls.QSSTextBox()
-        Me.grdMain = New QSSSystem.GUI.Controls.QSSGridNET()
+        Me.TeltanorPanel1 = New TELTANORSystem.GUI.Controls.TELTANORPanel()
+        Me.TeltanorLabel18 = New TELTANORSystem.GUI.Controls.TELTANORLabel()
+        Me.txtTotalPO = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
+        Me.grdMain = New TELTANORSystem.GUI.Controls.TELTANORGridNET()
         Me.BackgroundWorker2 = New System.ComponentModel.BackgroundWorker()
-        Me.inpMain = New QSSSystem.QSSInstaPrint()
+        Me.inpMain = New TELTANORSystem.TELTANORInstaPrint()
         Me.lblconflict = New System.Windows.Forms.Label()
         Me.mnuMain.SuspendLayout()
         Me.ssStatus.SuspendLayout()
@@ -147,7 +147,7 @@ Partial Class frmPOInspect
         Me.TabAddresses.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
         Me.tsGrid.SuspendLayout()
-        Me.QssPanel1.SuspendLayout()
+        Me.TeltanorPanel1.SuspendLayout()
         CType(Me.grdMain, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -382,17 +382,17 @@ Partial Class frmPOInspect
         '
         'HelpToolStripMenuItem
         '
-        Me.HelpToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmQSSManual, Me.mnuAbout})
+        Me.HelpToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmTELTANORManual, Me.mnuAbout})
         Me.HelpToolStripMenuItem.Name = "HelpToolStripMenuItem"
         Me.HelpToolStripMenuItem.Size = New System.Drawing.Size(44, 20)
         Me.HelpToolStripMenuItem.Text = "&Help"
         '
-        'tsmQSSManual
+        'tsmTELTANORManual
         '
-        Me.tsmQSSManual.Name = "tsmQSSManual"
-        Me.tsmQSSManual.ShortcutKeys = System.Windows.Forms.Keys.F1
-        Me.tsmQSSManual.Size = New System.Drawing.Size(322, 22)
-        Me.tsmQSSManual.Text = "IXSARIX Accounts Payable/Purchasing Manual"
+        Me.tsmTELTANORManual.Name = "tsmTELTANORManual"
+        Me.tsmTELTANORManual.ShortcutKeys = System.Windows.Forms.Keys.F1
+        Me.tsmTELTANORManual.Size = New System.Drawing.Size(322, 22)
+        Me.tsmTELTANORManual.Text = "IXSARIX Accounts Payable/Purchasing Manual"
         '
         'mnuAbout
         '
@@ -639,17 +639,17 @@ Partial Class frmPOInspect
         Me.grpMain.Controls.Add(Me.txtDatePaid)
         Me.grpMain.Controls.Add(Me.txtPOType)
         Me.grpMain.Controls.Add(Me.txtPONumber)
-        Me.grpMain.Controls.Add(Me.QssLabel7)
+        Me.grpMain.Controls.Add(Me.TeltanorLabel7)
         Me.grpMain.Controls.Add(Me.lblDatePaid)
         Me.grpMain.Controls.Add(Me.cboPOType)
         Me.grpMain.Controls.Add(Me.cboStatus)
-        Me.grpMain.Controls.Add(Me.QssLabel5)
-        Me.grpMain.Controls.Add(Me.QssLabel4)
-        Me.grpMain.Controls.Add(Me.QssLabel6)
+        Me.grpMain.Controls.Add(Me.TeltanorLabel5)
+        Me.grpMain.Controls.Add(Me.TeltanorLabel4)
+        Me.grpMain.Controls.Add(Me.TeltanorLabel6)
         Me.grpMain.Controls.Add(Me.txtVendor)
-        Me.grpMain.Controls.Add(Me.QssLabel3)
+        Me.grpMain.Controls.Add(Me.TeltanorLabel3)
         Me.grpMain.Controls.Add(Me.txtDescription)
-        Me.grpMain.Controls.Add(Me.QssLabel2)
+        Me.grpMain.Controls.Add(Me.TeltanorLabel2)
         Me.grpMain.Controls.Add(Me.lblPONum)
         Me.grpMain.Location = New System.Drawing.Point(26, 99)
         Me.grpMain.Name = "grpMain"
@@ -674,7 +674,7 @@ Partial Class frmPOInspect
         Me.cboAddressNum.AssociateLabelAutoSize = False
         Me.cboAddressNum.AssociateLabelHighlightOnFocus = False
         Me.cboAddressNum.AssociateLabelPadding = 0
-        Me.cboAddressNum.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.cboAddressNum.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.cboAddressNum.AssociateLabelText = Nothing
         Me.cboAddressNum.BackColor = System.Drawing.Color.White
         Me.cboAddressNum.BackColorOnUnEditable = System.Drawing.Color.LemonChiffon
@@ -682,7 +682,7 @@ Partial Class frmPOInspect
         Me.cboAddressNum.Editable = True
         Me.cboAddressNum.FormattingEnabled = True
         Me.cboAddressNum.GrowOnGotFocus = False
-        Me.cboAddressNum.GrowToFit = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSControlGrowToFitSpecs.None
+        Me.cboAddressNum.GrowToFit = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORControlGrowToFitSpecs.None
         Me.cboAddressNum.HasAssociateLabel = False
         Me.cboAddressNum.IsMasterFile = False
         Me.cboAddressNum.Location = New System.Drawing.Point(200, 124)
@@ -713,21 +713,21 @@ Partial Class frmPOInspect
         Me.dtpPODate.AssociateLabelAutoSize = False
         Me.dtpPODate.AssociateLabelHighlightOnFocus = False
         Me.dtpPODate.AssociateLabelPadding = 0
-        Me.dtpPODate.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.dtpPODate.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.dtpPODate.AssociateLabelText = Nothing
         Me.dtpPODate.BackColorOnUnEditable = System.Drawing.Color.LemonChiffon
         Me.dtpPODate.ChangeBackColorOnFocus = True
         Me.dtpPODate.CustomFormat = "MM/dd/yyyy"
-        Me.dtpPODate.DateOnError = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDateOnErrorSpecs.ToBlank
+        Me.dtpPODate.DateOnError = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDateOnErrorSpecs.ToBlank
         Me.dtpPODate.DateOnScreen = New Date(1899, 12, 31, 0, 0, 0, 0)
-        Me.dtpPODate.DateTimeFormat = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDateTimeFormat.USFormat
+        Me.dtpPODate.DateTimeFormat = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDateTimeFormat.USFormat
         Me.dtpPODate.Editable = True
         Me.dtpPODate.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.dtpPODate.HasAssociateLabel = False
         Me.dtpPODate.Location = New System.Drawing.Point(99, 71)
         Me.dtpPODate.Name = "dtpPODate"
         Me.dtpPODate.Size = New System.Drawing.Size(84, 20)
-        Me.dtpPODate.Style = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDatePickerStyle.Normal
+        Me.dtpPODate.Style = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDatePickerStyle.Normal
         Me.dtpPODate.TabIndex = 2
         Me.dtpPODate.TabStop = False
         Me.dtpPODate.Value = New Date(2023, 10, 13, 0, 0, 0, 0)
@@ -739,13 +739,13 @@ Partial Class frmPOInspect
         Me.txtDatePaid.AssociateLabelAutoSize = False
         Me.txtDatePaid.AssociateLabelHighlightOnFocus = False
         Me.txtDatePaid.AssociateLabelPadding = 0
-        Me.txtDatePaid.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.txtDatePaid.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtDatePaid.AssociateLabelText = Nothing
         Me.txtDatePaid.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtDatePaid.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtDatePaid.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtDatePaid.ChangeBackColorOnFocus = True
-        Me.txtDatePaid.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.DateSpec
+        Me.txtDatePaid.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.DateSpec
         Me.txtDatePaid.Editable = False
         Me.txtDatePaid.EnforceLowerCase = False
         Me.txtDatePaid.EnforceNormalCase = False
@@ -769,13 +769,13 @@ Partial Class frmPOInspect
         Me.txtPOType.AssociateLabelAutoSize = False
         Me.txtPOType.AssociateLabelHighlightOnFocus = False
         Me.txtPOType.AssociateLabelPadding = 0
-        Me.txtPOType.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.txtPOType.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtPOType.AssociateLabelText = Nothing
         Me.txtPOType.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtPOType.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtPOType.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtPOType.ChangeBackColorOnFocus = True
-        Me.txtPOType.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.Normal
+        Me.txtPOType.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.Normal
         Me.txtPOType.Editable = True
         Me.txtPOType.EnforceLowerCase = False
         Me.txtPOType.EnforceNormalCase = False
@@ -797,13 +797,13 @@ Partial Class frmPOInspect
         Me.txtPONumber.AssociateLabelAutoSize = False
         Me.txtPONumber.AssociateLabelHighlightOnFocus = False
         Me.txtPONumber.AssociateLabelPadding = 0
-        Me.txtPONumber.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.txtPONumber.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtPONumber.AssociateLabelText = Nothing
         Me.txtPONumber.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtPONumber.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtPONumber.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtPONumber.ChangeBackColorOnFocus = True
-        Me.txtPONumber.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.DateSpec
+        Me.txtPONumber.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.DateSpec
         Me.txtPONumber.Editable = True
         Me.txtPONumber.EnforceLowerCase = False
         Me.txtPONumber.EnforceNormalCase = False
@@ -818,19 +818,19 @@ Partial Class frmPOInspect
         Me.txtPONumber.StripTabsFromClipboardText = True
         Me.txtPONumber.TabIndex = 0
         '
-        'QssLabel7
+        'TeltanorLabel7
         '
-        Me.QssLabel7.AutoSize = True
-        Me.QssLabel7.BorderColor = System.Drawing.Color.Blue
-        Me.QssLabel7.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-        Me.QssLabel7.BorderWidth = 1.3!
-        Me.QssLabel7.Location = New System.Drawing.Point(40, 153)
-        Me.QssLabel7.Name = "QssLabel7"
-        Me.QssLabel7.OnFocusForeColor = System.Drawing.Color.Blue
-        Me.QssLabel7.Size = New System.Drawing.Size(52, 13)
-        Me.QssLabel7.TabIndex = 14
-        Me.QssLabel7.Text = "PO Type:"
-        Me.QssLabel7.WillDrawBorder = True
+        Me.TeltanorLabel7.AutoSize = True
+        Me.TeltanorLabel7.BorderColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel7.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
+        Me.TeltanorLabel7.BorderWidth = 1.3!
+        Me.TeltanorLabel7.Location = New System.Drawing.Point(40, 153)
+        Me.TeltanorLabel7.Name = "TeltanorLabel7"
+        Me.TeltanorLabel7.OnFocusForeColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel7.Size = New System.Drawing.Size(52, 13)
+        Me.TeltanorLabel7.TabIndex = 14
+        Me.TeltanorLabel7.Text = "PO Type:"
+        Me.TeltanorLabel7.WillDrawBorder = True
         '
         'lblDatePaid
         '
@@ -852,14 +852,14 @@ Partial Class frmPOInspect
         Me.cboPOType.AssociateLabelAutoSize = False
         Me.cboPOType.AssociateLabelHighlightOnFocus = False
         Me.cboPOType.AssociateLabelPadding = 0
-        Me.cboPOType.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.cboPOType.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.cboPOType.AssociateLabelText = Nothing
         Me.cboPOType.BackColor = System.Drawing.Color.White
         Me.cboPOType.BackColorOnUnEditable = System.Drawing.Color.LemonChiffon
         Me.cboPOType.Editable = True
         Me.cboPOType.FormattingEnabled = True
         Me.cboPOType.GrowOnGotFocus = False
-        Me.cboPOType.GrowToFit = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSControlGrowToFitSpecs.None
+        Me.cboPOType.GrowToFit = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORControlGrowToFitSpecs.None
         Me.cboPOType.HasAssociateLabel = False
         Me.cboPOType.IsMasterFile = False
         Me.cboPOType.Location = New System.Drawing.Point(98, 150)
@@ -873,14 +873,14 @@ Partial Class frmPOInspect
         Me.cboStatus.AssociateLabelAutoSize = False
         Me.cboStatus.AssociateLabelHighlightOnFocus = False
         Me.cboStatus.AssociateLabelPadding = 0
-        Me.cboStatus.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.cboStatus.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.cboStatus.AssociateLabelText = Nothing
         Me.cboStatus.BackColor = System.Drawing.Color.White
         Me.cboStatus.BackColorOnUnEditable = System.Drawing.Color.LemonChiffon
         Me.cboStatus.Editable = True
         Me.cboStatus.FormattingEnabled = True
         Me.cboStatus.GrowOnGotFocus = False
-        Me.cboStatus.GrowToFit = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSControlGrowToFitSpecs.None
+        Me.cboStatus.GrowToFit = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORControlGrowToFitSpecs.None
         Me.cboStatus.HasAssociateLabel = False
         Me.cboStatus.IsMasterFile = False
         Me.cboStatus.Location = New System.Drawing.Point(99, 97)
@@ -888,47 +888,47 @@ Partial Class frmPOInspect
         Me.cboStatus.Size = New System.Drawing.Size(66, 21)
         Me.cboStatus.TabIndex = 4
         '
-        'QssLabel5
+        'TeltanorLabel5
         '
-        Me.QssLabel5.AutoSize = True
-        Me.QssLabel5.BorderColor = System.Drawing.Color.Blue
-        Me.QssLabel5.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-        Me.QssLabel5.BorderWidth = 1.3!
-        Me.QssLabel5.Location = New System.Drawing.Point(182, 127)
-        Me.QssLabel5.Name = "QssLabel5"
-        Me.QssLabel5.OnFocusForeColor = System.Drawing.Color.Blue
-        Me.QssLabel5.Size = New System.Drawing.Size(12, 13)
-        Me.QssLabel5.TabIndex = 10
-        Me.QssLabel5.Text = "/"
-        Me.QssLabel5.WillDrawBorder = True
+        Me.TeltanorLabel5.AutoSize = True
+        Me.TeltanorLabel5.BorderColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel5.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
+        Me.TeltanorLabel5.BorderWidth = 1.3!
+        Me.TeltanorLabel5.Location = New System.Drawing.Point(182, 127)
+        Me.TeltanorLabel5.Name = "TeltanorLabel5"
+        Me.TeltanorLabel5.OnFocusForeColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel5.Size = New System.Drawing.Size(12, 13)
+        Me.TeltanorLabel5.TabIndex = 10
+        Me.TeltanorLabel5.Text = "/"
+        Me.TeltanorLabel5.WillDrawBorder = True
         '
-        'QssLabel4
+        'TeltanorLabel4
         '
-        Me.QssLabel4.AutoSize = True
-        Me.QssLabel4.BorderColor = System.Drawing.Color.Blue
-        Me.QssLabel4.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-        Me.QssLabel4.BorderWidth = 1.3!
-        Me.QssLabel4.Location = New System.Drawing.Point(48, 127)
-        Me.QssLabel4.Name = "QssLabel4"
-        Me.QssLabel4.OnFocusForeColor = System.Drawing.Color.Blue
-        Me.QssLabel4.Size = New System.Drawing.Size(44, 13)
-        Me.QssLabel4.TabIndex = 8
-        Me.QssLabel4.Text = "Vendor:"
-        Me.QssLabel4.WillDrawBorder = True
+        Me.TeltanorLabel4.AutoSize = True
+        Me.TeltanorLabel4.BorderColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel4.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
+        Me.TeltanorLabel4.BorderWidth = 1.3!
+        Me.TeltanorLabel4.Location = New System.Drawing.Point(48, 127)
+        Me.TeltanorLabel4.Name = "TeltanorLabel4"
+        Me.TeltanorLabel4.OnFocusForeColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel4.Size = New System.Drawing.Size(44, 13)
+        Me.TeltanorLabel4.TabIndex = 8
+        Me.TeltanorLabel4.Text = "Vendor:"
+        Me.TeltanorLabel4.WillDrawBorder = True
         '
-        'QssLabel6
+        'TeltanorLabel6
         '
-        Me.QssLabel6.AutoSize = True
-        Me.QssLabel6.BorderColor = System.Drawing.Color.Blue
-        Me.QssLabel6.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-        Me.QssLabel6.BorderWidth = 1.3!
-        Me.QssLabel6.Location = New System.Drawing.Point(54, 100)
-        Me.QssLabel6.Name = "QssLabel6"
-        Me.QssLabel6.OnFocusForeColor = System.Drawing.Color.Blue
-        Me.QssLabel6.Size = New System.Drawing.Size(40, 13)
-        Me.QssLabel6.TabIndex = 12
-        Me.QssLabel6.Text = "Status:"
-        Me.QssLabel6.WillDrawBorder = True
+        Me.TeltanorLabel6.AutoSize = True
+        Me.TeltanorLabel6.BorderColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel6.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
+        Me.TeltanorLabel6.BorderWidth = 1.3!
+        Me.TeltanorLabel6.Location = New System.Drawing.Point(54, 100)
+        Me.TeltanorLabel6.Name = "TeltanorLabel6"
+        Me.TeltanorLabel6.OnFocusForeColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel6.Size = New System.Drawing.Size(40, 13)
+        Me.TeltanorLabel6.TabIndex = 12
+        Me.TeltanorLabel6.Text = "Status:"
+        Me.TeltanorLabel6.WillDrawBorder = True
         '
         'txtVendor
         '
@@ -937,13 +937,13 @@ Partial Class frmPOInspect
         Me.txtVendor.AssociateLabelAutoSize = False
         Me.txtVendor.AssociateLabelHighlightOnFocus = False
         Me.txtVendor.AssociateLabelPadding = 0
-        Me.txtVendor.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.txtVendor.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtVendor.AssociateLabelText = Nothing
         Me.txtVendor.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtVendor.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtVendor.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtVendor.ChangeBackColorOnFocus = True
-        Me.txtVendor.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.DateSpec
+        Me.txtVendor.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.DateSpec
         Me.txtVendor.Editable = True
         Me.txtVendor.EnforceLowerCase = False
         Me.txtVendor.EnforceNormalCase = False
@@ -958,19 +958,19 @@ Partial Class frmPOInspect
         Me.txtVendor.StripTabsFromClipboardText = True
         Me.txtVendor.TabIndex = 6
         '
-        'QssLabel3
+        'TeltanorLabel3
         '
-        Me.QssLabel3.AutoSize = True
-        Me.QssLabel3.BorderColor = System.Drawing.Color.Blue
-        Me.QssLabel3.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-        Me.QssLabel3.BorderWidth = 1.3!
-        Me.QssLabel3.Location = New System.Drawing.Point(60, 75)
-        Me.QssLabel3.Name = "QssLabel3"
-        Me.QssLabel3.OnFocusForeColor = System.Drawing.Color.Blue
-        Me.QssLabel3.Size = New System.Drawing.Size(33, 13)
-        Me.QssLabel3.TabIndex = 6
-        Me.QssLabel3.Text = "Date:"
-        Me.QssLabel3.WillDrawBorder = True
+        Me.TeltanorLabel3.AutoSize = True
+        Me.TeltanorLabel3.BorderColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel3.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
+        Me.TeltanorLabel3.BorderWidth = 1.3!
+        Me.TeltanorLabel3.Location = New System.Drawing.Point(60, 75)
+        Me.TeltanorLabel3.Name = "TeltanorLabel3"
+        Me.TeltanorLabel3.OnFocusForeColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel3.Size = New System.Drawing.Size(33, 13)
+        Me.TeltanorLabel3.TabIndex = 6
+        Me.TeltanorLabel3.Text = "Date:"
+        Me.TeltanorLabel3.WillDrawBorder = True
         '
         'txtDescription
         '
@@ -979,13 +979,13 @@ Partial Class frmPOInspect
         Me.txtDescription.AssociateLabelAutoSize = False
         Me.txtDescription.AssociateLabelHighlightOnFocus = False
         Me.txtDescription.AssociateLabelPadding = 0
-        Me.txtDescription.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.txtDescription.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtDescription.AssociateLabelText = Nothing
         Me.txtDescription.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtDescription.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtDescription.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtDescription.ChangeBackColorOnFocus = True
-        Me.txtDescription.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.Normal
+        Me.txtDescription.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.Normal
         Me.txtDescription.Editable = True
         Me.txtDescription.EnforceLowerCase = False
         Me.txtDescription.EnforceNormalCase = False
@@ -1000,19 +1000,19 @@ Partial Class frmPOInspect
         Me.txtDescription.StripTabsFromClipboardText = True
         Me.txtDescription.TabIndex = 1
         '
-        'QssLabel2
+        'TeltanorLabel2
         '
-        Me.QssLabel2.AutoSize = True
-        Me.QssLabel2.BorderColor = System.Drawing.Color.Blue
-        Me.QssLabel2.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-        Me.QssLabel2.BorderWidth = 1.3!
-        Me.QssLabel2.Location = New System.Drawing.Point(29, 49)
-        Me.QssLabel2.Name = "QssLabel2"
-        Me.QssLabel2.OnFocusForeColor = System.Drawing.Color.Blue
-        Me.QssLabel2.Size = New System.Drawing.Size(63, 13)
-        Me.QssLabel2.TabIndex = 3
-        Me.QssLabel2.Text = "Description:"
-        Me.QssLabel2.WillDrawBorder = True
+        Me.TeltanorLabel2.AutoSize = True
+        Me.TeltanorLabel2.BorderColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel2.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
+        Me.TeltanorLabel2.BorderWidth = 1.3!
+        Me.TeltanorLabel2.Location = New System.Drawing.Point(29, 49)
+        Me.TeltanorLabel2.Name = "TeltanorLabel2"
+        Me.TeltanorLabel2.OnFocusForeColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel2.Size = New System.Drawing.Size(63, 13)
+        Me.TeltanorLabel2.TabIndex = 3
+        Me.TeltanorLabel2.Text = "Description:"
+        Me.TeltanorLabel2.WillDrawBorder = True
         '
         'lblPONum
         '
@@ -1031,12 +1031,12 @@ Partial Class frmPOInspect
         'grpReq
         '
         Me.grpReq.Controls.Add(Me.txtSubmittedBy)
-        Me.grpReq.Controls.Add(Me.QssLabel24)
+        Me.grpReq.Controls.Add(Me.TeltanorLabel24)
         Me.grpReq.Controls.Add(Me.txtShipToAddress)
         Me.grpReq.Controls.Add(Me.txtReqNum)
         Me.grpReq.Controls.Add(Me.txtShipToNum)
-        Me.grpReq.Controls.Add(Me.QssLabel29)
-        Me.grpReq.Controls.Add(Me.QssLabel30)
+        Me.grpReq.Controls.Add(Me.TeltanorLabel29)
+        Me.grpReq.Controls.Add(Me.TeltanorLabel30)
         Me.grpReq.Location = New System.Drawing.Point(379, 99)
         Me.grpReq.Name = "grpReq"
         Me.grpReq.Size = New System.Drawing.Size(413, 185)
@@ -1051,13 +1051,13 @@ Partial Class frmPOInspect
         Me.txtSubmittedBy.AssociateLabelAutoSize = False
         Me.txtSubmittedBy.AssociateLabelHighlightOnFocus = False
         Me.txtSubmittedBy.AssociateLabelPadding = 0
-        Me.txtSubmittedBy.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.txtSubmittedBy.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtSubmittedBy.AssociateLabelText = Nothing
         Me.txtSubmittedBy.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtSubmittedBy.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtSubmittedBy.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtSubmittedBy.ChangeBackColorOnFocus = True
-        Me.txtSubmittedBy.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.Normal
+        Me.txtSubmittedBy.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.Normal
         Me.txtSubmittedBy.Editable = False
         Me.txtSubmittedBy.EnforceLowerCase = False
         Me.txtSubmittedBy.EnforceNormalCase = False
@@ -1074,19 +1074,19 @@ Partial Class frmPOInspect
         Me.txtSubmittedBy.TabIndex = 1
         Me.txtSubmittedBy.TabStop = False
         '
-        'QssLabel24
+        'TeltanorLabel24
         '
-        Me.QssLabel24.AutoSize = True
-        Me.QssLabel24.BorderColor = System.Drawing.Color.Blue
-        Me.QssLabel24.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-        Me.QssLabel24.BorderWidth = 1.3!
-        Me.QssLabel24.Location = New System.Drawing.Point(21, 45)
-        Me.QssLabel24.Name = "QssLabel24"
-        Me.QssLabel24.OnFocusForeColor = System.Drawing.Color.Blue
-        Me.QssLabel24.Size = New System.Drawing.Size(71, 13)
-        Me.QssLabel24.TabIndex = 6
-        Me.QssLabel24.Text = "Submitted by:"
-        Me.QssLabel24.WillDrawBorder = True
+        Me.TeltanorLabel24.AutoSize = True
+        Me.TeltanorLabel24.BorderColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel24.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
+        Me.TeltanorLabel24.BorderWidth = 1.3!
+        Me.TeltanorLabel24.Location = New System.Drawing.Point(21, 45)
+        Me.TeltanorLabel24.Name = "TeltanorLabel24"
+        Me.TeltanorLabel24.OnFocusForeColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel24.Size = New System.Drawing.Size(71, 13)
+        Me.TeltanorLabel24.TabIndex = 6
+        Me.TeltanorLabel24.Text = "Submitted by:"
+        Me.TeltanorLabel24.WillDrawBorder = True
         '
         'txtShipToAddress
         '
@@ -1095,13 +1095,13 @@ Partial Class frmPOInspect
         Me.txtShipToAddress.AssociateLabelAutoSize = False
         Me.txtShipToAddress.AssociateLabelHighlightOnFocus = False
         Me.txtShipToAddress.AssociateLabelPadding = 0
-        Me.txtShipToAddress.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.txtShipToAddress.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtShipToAddress.AssociateLabelText = Nothing
         Me.txtShipToAddress.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtShipToAddress.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtShipToAddress.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtShipToAddress.ChangeBackColorOnFocus = True
-        Me.txtShipToAddress.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.Normal
+        Me.txtShipToAddress.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.Normal
         Me.txtShipToAddress.Editable = False
         Me.txtShipToAddress.EnforceLowerCase = False
         Me.txtShipToAddress.EnforceNormalCase = False
@@ -1125,13 +1125,13 @@ Partial Class frmPOInspect
         Me.txtReqNum.AssociateLabelAutoSize = False
         Me.txtReqNum.AssociateLabelHighlightOnFocus = False
         Me.txtReqNum.AssociateLabelPadding = 0
-        Me.txtReqNum.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.txtReqNum.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtReqNum.AssociateLabelText = Nothing
         Me.txtReqNum.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtReqNum.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtReqNum.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtReqNum.ChangeBackColorOnFocus = True
-        Me.txtReqNum.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.DateSpec
+        Me.txtReqNum.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.DateSpec
         Me.txtReqNum.Editable = False
         Me.txtReqNum.EnforceLowerCase = False
         Me.txtReqNum.EnforceNormalCase = False
@@ -1155,13 +1155,13 @@ Partial Class frmPOInspect
         Me.txtShipToNum.AssociateLabelAutoSize = False
         Me.txtShipToNum.AssociateLabelHighlightOnFocus = False
         Me.txtShipToNum.AssociateLabelPadding = 0
-        Me.txtShipToNum.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.txtShipToNum.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtShipToNum.AssociateLabelText = Nothing
         Me.txtShipToNum.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtShipToNum.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtShipToNum.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtShipToNum.ChangeBackColorOnFocus = True
-        Me.txtShipToNum.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.Normal
+        Me.txtShipToNum.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.Normal
         Me.txtShipToNum.Editable = False
         Me.txtShipToNum.EnforceLowerCase = False
         Me.txtShipToNum.EnforceNormalCase = False
@@ -1178,39 +1178,39 @@ Partial Class frmPOInspect
         Me.txtShipToNum.TabIndex = 2
         Me.txtShipToNum.TabStop = False
         '
-        'QssLabel29
+        'TeltanorLabel29
         '
-        Me.QssLabel29.AutoSize = True
-        Me.QssLabel29.BorderColor = System.Drawing.Color.Blue
-        Me.QssLabel29.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-        Me.QssLabel29.BorderWidth = 1.3!
-        Me.QssLabel29.Location = New System.Drawing.Point(7, 71)
-        Me.QssLabel29.Name = "QssLabel29"
-        Me.QssLabel29.OnFocusForeColor = System.Drawing.Color.Blue
-        Me.QssLabel29.Size = New System.Drawing.Size(43, 13)
-        Me.QssLabel29.TabIndex = 3
-        Me.QssLabel29.Text = "Ship to:"
-        Me.QssLabel29.WillDrawBorder = True
+        Me.TeltanorLabel29.AutoSize = True
+        Me.TeltanorLabel29.BorderColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel29.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
+        Me.TeltanorLabel29.BorderWidth = 1.3!
+        Me.TeltanorLabel29.Location = New System.Drawing.Point(7, 71)
+        Me.TeltanorLabel29.Name = "TeltanorLabel29"
+        Me.TeltanorLabel29.OnFocusForeColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel29.Size = New System.Drawing.Size(43, 13)
+        Me.TeltanorLabel29.TabIndex = 3
+        Me.TeltanorLabel29.Text = "Ship to:"
+        Me.TeltanorLabel29.WillDrawBorder = True
         '
-        'QssLabel30
+        'TeltanorLabel30
         '
-        Me.QssLabel30.AutoSize = True
-        Me.QssLabel30.BorderColor = System.Drawing.Color.Blue
-        Me.QssLabel30.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-        Me.QssLabel30.BorderWidth = 1.3!
-        Me.QssLabel30.Location = New System.Drawing.Point(30, 19)
-        Me.QssLabel30.Name = "QssLabel30"
-        Me.QssLabel30.OnFocusForeColor = System.Drawing.Color.Blue
-        Me.QssLabel30.Size = New System.Drawing.Size(62, 13)
-        Me.QssLabel30.TabIndex = 1
-        Me.QssLabel30.Text = "Requisition:"
-        Me.QssLabel30.WillDrawBorder = True
+        Me.TeltanorLabel30.AutoSize = True
+        Me.TeltanorLabel30.BorderColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel30.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
+        Me.TeltanorLabel30.BorderWidth = 1.3!
+        Me.TeltanorLabel30.Location = New System.Drawing.Point(30, 19)
+        Me.TeltanorLabel30.Name = "TeltanorLabel30"
+        Me.TeltanorLabel30.OnFocusForeColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel30.Size = New System.Drawing.Size(62, 13)
+        Me.TeltanorLabel30.TabIndex = 1
+        Me.TeltanorLabel30.Text = "Requisition:"
+        Me.TeltanorLabel30.WillDrawBorder = True
         '
         'tabExtraAdd
         '
         Me.tabExtraAdd.Controls.Add(Me.txtAddNum)
         Me.tabExtraAdd.Controls.Add(Me.tsAddAddress)
-        Me.tabExtraAdd.Controls.Add(Me.QssLabel9)
+        Me.tabExtraAdd.Controls.Add(Me.TeltanorLabel9)
         Me.tabExtraAdd.Controls.Add(Me.txtBrowseAddress)
         Me.tabExtraAdd.Controls.Add(Me.txtAltAddress)
         Me.tabExtraAdd.Location = New System.Drawing.Point(4, 22)
@@ -1228,13 +1228,13 @@ Partial Class frmPOInspect
         Me.txtAddNum.AssociateLabelAutoSize = False
         Me.txtAddNum.AssociateLabelHighlightOnFocus = False
         Me.txtAddNum.AssociateLabelPadding = 0
-        Me.txtAddNum.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.txtAddNum.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtAddNum.AssociateLabelText = Nothing
         Me.txtAddNum.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtAddNum.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtAddNum.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtAddNum.ChangeBackColorOnFocus = True
-        Me.txtAddNum.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.DateSpec
+        Me.txtAddNum.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.DateSpec
         Me.txtAddNum.Editable = False
         Me.txtAddNum.EnforceLowerCase = False
         Me.txtAddNum.EnforceNormalCase = False
@@ -1302,19 +1302,19 @@ Partial Class frmPOInspect
         Me.tsReturnAdd.Size = New System.Drawing.Size(107, 22)
         Me.tsReturnAdd.Text = "Return Address"
         '
-        'QssLabel9
+        'TeltanorLabel9
         '
-        Me.QssLabel9.AutoSize = True
-        Me.QssLabel9.BorderColor = System.Drawing.Color.Blue
-        Me.QssLabel9.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-        Me.QssLabel9.BorderWidth = 1.3!
-        Me.QssLabel9.Location = New System.Drawing.Point(5, 18)
-        Me.QssLabel9.Name = "QssLabel9"
-        Me.QssLabel9.OnFocusForeColor = System.Drawing.Color.Blue
-        Me.QssLabel9.Size = New System.Drawing.Size(116, 13)
-        Me.QssLabel9.TabIndex = 8
-        Me.QssLabel9.Text = "Vendor / Default Remit"
-        Me.QssLabel9.WillDrawBorder = True
+        Me.TeltanorLabel9.AutoSize = True
+        Me.TeltanorLabel9.BorderColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel9.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
+        Me.TeltanorLabel9.BorderWidth = 1.3!
+        Me.TeltanorLabel9.Location = New System.Drawing.Point(5, 18)
+        Me.TeltanorLabel9.Name = "TeltanorLabel9"
+        Me.TeltanorLabel9.OnFocusForeColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel9.Size = New System.Drawing.Size(116, 13)
+        Me.TeltanorLabel9.TabIndex = 8
+        Me.TeltanorLabel9.Text = "Vendor / Default Remit"
+        Me.TeltanorLabel9.WillDrawBorder = True
         '
         'txtBrowseAddress
         '
@@ -1323,13 +1323,13 @@ Partial Class frmPOInspect
         Me.txtBrowseAddress.AssociateLabelAutoSize = False
         Me.txtBrowseAddress.AssociateLabelHighlightOnFocus = False
         Me.txtBrowseAddress.AssociateLabelPadding = 0
-        Me.txtBrowseAddress.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.txtBrowseAddress.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtBrowseAddress.AssociateLabelText = Nothing
         Me.txtBrowseAddress.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtBrowseAddress.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtBrowseAddress.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtBrowseAddress.ChangeBackColorOnFocus = True
-        Me.txtBrowseAddress.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.Normal
+        Me.txtBrowseAddress.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.Normal
         Me.txtBrowseAddress.Editable = False
         Me.txtBrowseAddress.EnforceLowerCase = False
         Me.txtBrowseAddress.EnforceNormalCase = False
@@ -1353,13 +1353,13 @@ Partial Class frmPOInspect
         Me.txtAltAddress.AssociateLabelAutoSize = False
         Me.txtAltAddress.AssociateLabelHighlightOnFocus = False
         Me.txtAltAddress.AssociateLabelPadding = 0
-        Me.txtAltAddress.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.txtAltAddress.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtAltAddress.AssociateLabelText = Nothing
         Me.txtAltAddress.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtAltAddress.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtAltAddress.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtAltAddress.ChangeBackColorOnFocus = True
-        Me.txtAltAddress.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.Normal
+        Me.txtAltAddress.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.Normal
         Me.txtAltAddress.Editable = False
         Me.txtAltAddress.EnforceLowerCase = False
         Me.txtAltAddress.EnforceNormalCase = False
@@ -1379,8 +1379,8 @@ Partial Class frmPOInspect
         'tabMainAdd
         '
         Me.tabMainAdd.Controls.Add(Me.lblconflict)
-        Me.tabMainAdd.Controls.Add(Me.QssLabel8)
-        Me.tabMainAdd.Controls.Add(Me.QssLabel1)
+        Me.tabMainAdd.Controls.Add(Me.TeltanorLabel8)
+        Me.tabMainAdd.Controls.Add(Me.TeltanorLabel1)
         Me.tabMainAdd.Controls.Add(Me.txtRemitAddress)
         Me.tabMainAdd.Controls.Add(Me.txtVenAddress)
         Me.tabMainAdd.Location = New System.Drawing.Point(4, 22)
@@ -1391,33 +1391,33 @@ Partial Class frmPOInspect
         Me.tabMainAdd.Text = "Address (00)"
         Me.tabMainAdd.UseVisualStyleBackColor = True
         '
-        'QssLabel8
+        'TeltanorLabel8
         '
-        Me.QssLabel8.AutoSize = True
-        Me.QssLabel8.BorderColor = System.Drawing.Color.Blue
-        Me.QssLabel8.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-        Me.QssLabel8.BorderWidth = 1.3!
-        Me.QssLabel8.Location = New System.Drawing.Point(384, 21)
-        Me.QssLabel8.Name = "QssLabel8"
-        Me.QssLabel8.OnFocusForeColor = System.Drawing.Color.Blue
-        Me.QssLabel8.Size = New System.Drawing.Size(34, 13)
-        Me.QssLabel8.TabIndex = 8
-        Me.QssLabel8.Text = "Remit"
-        Me.QssLabel8.WillDrawBorder = True
+        Me.TeltanorLabel8.AutoSize = True
+        Me.TeltanorLabel8.BorderColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel8.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
+        Me.TeltanorLabel8.BorderWidth = 1.3!
+        Me.TeltanorLabel8.Location = New System.Drawing.Point(384, 21)
+        Me.TeltanorLabel8.Name = "TeltanorLabel8"
+        Me.TeltanorLabel8.OnFocusForeColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel8.Size = New System.Drawing.Size(34, 13)
+        Me.TeltanorLabel8.TabIndex = 8
+        Me.TeltanorLabel8.Text = "Remit"
+        Me.TeltanorLabel8.WillDrawBorder = True
         '
-        'QssLabel1
+        'TeltanorLabel1
         '
-        Me.QssLabel1.AutoSize = True
-        Me.QssLabel1.BorderColor = System.Drawing.Color.Blue
-        Me.QssLabel1.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-        Me.QssLabel1.BorderWidth = 1.3!
-        Me.QssLabel1.Location = New System.Drawing.Point(26, 21)
-        Me.QssLabel1.Name = "QssLabel1"
-        Me.QssLabel1.OnFocusForeColor = System.Drawing.Color.Blue
-        Me.QssLabel1.Size = New System.Drawing.Size(41, 13)
-        Me.QssLabel1.TabIndex = 7
-        Me.QssLabel1.Text = "Vendor"
-        Me.QssLabel1.WillDrawBorder = True
+        Me.TeltanorLabel1.AutoSize = True
+        Me.TeltanorLabel1.BorderColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel1.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
+        Me.TeltanorLabel1.BorderWidth = 1.3!
+        Me.TeltanorLabel1.Location = New System.Drawing.Point(26, 21)
+        Me.TeltanorLabel1.Name = "TeltanorLabel1"
+        Me.TeltanorLabel1.OnFocusForeColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel1.Size = New System.Drawing.Size(41, 13)
+        Me.TeltanorLabel1.TabIndex = 7
+        Me.TeltanorLabel1.Text = "Vendor"
+        Me.TeltanorLabel1.WillDrawBorder = True
         '
         'txtRemitAddress
         '
@@ -1426,13 +1426,13 @@ Partial Class frmPOInspect
         Me.txtRemitAddress.AssociateLabelAutoSize = False
         Me.txtRemitAddress.AssociateLabelHighlightOnFocus = False
         Me.txtRemitAddress.AssociateLabelPadding = 0
-        Me.txtRemitAddress.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.txtRemitAddress.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtRemitAddress.AssociateLabelText = Nothing
         Me.txtRemitAddress.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtRemitAddress.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtRemitAddress.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtRemitAddress.ChangeBackColorOnFocus = True
-        Me.txtRemitAddress.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.Normal
+        Me.txtRemitAddress.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.Normal
         Me.txtRemitAddress.Editable = False
         Me.txtRemitAddress.EnforceLowerCase = False
         Me.txtRemitAddress.EnforceNormalCase = False
@@ -1456,13 +1456,13 @@ Partial Class frmPOInspect
         Me.txtVenAddress.AssociateLabelAutoSize = False
         Me.txtVenAddress.AssociateLabelHighlightOnFocus = False
         Me.txtVenAddress.AssociateLabelPadding = 0
-        Me.txtVenAddress.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.txtVenAddress.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtVenAddress.AssociateLabelText = Nothing
         Me.txtVenAddress.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtVenAddress.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtVenAddress.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtVenAddress.ChangeBackColorOnFocus = True
-        Me.txtVenAddress.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.Normal
+        Me.txtVenAddress.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.Normal
         Me.txtVenAddress.Editable = False
         Me.txtVenAddress.EnforceLowerCase = False
         Me.txtVenAddress.EnforceNormalCase = False
@@ -1496,7 +1496,7 @@ Partial Class frmPOInspect
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.GroupBox1.Controls.Add(Me.tsGrid)
-        Me.GroupBox1.Controls.Add(Me.QssPanel1)
+        Me.GroupBox1.Controls.Add(Me.TeltanorPanel1)
         Me.GroupBox1.Controls.Add(Me.grdMain)
         Me.GroupBox1.Location = New System.Drawing.Point(26, 503)
         Me.GroupBox1.Margin = New System.Windows.Forms.Padding(0)
@@ -1539,35 +1539,35 @@ Partial Class frmPOInspect
         Me.tsbChangeAccount.Size = New System.Drawing.Size(116, 22)
         Me.tsbChangeAccount.Text = "Change Account"
         '
-        'QssPanel1
+        'TeltanorPanel1
         '
-        Me.QssPanel1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+        Me.TeltanorPanel1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.QssPanel1.BackColor = System.Drawing.Color.Silver
-        Me.QssPanel1.BorderColor = System.Drawing.Color.Black
-        Me.QssPanel1.Controls.Add(Me.QssLabel18)
-        Me.QssPanel1.Controls.Add(Me.txtTotalPO)
-        Me.QssPanel1.Curvature = 10
-        Me.QssPanel1.Location = New System.Drawing.Point(0, 160)
-        Me.QssPanel1.Name = "QssPanel1"
-        Me.QssPanel1.Padding = New System.Windows.Forms.Padding(10)
-        Me.QssPanel1.Size = New System.Drawing.Size(766, 30)
-        Me.QssPanel1.TabIndex = 59
+        Me.TeltanorPanel1.BackColor = System.Drawing.Color.Silver
+        Me.TeltanorPanel1.BorderColor = System.Drawing.Color.Black
+        Me.TeltanorPanel1.Controls.Add(Me.TeltanorLabel18)
+        Me.TeltanorPanel1.Controls.Add(Me.txtTotalPO)
+        Me.TeltanorPanel1.Curvature = 10
+        Me.TeltanorPanel1.Location = New System.Drawing.Point(0, 160)
+        Me.TeltanorPanel1.Name = "TeltanorPanel1"
+        Me.TeltanorPanel1.Padding = New System.Windows.Forms.Padding(10)
+        Me.TeltanorPanel1.Size = New System.Drawing.Size(766, 30)
+        Me.TeltanorPanel1.TabIndex = 59
         '
-        'QssLabel18
+        'TeltanorLabel18
         '
-        Me.QssLabel18.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.QssLabel18.AutoSize = True
-        Me.QssLabel18.BorderColor = System.Drawing.Color.Blue
-        Me.QssLabel18.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-        Me.QssLabel18.BorderWidth = 1.3!
-        Me.QssLabel18.Location = New System.Drawing.Point(562, 10)
-        Me.QssLabel18.Name = "QssLabel18"
-        Me.QssLabel18.OnFocusForeColor = System.Drawing.Color.Blue
-        Me.QssLabel18.Size = New System.Drawing.Size(91, 13)
-        Me.QssLabel18.TabIndex = 3
-        Me.QssLabel18.Text = "Total PO Amount:"
-        Me.QssLabel18.WillDrawBorder = True
+        Me.TeltanorLabel18.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TeltanorLabel18.AutoSize = True
+        Me.TeltanorLabel18.BorderColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel18.BorderDashStyle = System.Drawing.Drawing2D.DashStyle.Dash
+        Me.TeltanorLabel18.BorderWidth = 1.3!
+        Me.TeltanorLabel18.Location = New System.Drawing.Point(562, 10)
+        Me.TeltanorLabel18.Name = "TeltanorLabel18"
+        Me.TeltanorLabel18.OnFocusForeColor = System.Drawing.Color.Blue
+        Me.TeltanorLabel18.Size = New System.Drawing.Size(91, 13)
+        Me.TeltanorLabel18.TabIndex = 3
+        Me.TeltanorLabel18.Text = "Total PO Amount:"
+        Me.TeltanorLabel18.WillDrawBorder = True
         '
         'txtTotalPO
         '
@@ -1577,13 +1577,13 @@ Partial Class frmPOInspect
         Me.txtTotalPO.AssociateLabelAutoSize = False
         Me.txtTotalPO.AssociateLabelHighlightOnFocus = False
         Me.txtTotalPO.AssociateLabelPadding = 0
-        Me.txtTotalPO.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.txtTotalPO.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtTotalPO.AssociateLabelText = Nothing
         Me.txtTotalPO.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtTotalPO.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtTotalPO.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtTotalPO.ChangeBackColorOnFocus = True
-        Me.txtTotalPO.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.Money
+        Me.txtTotalPO.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.Money
         Me.txtTotalPO.Editable = False
         Me.txtTotalPO.EnforceLowerCase = False
         Me.txtTotalPO.EnforceNormalCase = False
@@ -1623,7 +1623,7 @@ Partial Class frmPOInspect
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.grdMain.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.grdMain.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.grdMain.ColumnType = QSSSystem.GUI.Controls.QSSGridNET.GridColumnType.JustTypeTextControl
+        Me.grdMain.ColumnType = TELTANORSystem.GUI.Controls.TELTANORGridNET.GridColumnType.JustTypeTextControl
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Window
         DataGridViewCellStyle3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1741,8 +1741,8 @@ Partial Class frmPOInspect
         Me.GroupBox1.PerformLayout()
         Me.tsGrid.ResumeLayout(False)
         Me.tsGrid.PerformLayout()
-        Me.QssPanel1.ResumeLayout(False)
-        Me.QssPanel1.PerformLayout()
+        Me.TeltanorPanel1.ResumeLayout(False)
+        Me.TeltanorPanel1.PerformLayout()
         CType(Me.grdMain, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -212,7 +212,7 @@ Partial Public Class frmRQInspect
                 Catch ex As Exception
                 End Try
                 booReturn = False
-            ElseIf Not QSSNETPOReqLookup.modGlobal.IsDateInFiscalYear(CurrentReq.Year, dtpRemoteDate.DateOnScreen) Then
+            ElseIf Not modGlobal.IsDateInFiscalYear(CurrentReq.Year, dtpRemoteDate.DateOnScreen) Then
                 MsgBox("The date must be in the current fiscal year.", MsgBoxStyle.OkOnly + MsgBoxStyle.ApplicationModal, "Requisition Entry")
                 Try
                     dtpRemoteDate.Focus()

@@ -1,17 +1,17 @@
 Imports System.Runtime.CompilerServices.RuntimeHelpers
-Imports QSSSystem.Databases.GLDSYS
-Imports QSSSystem.Databases.GLPOSYS
-Imports QSSSystem.Databases.QSSDEFAULTS
-Imports QSSSystem.GUI.Controls
-Imports QSSSystem.ConstantsAndStructures.QSSEnumerations
+Imports TELTANORSystem.Databases.GLDSYS
+Imports TELTANORSystem.Databases.GLPOSYS
+Imports TELTANORSystem.Databases.TELTANORDEFAULTS
+Imports TELTANORSystem.GUI.Controls
+Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
 
 
 Partial Public Class frmRQInspect
     Inherits System.Windows.Forms.Form
 
-    Dim _AcctCol As New QSSSystem.GUI.Controls.QSSAccountClassColumn
+    Dim _AcctCol As New TELTANORSystem.GUI.Controls.TELTANORAccountClassColumn
     'PROD-14032 PROD-14031 - Add % column to accounting grid
-    Dim _PercentCol As New QSSSystem.GUI.Controls.QSSMoneyTextBoxColumn
+    Dim _PercentCol As New TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxColumn
     Dim _CheckCol As New DataGridViewCheckBoxColumn
     Dim _LookupCol As New DataGridViewButtonColumn
 
@@ -34,7 +34,7 @@ Partial Public Class frmRQInspect
     Dim _booPOQuickViewHasData As Boolean = False
     Dim _RecordPointer As Short = 0
     Dim CurrentReq As New Requisition()
-    Dim internalAcctControl As New QSSSystem.GUI.Controls.QSSAccountClass
+    Dim internalAcctControl As New TELTANORSystem.GUI.Controls.TELTANORAccountClass
 
 
     Dim _booOverrideMode As Boolean = False
@@ -129,7 +129,7 @@ Partial Public Class frmRQInspect
     Public Sub New(ByVal formMode As DATA_FORM_MODE, Optional ByVal strOption As String = " ")
         InitializeComponent()
 
-        modGlobal.ChangeDatePickerStyle(Me, QSSDatePickerStyle.DropDown)
+        modGlobal.ChangeDatePickerStyle(Me, TELTANORDatePickerStyle.DropDown)
         modGlobal.ClearDates(Me)
 
         ' Mode is set before FormOption, and its setter already refreshes the status strips and
@@ -203,7 +203,7 @@ Partial Public Class frmRQInspect
     End Sub
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        QSSSystem.QSSNetBase.QSSGlobal.CloseProgress()
+        TELTANORSystem.TELTANORNetBase.TELTANORGlobal.CloseProgress()
 
         LoadSettings()
         SetupToolbar()
@@ -211,7 +211,7 @@ Partial Public Class frmRQInspect
         setUpStatusStrips()
 
         ' Grid file exports go to the temp folder under the user's data path.
-        grdMain.FileSaveLocation = QSSSystem.QSSNetBase.QSSGlobal.QSSPathDataQCCUser & "\temp\"
+        grdMain.FileSaveLocation = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.TELTANORPathDataQCCUser & "\temp\"
 
         GetEditPOType()
         LoadDropDowns()
@@ -490,11 +490,11 @@ Partial Public Class frmRQInspect
 
     End Sub
 
-    Private Sub tsmQSSManual_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmQSSManual.Click
+    Private Sub tsmTELTANORManual_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmTELTANORManual.Click
         If Me.Cursor = Cursors.WaitCursor Then Exit Sub
         Try
             Me.Cursor = Cursors.WaitCursor
-            QSSSystem.QSSNetBase.QSSClass.HelpAddRequest(QSSSystem.QSSNetBase.QSSClass.HelpDialogModeNET.HelpManual, QSSSystem.QSSNetBase.QSSClass.HelpManualsNET.Purchasing, String.Empty, QSSSystem.QSSNetBase.QSSClass.HelpKeyTypeNET.None)
+            TELTANORSystem.TELTANORNetBase.TELTANORClass.HelpAddRequest(TELTANORSystem.TELTANORNetBase.TELTANORClass.HelpDialogModeNET.HelpManual, TELTANORSystem.TELTANORNetBase.TELTANORClass.HelpManualsNET.Purchasing, String.Empty, TELTANORSystem.TELTANORNetBase.TELTANORClass.HelpKeyTypeNET.None)
         Catch ex As Exception
         Finally
             Me.Cursor = Cursors.Default

@@ -11,8 +11,6 @@ Imports TELTANORSystem.GenClasses.TELTANORString
 Partial Public Class frmRQInspect
     Inherits System.Windows.Forms.Form
 
-    Public Property Mode As DATA_FORM_MODE
-
 #Region " Form Events "
 
     Private Sub txtVendor_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVendor.Validated

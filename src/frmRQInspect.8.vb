@@ -8,8 +8,6 @@ Imports TELTANORSystem.ConstantsAndStructures
 Partial Public Class frmRQInspect
   Inherits System.Windows.Forms.Form
 
-  Private _TaxDefault As String
-
   Private Sub DisplayNextBegMessage()
     If _browseMessages Is Nothing Then Exit Sub
     Dim i As Integer = 0

@@ -117,7 +117,6 @@ Partial Public Class frmRQInspect
 
     'For giving a warning if PO# is not setup as anything other than a pseduo value
 
-    Private _TaxDefault As String
 
 #End Region
 

@@ -117,8 +117,8 @@ Partial Public Class frmRQItem
                     tsbSaveAdd.Enabled = False
                 End If
             End If
-            ' Cancel is offered only when the current line is already canceled and is not at
-            ' position 0. A line that is not canceled never enables it.
+            ' Cancel is offered only when the current line can still be canceled (added and not
+            ' committed, LineCanceled) and is not at position 0. Any other line never enables it.
             If CurrentReq.Item(ItemPointer).LineCanceled Then
                 If ItemPointer = 0 Then
                     mnuCancel.Enabled = False
@@ -197,8 +197,8 @@ Partial Public Class frmRQItem
             mnuLast.Enabled = True
             tsbLast.Enabled = True
         End If
-        ' A canceled current line disables all four navigation commands. This check must come
-        ' after the First/Last checks, or they would turn the commands back on.
+        ' A current line that can still be canceled disables all four navigation commands. This
+        ' check must come after the First/Last checks, or they would turn the commands back on.
         If CurrentReq.Item(ItemPointer).LineCanceled Then
             mnuFirst.Enabled = False
             tsbFirst.Enabled = False

@@ -1,6 +1,6 @@
 Option Explicit On
 
-Imports TELTANORSystem.QSSNETBase
+Imports TELTANORSystem.TELTANORNetBase
 Imports TELTANORSystem.DataBaseProxy
 Imports TELTANORSystem.GUI.Controls
 Imports TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures
@@ -56,11 +56,11 @@ Public Class frmSetAbsence
     End Sub
 
     Private Sub tsbPrintScreen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbPrintScreen.Click
-        TELTANORSystem.QSSNETBase.TELTANORFormPrinter.PrintForm(Me, True, True)
+        TELTANORSystem.TELTANORNetBase.TELTANORFormPrinter.PrintForm(Me, True, True)
     End Sub
 
     Private Sub mnuPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPrint.Click
-        TELTANORSystem.QSSNETBase.TELTANORFormPrinter.PrintForm(Me, True, True)
+        TELTANORSystem.TELTANORNetBase.TELTANORFormPrinter.PrintForm(Me, True, True)
     End Sub
 
     Private Sub SaveSettings()

@@ -1,4 +1,4 @@
-Imports QSSSystem.GUI.Controls
+Imports TELTANORSystem.GUI.Controls
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmUploadFileChange
     Inherits System.Windows.Forms.Form
@@ -27,13 +27,13 @@ Partial Class frmUploadFileChange
         Me.tsbSave = New System.Windows.Forms.ToolStripButton()
         Me.tsbClose = New System.Windows.Forms.ToolStripButton()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.txtURL = New QSSSystem.GUI.Controls.QSSTextBox()
-        Me.cboDocType = New QSSSystem.GUI.Controls.QSSComboBox()
+        Me.txtURL = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
+        Me.cboDocType = New TELTANORSystem.GUI.Controls.TELTANORComboBox()
         Me.lblType = New System.Windows.Forms.Label()
-        Me.cboFileType = New QSSSystem.GUI.Controls.QSSComboBox()
+        Me.cboFileType = New TELTANORSystem.GUI.Controls.TELTANORComboBox()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.lblFile = New System.Windows.Forms.Label()
-        Me.txtDesc = New QSSSystem.GUI.Controls.QSSTextBox()
+        Me.txtDesc = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.mnuClose = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuMain = New System.Windows.Forms.MenuStrip()
@@ -98,13 +98,13 @@ Partial Class frmUploadFileChange
         Me.txtURL.AssociateLabelAutoSize = False
         Me.txtURL.AssociateLabelHighlightOnFocus = False
         Me.txtURL.AssociateLabelPadding = 0
-        Me.txtURL.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.qssclLabelPositionLEFT
+        Me.txtURL.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtURL.AssociateLabelText = Nothing
         Me.txtURL.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtURL.BackColorOnFocus = System.Drawing.Color.White
         Me.txtURL.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtURL.ChangeBackColorOnFocus = True
-        Me.txtURL.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.qsstsNONE
+        Me.txtURL.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.None
         Me.txtURL.Editable = True
         Me.txtURL.EnforceLowerCase = False
         Me.txtURL.EnforceNormalCase = False
@@ -123,7 +123,7 @@ Partial Class frmUploadFileChange
         Me.cboDocType.AssociateLabelAutoSize = False
         Me.cboDocType.AssociateLabelHighlightOnFocus = False
         Me.cboDocType.AssociateLabelPadding = 0
-        Me.cboDocType.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.qssclLabelPositionLEFT
+        Me.cboDocType.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.cboDocType.AssociateLabelText = Nothing
         Me.cboDocType.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Append
         Me.cboDocType.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.ListItems
@@ -135,7 +135,7 @@ Partial Class frmUploadFileChange
         Me.cboDocType.Font = New System.Drawing.Font("Courier New", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cboDocType.FormattingEnabled = True
         Me.cboDocType.GrowOnGotFocus = False
-        Me.cboDocType.GrowToFit = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSControlGrowToFitSpecs.qssGTFSNone
+        Me.cboDocType.GrowToFit = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORControlGrowToFitSpecs.None
         Me.cboDocType.HasAssociateLabel = False
         Me.cboDocType.IsMasterFile = False
         Me.cboDocType.Location = New System.Drawing.Point(123, 69)
@@ -159,7 +159,7 @@ Partial Class frmUploadFileChange
         Me.cboFileType.AssociateLabelAutoSize = False
         Me.cboFileType.AssociateLabelHighlightOnFocus = False
         Me.cboFileType.AssociateLabelPadding = 0
-        Me.cboFileType.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.qssclLabelPositionLEFT
+        Me.cboFileType.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.cboFileType.AssociateLabelText = Nothing
         Me.cboFileType.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Append
         Me.cboFileType.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.ListItems
@@ -171,7 +171,7 @@ Partial Class frmUploadFileChange
         Me.cboFileType.Font = New System.Drawing.Font("Courier New", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cboFileType.FormattingEnabled = True
         Me.cboFileType.GrowOnGotFocus = False
-        Me.cboFileType.GrowToFit = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSControlGrowToFitSpecs.qssGTFSNone
+        Me.cboFileType.GrowToFit = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORControlGrowToFitSpecs.None
         Me.cboFileType.HasAssociateLabel = False
         Me.cboFileType.IsMasterFile = False
         Me.cboFileType.Location = New System.Drawing.Point(123, 41)
@@ -208,13 +208,13 @@ Partial Class frmUploadFileChange
         Me.txtDesc.AssociateLabelAutoSize = False
         Me.txtDesc.AssociateLabelHighlightOnFocus = False
         Me.txtDesc.AssociateLabelPadding = 0
-        Me.txtDesc.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.qssclLabelPositionLEFT
+        Me.txtDesc.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.txtDesc.AssociateLabelText = Nothing
         Me.txtDesc.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txtDesc.BackColorOnFocus = System.Drawing.Color.White
         Me.txtDesc.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.txtDesc.ChangeBackColorOnFocus = True
-        Me.txtDesc.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.qsstsNONE
+        Me.txtDesc.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.None
         Me.txtDesc.Editable = True
         Me.txtDesc.EnforceLowerCase = False
         Me.txtDesc.EnforceNormalCase = False
@@ -306,13 +306,13 @@ Partial Class frmUploadFileChange
     Friend WithEvents tsbSave As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsbClose As System.Windows.Forms.ToolStripButton
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents txtURL As QSSSystem.GUI.Controls.QSSTextBox
-    Friend WithEvents cboDocType As QSSSystem.GUI.Controls.QSSComboBox
+    Friend WithEvents txtURL As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents cboDocType As TELTANORSystem.GUI.Controls.TELTANORComboBox
     Friend WithEvents lblType As System.Windows.Forms.Label
-    Friend WithEvents cboFileType As QSSSystem.GUI.Controls.QSSComboBox
+    Friend WithEvents cboFileType As TELTANORSystem.GUI.Controls.TELTANORComboBox
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents lblFile As System.Windows.Forms.Label
-    Friend WithEvents txtDesc As QSSSystem.GUI.Controls.QSSTextBox
+    Friend WithEvents txtDesc As TELTANORSystem.GUI.Controls.TELTANORTextBox
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents mnuClose As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuMain As System.Windows.Forms.MenuStrip

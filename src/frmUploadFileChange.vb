@@ -1,25 +1,25 @@
 Option Explicit On
 
 Imports System.Text
-Imports QSSSystem.ConstantsAndStructures
-Imports QSSSystem.ConstantsAndStructures.QSSDataStructures
-Imports QSSSystem.GUI.Controls
-Imports QSSSystem.QSSNetBase
-Imports QSSSystem.QSSNetBase.CoreRoutines
-Imports QSSSystem.QSSNetBase.SaveCustomSettings
-Imports QSSSystem.QSSNetBase.QSSGlobal
-Imports QSSSystem.QSSNetBase.QSSSocketProxy
-Imports QSSSystem.QSSNetBase.QSSStatusStripManager
-Imports QSSSystem.QSSNetBase.QSSStrings
+Imports TELTANORSystem.ConstantsAndStructures
+Imports TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures
+Imports TELTANORSystem.GUI.Controls
+Imports TELTANORSystem.TELTANORNetBase
+Imports TELTANORSystem.TELTANORNetBase.CoreRoutines
+Imports TELTANORSystem.TELTANORNetBase.SaveCustomSettings
+Imports TELTANORSystem.TELTANORNetBase.TELTANORGlobal
+Imports TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy
+Imports TELTANORSystem.TELTANORNetBase.TELTANORStatusStripManager
+Imports TELTANORSystem.TELTANORNetBase.TELTANORStrings
 
 Public Class frmUploadFileChange
 
 #Region "Component Declarations"
 
     'Component level variables
-    Private _SSManager As QSSStatusStripManager
+    Private _SSManager As TELTANORStatusStripManager
     Private _InitialLoad As Boolean = False
-    Private _Mode As QSSEnumerations.DATA_FORM_MODE
+    Private _Mode As TELTANOREnumerations.DATA_FORM_MODE
 
     ''' <summary>
     ''' Shared fields are common to every open instance of this form, so only one request may use
@@ -33,7 +33,7 @@ Public Class frmUploadFileChange
     Private Shared holdDBError As String = ""
     Private Shared hadDBError As Boolean = False
     Private Shared FirstReturn As Boolean = False
-    Private Shared mySocket As QSSSocketProxy
+    Private Shared mySocket As TELTANORSocketProxy
 
     Private _FileNumber As String = ""
     Private _District As String = ""
@@ -50,7 +50,7 @@ Public Class frmUploadFileChange
 
         ' Add any initialization after the InitializeComponent() call.
         ' Setup the forms icon
-        Me.Icon = GetQSSIcon("icoGLAPPLICATION24")
+        Me.Icon = GetTELTANORIcon("icoGLAPPLICATION24")
         _District = pDistrict
         _DocNum = pDocNum
         _DocType = pDocType
@@ -63,11 +63,11 @@ Public Class frmUploadFileChange
     ' Property: Mode
     ' Overview: Get/Set the mode of the data form
     '------------------------------------------------------------------------------------
-    Public Property Mode() As QSSEnumerations.DATA_FORM_MODE
+    Public Property Mode() As TELTANOREnumerations.DATA_FORM_MODE
         Get
             Return _Mode
         End Get
-        Set(ByVal value As QSSEnumerations.DATA_FORM_MODE)
+        Set(ByVal value As TELTANOREnumerations.DATA_FORM_MODE)
             _Mode = value
 
             '---------------------------------------
@@ -76,7 +76,7 @@ Public Class frmUploadFileChange
             Try
                 ' Mode can be set before Load creates _SSManager. The exception that follows is
                 ' swallowed so the mode is still stored.
-                _SSManager.SetUpStatusStrips(True, True, True, True, False, True, True, True, True, QSSEnumerations.QSSStatusStripMode.qssModeAutoNumber, Mode)
+                _SSManager.SetUpStatusStrips(True, True, True, True, False, True, True, True, True, TELTANOREnumerations.TELTANORStatusStripMode.AutoNumber, Mode)
             Catch ex As Exception
 
             End Try
@@ -111,8 +111,8 @@ Public Class frmUploadFileChange
         '---------------------------------------
         'Setup The StatusStrip Manager
         '---------------------------------------
-        _SSManager = New QSSStatusStripManager(Me)
-        _SSManager.SetUpStatusStrips(True, True, True, True, False, True, True, True, True, QSSEnumerations.QSSStatusStripMode.qssModeAutoNumber, Mode)
+        _SSManager = New TELTANORStatusStripManager(Me)
+        _SSManager.SetUpStatusStrips(True, True, True, True, False, True, True, True, True, TELTANOREnumerations.TELTANORStatusStripMode.AutoNumber, Mode)
 
         'Loading Saved Form Control Settings 
         LoadSettings()
@@ -379,18 +379,18 @@ Public Class frmUploadFileChange
     Private Sub SetupIcons()
         'Setup Menu Bar Icons
         mnuClose.ToolTipText = "Close this Form"
-        mnuClose.Image = GetQSSIcon("icoEXITS24").ToBitmap
+        mnuClose.Image = GetTELTANORIcon("icoEXITS24").ToBitmap
 
         'Setup Menu Bar Icons
         mnuSave.ToolTipText = "Save"
-        mnuSave.Image = GetQSSIcon("icoDISJ24").ToBitmap
+        mnuSave.Image = GetTELTANORIcon("icoDISJ24").ToBitmap
 
         'Setup ToolBar Icons
         tsbClose.ToolTipText = "Close [F12]"
-        tsbClose.Image = GetQSSIcon("icoEXITS24").ToBitmap
+        tsbClose.Image = GetTELTANORIcon("icoEXITS24").ToBitmap
 
         tsbSave.ToolTipText = "Save [F9]"
-        tsbSave.Image = GetQSSIcon("icoDISJ24").ToBitmap
+        tsbSave.Image = GetTELTANORIcon("icoDISJ24").ToBitmap
     End Sub
 
     '------------------------------------------------------------------------------------
@@ -400,9 +400,9 @@ Public Class frmUploadFileChange
     Private Sub setupFormCaption()
         Try
             ' Falls back to "NO NAME" when the district name cannot be read.
-            CoreRoutines.SetupFormCaption(Me, "Change Attachment", QSSClass.UserDiNo & " - " & CurrentDistRecord.Name, "Sample/Suite")
+            CoreRoutines.SetupFormCaption(Me, "Change Attachment", TELTANORClass.UserDiNo & " - " & CurrentDistRecord.Name, "Sample/Suite")
         Catch ex As Exception
-            CoreRoutines.SetupFormCaption(Me, "Change Attachment", QSSClass.UserDiNo & " - NO NAME", "Sample/Suite")
+            CoreRoutines.SetupFormCaption(Me, "Change Attachment", TELTANORClass.UserDiNo & " - NO NAME", "Sample/Suite")
         End Try
     End Sub
 

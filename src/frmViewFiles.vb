@@ -36,7 +36,7 @@ Public Class frmViewFiles
         End Set
     End Property
 
-    Friend WithEvents pdfReader As New QSSPDFReader
+    Friend WithEvents pdfReader As New TELTANORSystem.QSSPDFReader
 
     Public Sub New()
         InitializeComponent()

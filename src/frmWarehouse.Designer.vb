@@ -22,10 +22,10 @@ Partial Class frmWarehouse
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.btnCancel = New QSSSystem.GUI.Controls.QSSCommandButton()
-        Me.QssLabel4 = New QSSSystem.GUI.Controls.QSSLabel()
-        Me.cboWarehouse = New QSSSystem.GUI.Controls.QSSComboBox()
-        Me.btnOK = New QSSSystem.GUI.Controls.QSSCommandButton()
+        Me.btnCancel = New TELTANORSystem.GUI.Controls.TELTANORCommandButton()
+        Me.QssLabel4 = New TELTANORSystem.GUI.Controls.TELTANORLabel()
+        Me.cboWarehouse = New TELTANORSystem.GUI.Controls.TELTANORComboBox()
+        Me.btnOK = New TELTANORSystem.GUI.Controls.TELTANORCommandButton()
         Me.SuspendLayout()
         '
         'btnCancel
@@ -67,7 +67,7 @@ Partial Class frmWarehouse
         Me.cboWarehouse.AssociateLabelAutoSize = False
         Me.cboWarehouse.AssociateLabelHighlightOnFocus = False
         Me.cboWarehouse.AssociateLabelPadding = 0
-        Me.cboWarehouse.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.qssnone
+        Me.cboWarehouse.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.None
         Me.cboWarehouse.AssociateLabelText = Nothing
         Me.cboWarehouse.BackColor = System.Drawing.Color.White
         Me.cboWarehouse.BackColorOnUnEditable = System.Drawing.Color.LemonChiffon
@@ -75,7 +75,7 @@ Partial Class frmWarehouse
         Me.cboWarehouse.Editable = True
         Me.cboWarehouse.FormattingEnabled = True
         Me.cboWarehouse.GrowOnGotFocus = False
-        Me.cboWarehouse.GrowToFit = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSControlGrowToFitSpecs.qssNoGrow
+        Me.cboWarehouse.GrowToFit = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORControlGrowToFitSpecs.NoGrow
         Me.cboWarehouse.HasAssociateLabel = False
         Me.cboWarehouse.IsMasterFile = False
         Me.cboWarehouse.Location = New System.Drawing.Point(217, 39)
@@ -118,8 +118,8 @@ Partial Class frmWarehouse
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents btnCancel As QSSSystem.GUI.Controls.QSSCommandButton
-    Friend WithEvents QssLabel4 As QSSSystem.GUI.Controls.QSSLabel
-    Friend WithEvents cboWarehouse As QSSSystem.GUI.Controls.QSSComboBox
-    Friend WithEvents btnOK As QSSSystem.GUI.Controls.QSSCommandButton
+    Friend WithEvents btnCancel As TELTANORSystem.GUI.Controls.TELTANORCommandButton
+    Friend WithEvents QssLabel4 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cboWarehouse As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents btnOK As TELTANORSystem.GUI.Controls.TELTANORCommandButton
 End Class

@@ -14,7 +14,7 @@ Public Class frmWarehouse
         MyBase.New()
         'This call is required by the Windows Form Designer.
         Me.InitializeComponent()
-        Me.Icon = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoGLAPPLICATION24")
+        Me.Icon = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoGLAPPLICATION24")
         _dsDropDownLists = WarehouseDatatable
     End Sub
     Private Sub frmWarehouse_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load

@@ -1,0 +1,413 @@
+' Stands in for the framework's money controls (TELTANORSystem.GUI.Controls): the money text box,
+' which formats and parses amounts (precision, commas, dollar sign, negatives, minimum and maximum,
+' the plain ClipText and the zero-filled UnformattedValue the server commands carry), and the grid
+' column that shows and edits amounts the same way.
+
+Imports System.Globalization
+
+Namespace TELTANORSystem.GUI.Controls
+
+    ''' <summary>A text box for amounts.</summary>
+    Public Class TELTANORMoneyTextBoxControl
+        Inherits TELTANORTextBox
+
+        Private Shared ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture
+        Private _Precision As Integer = 2
+        Private _Formatting As Boolean
+
+        Public Sub New()
+            MyBase.New()
+            TextAlign = HorizontalAlignment.Right
+            ContentSpec = ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.Money
+        End Sub
+
+#Region "Settings"
+        ''' <summary>An empty box shows (and returns) zero.</summary>
+        Public Property DisplayZeroWhenEmpty As Boolean = True
+        Public Property DisplayDollarSign As Boolean
+        Public Property DisplayCommas As Boolean = True
+
+        ''' <summary>Decimal places.</summary>
+        Public Shadows Property MoneyPrecision As Integer
+            Get
+                Return _Precision
+            End Get
+            Set(value As Integer)
+                _Precision = Math.Max(0, Math.Min(10, value))
+                MyBase.MoneyPrecision = _Precision
+                If Not Focused Then Reformat()
+            End Set
+        End Property
+
+        Public Property MaxAmount As Double = 999999999999.99
+        Public Property MinAmount As Double = -999999999999.99
+
+        ''' <summary>An amount outside MinAmount..MaxAmount is refused when the box is left.</summary>
+        Public Property MaxMinErrorChecking As Boolean
+
+        ''' <summary>In a grid, the cell gets the plain amount (ClipText) rather than the formatted one.</summary>
+        Public Property GridReturnUnformatted As Boolean
+
+        ''' <summary>Digits of UnformattedValue (zero-filled on the left).</summary>
+        Public Property UnformattedLength As Integer
+#End Region
+
+#Region "Parsing and formatting"
+        ''' <summary>Reads an amount typed or stored in any of the usual forms; Nothing when blank or not a number.</summary>
+        Friend Shared Function ParseAmount(ByVal s As String) As Decimal?
+            If s Is Nothing Then Return Nothing
+            Dim t As String = s.Trim
+            If t = "" Then Return Nothing
+            Dim negative As Boolean = False
+            If t.StartsWith("(") AndAlso t.EndsWith(")") Then
+                negative = True
+                t = t.Substring(1, t.Length - 2)
+            End If
+            If t.EndsWith("-") Then
+                negative = True
+                t = t.Substring(0, t.Length - 1)
+            End If
+            t = t.Replace("$", "").Replace(",", "").Replace(" ", "")
+            If t.StartsWith("-") Then
+                negative = Not negative
+                t = t.Substring(1)
+            End If
+            If t = "" OrElse t = "." Then Return If(s.Trim = "." OrElse s.Trim.EndsWith("."), CType(0D, Decimal?), Nothing)
+            Dim d As Decimal
+            If Not Decimal.TryParse(t, NumberStyles.AllowDecimalPoint, Inv, d) Then Return Nothing
+            Return If(negative, -d, d)
+        End Function
+
+        ''' <summary>The amount the box holds (Nothing when blank).</summary>
+        Friend Function Amount() As Decimal?
+            Dim d As Decimal? = ParseAmount(MyBase.Text)
+            If Not d.HasValue Then Return Nothing
+            Dim v As Decimal = Math.Round(d.Value, _Precision, MidpointRounding.AwayFromZero)
+            If v < 0 AndAlso Not AllowNegativeNumbers Then v = Math.Abs(v)
+            Return v
+        End Function
+
+        Private Function NumberFormat(ByVal commas As Boolean) As String
+            Dim f As String = If(commas, "#,##0", "0")
+            If _Precision > 0 Then f &= "." & New String("0"c, _Precision)
+            Return f
+        End Function
+
+        ''' <summary>An amount laid out by this box's settings.</summary>
+        Friend Function FormatAmount(ByVal d As Decimal?) As String
+            If Not d.HasValue Then
+                If Not DisplayZeroWhenEmpty Then Return ""
+                d = 0D
+            End If
+            Dim v As Decimal = d.Value
+            Dim s As String = Math.Abs(v).ToString(NumberFormat(DisplayCommas), Inv)
+            If DisplayDollarSign Then s = "$" & s
+            If v < 0 Then s = "-" & s
+            Return s
+        End Function
+
+        ''' <summary>Shows the amount in its formatted form.</summary>
+        Private Sub Reformat()
+            If _Formatting Then Return
+            _Formatting = True
+            Try
+                Dim d As Decimal? = Amount()
+                If d.HasValue OrElse MyBase.Text.Trim = "" Then MyBase.Text = FormatAmount(d)
+            Finally
+                _Formatting = False
+            End Try
+        End Sub
+#End Region
+
+#Region "Values"
+        ''' <summary>The text; a value the program puts in is shown formatted.</summary>
+        Public Overrides Property Text As String
+            Get
+                Return MyBase.Text
+            End Get
+            Set(value As String)
+                MyBase.Text = value
+                If Not Focused Then Reformat()
+            End Set
+        End Property
+
+        ''' <summary>The amount with the box's formatting (commas, dollar sign); blank or zero when empty.</summary>
+        Public Property FormattedValue As String
+            Get
+                Return FormatAmount(Amount())
+            End Get
+            Set(value As String)
+                Text = value
+            End Set
+        End Property
+
+        ''' <summary>The plain amount: digits, point and sign only, at the box's precision.</summary>
+        Public Property ClipText As String
+            Get
+                Dim d As Decimal? = Amount()
+                If Not d.HasValue Then
+                    If Not DisplayZeroWhenEmpty Then Return ""
+                    d = 0D
+                End If
+                Return d.Value.ToString(NumberFormat(False), Inv)
+            End Get
+            Set(value As String)
+                Text = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' The amount as whole units of the last decimal place, zero-filled to UnformattedLength
+        ''' (e.g. 12.34 at precision 2 gives "1234"; a negative amount starts with "-").
+        ''' </summary>
+        Public Property UnformattedValue As String
+            Get
+                Dim d As Decimal = If(Amount(), 0D)
+                Dim units As Decimal = Math.Round(Math.Abs(d) * CDec(10 ^ _Precision), 0)
+                Dim s As String = units.ToString("0", Inv)
+                If UnformattedLength > 0 Then s = s.PadLeft(UnformattedLength, "0"c)
+                If d < 0 Then s = "-" & s
+                Return s
+            End Get
+            Set(value As String)
+                Dim t As String = If(value, "").Trim
+                Dim negative As Boolean = t.StartsWith("-") OrElse t.EndsWith("-")
+                t = t.Replace("-", "")
+                Dim units As Decimal
+                If t = "" OrElse Not Decimal.TryParse(t, NumberStyles.None, Inv, units) Then
+                    Text = ""
+                    Return
+                End If
+                Dim d As Decimal = units / CDec(10 ^ _Precision)
+                Text = If(negative, -d, d).ToString(NumberFormat(False), Inv)
+            End Set
+        End Property
+#End Region
+
+#Region "Typing"
+        Protected Overrides Function AcceptsCharacter(ByVal c As Char) As Boolean
+            If Char.IsDigit(c) Then Return True
+            If c = "."c Then Return _Precision > 0 AndAlso Not (MyBase.Text.Contains(".") AndAlso Not SelectedText.Contains("."))
+            If c = "-"c Then Return AllowNegativeNumbers
+            Return c = ","c OrElse c = "$"c
+        End Function
+
+        Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
+            MyBase.OnGotFocus(e)
+            ' Editing shows the plain amount.
+            Dim d As Decimal? = Amount()
+            If d.HasValue AndAlso Editable Then
+                _Formatting = True
+                Try
+                    MyBase.Text = d.Value.ToString(NumberFormat(False), Inv)
+                Finally
+                    _Formatting = False
+                End Try
+                SelectAll()
+            End If
+        End Sub
+
+        Protected Overrides Sub OnValidating(ByVal e As ComponentModel.CancelEventArgs)
+            If MaxMinErrorChecking AndAlso Editable Then
+                Dim d As Decimal? = Amount()
+                If d.HasValue AndAlso (d.Value > CDec(MaxAmount) OrElse d.Value < CDec(MinAmount)) Then
+                    MessageBox.Show("The amount must be between " & FormatAmount(CDec(MinAmount)) & " and " & FormatAmount(CDec(MaxAmount)) & ".",
+                                    "Amount", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    e.Cancel = True
+                    SelectAll()
+                    Return
+                End If
+            End If
+            MyBase.OnValidating(e)
+        End Sub
+
+        Protected Overrides Sub OnLostFocus(ByVal e As EventArgs)
+            MyBase.OnLostFocus(e)
+            Reformat()
+        End Sub
+#End Region
+
+        ''' <summary>Takes the settings of another money box.</summary>
+        Friend Sub CopySettingsFrom(ByVal other As TELTANORMoneyTextBoxControl)
+            If other Is Nothing Then Return
+            DisplayZeroWhenEmpty = other.DisplayZeroWhenEmpty
+            DisplayDollarSign = other.DisplayDollarSign
+            DisplayCommas = other.DisplayCommas
+            AllowNegativeNumbers = other.AllowNegativeNumbers
+            MaxAmount = other.MaxAmount
+            MinAmount = other.MinAmount
+            MaxMinErrorChecking = other.MaxMinErrorChecking
+            GridReturnUnformatted = other.GridReturnUnformatted
+            UnformattedLength = other.UnformattedLength
+            MoneyPrecision = other.MoneyPrecision
+        End Sub
+    End Class
+
+    ''' <summary>The editing control of a money column: a money box inside a grid cell.</summary>
+    Public Class TELTANORMoneyTextBoxEditingControl
+        Inherits TELTANORMoneyTextBoxControl
+        Implements IDataGridViewEditingControl
+
+        Private _Grid As DataGridView
+        Private _RowIndex As Integer
+        Private _Changed As Boolean
+
+        Public Property EditingControlDataGridView As DataGridView Implements IDataGridViewEditingControl.EditingControlDataGridView
+            Get
+                Return _Grid
+            End Get
+            Set(value As DataGridView)
+                _Grid = value
+            End Set
+        End Property
+
+        Public Property EditingControlFormattedValue As Object Implements IDataGridViewEditingControl.EditingControlFormattedValue
+            Get
+                Return GetEditingControlFormattedValue(DataGridViewDataErrorContexts.Formatting)
+            End Get
+            Set(value As Object)
+                Text = If(value Is Nothing, "", value.ToString)
+            End Set
+        End Property
+
+        Public Property EditingControlRowIndex As Integer Implements IDataGridViewEditingControl.EditingControlRowIndex
+            Get
+                Return _RowIndex
+            End Get
+            Set(value As Integer)
+                _RowIndex = value
+            End Set
+        End Property
+
+        Public Property EditingControlValueChanged As Boolean Implements IDataGridViewEditingControl.EditingControlValueChanged
+            Get
+                Return _Changed
+            End Get
+            Set(value As Boolean)
+                _Changed = value
+            End Set
+        End Property
+
+        Public ReadOnly Property EditingPanelCursor As Cursor Implements IDataGridViewEditingControl.EditingPanelCursor
+            Get
+                Return Cursors.IBeam
+            End Get
+        End Property
+
+        Public ReadOnly Property RepositionEditingControlOnValueChange As Boolean Implements IDataGridViewEditingControl.RepositionEditingControlOnValueChange
+            Get
+                Return False
+            End Get
+        End Property
+
+        Public Sub ApplyCellStyleToEditingControl(ByVal dataGridViewCellStyle As DataGridViewCellStyle) Implements IDataGridViewEditingControl.ApplyCellStyleToEditingControl
+            Font = dataGridViewCellStyle.Font
+            ForeColor = dataGridViewCellStyle.ForeColor
+            BackColor = dataGridViewCellStyle.BackColor
+        End Sub
+
+        Public Function EditingControlWantsInputKey(ByVal keyData As Keys, ByVal dataGridViewWantsInputKey As Boolean) As Boolean Implements IDataGridViewEditingControl.EditingControlWantsInputKey
+            Select Case keyData And Keys.KeyCode
+                Case Keys.Left, Keys.Right, Keys.Home, Keys.End, Keys.Delete, Keys.Back
+                    Return True
+                Case Else
+                    Return Not dataGridViewWantsInputKey
+            End Select
+        End Function
+
+        Public Function GetEditingControlFormattedValue(ByVal context As DataGridViewDataErrorContexts) As Object Implements IDataGridViewEditingControl.GetEditingControlFormattedValue
+            Return If(GridReturnUnformatted, ClipText, FormattedValue)
+        End Function
+
+        Public Sub PrepareEditingControlForEdit(ByVal selectAll As Boolean) Implements IDataGridViewEditingControl.PrepareEditingControlForEdit
+            If selectAll Then Me.SelectAll()
+        End Sub
+
+        Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
+            MyBase.OnTextChanged(e)
+            If _Grid IsNot Nothing AndAlso Focused Then
+                _Changed = True
+                _Grid.NotifyCurrentCellDirty(True)
+            End If
+        End Sub
+    End Class
+
+    ''' <summary>A money cell: shows its value formatted by the column's money settings.</summary>
+    Public Class TELTANORMoneyTextBoxCell
+        Inherits DataGridViewTextBoxCell
+
+        Public Overrides ReadOnly Property EditType As Type
+            Get
+                Return GetType(TELTANORMoneyTextBoxEditingControl)
+            End Get
+        End Property
+
+        Friend ReadOnly Property Settings As TELTANORMoneyTextBoxControl
+            Get
+                Dim col As TELTANORMoneyTextBoxColumn = TryCast(OwningColumn, TELTANORMoneyTextBoxColumn)
+                If col IsNot Nothing Then Return col.MoneySettings
+                Return Nothing
+            End Get
+        End Property
+
+        Protected Overrides Function GetFormattedValue(ByVal value As Object, ByVal rowIndex As Integer, ByRef cellStyle As DataGridViewCellStyle,
+                                                       ByVal valueTypeConverter As ComponentModel.TypeConverter, ByVal formattedValueTypeConverter As ComponentModel.TypeConverter,
+                                                       ByVal context As DataGridViewDataErrorContexts) As Object
+            Dim s As TELTANORMoneyTextBoxControl = Settings
+            If s IsNot Nothing AndAlso value IsNot Nothing AndAlso Not TypeOf value Is DBNull Then
+                Dim d As Decimal? = TELTANORMoneyTextBoxControl.ParseAmount(value.ToString)
+                If d.HasValue Then Return s.FormatAmount(Math.Round(d.Value, s.MoneyPrecision, MidpointRounding.AwayFromZero))
+            End If
+            Return MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context)
+        End Function
+
+        Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
+            MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+            Dim ctl As TELTANORMoneyTextBoxEditingControl = TryCast(DataGridView.EditingControl, TELTANORMoneyTextBoxEditingControl)
+            If ctl Is Nothing Then Return
+            ctl.CopySettingsFrom(Settings)
+            Dim v As Object = GetValue(rowIndex)
+            ctl.Text = If(v Is Nothing OrElse TypeOf v Is DBNull, "", v.ToString)
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' A grid column of amounts. It takes the money settings of the grid's GlobalMoneyTextBox at the
+    ''' time it is added to a TELTANORGridNET.
+    ''' </summary>
+    Public Class TELTANORMoneyTextBoxColumn
+        Inherits DataGridViewColumn
+
+        Friend ReadOnly MoneySettings As New TELTANORMoneyTextBoxControl
+
+        Public Sub New()
+            MyBase.New(New TELTANORMoneyTextBoxCell)
+            DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        End Sub
+
+        Public Overrides Property CellTemplate As DataGridViewCell
+            Get
+                Return MyBase.CellTemplate
+            End Get
+            Set(value As DataGridViewCell)
+                If value IsNot Nothing AndAlso Not TypeOf value Is TELTANORMoneyTextBoxCell Then
+                    Throw New InvalidCastException("A money column holds money cells.")
+                End If
+                MyBase.CellTemplate = value
+            End Set
+        End Property
+
+        Protected Overrides Sub OnDataGridViewChanged()
+            MyBase.OnDataGridViewChanged()
+            Dim g As TELTANORGridNET = TryCast(DataGridView, TELTANORGridNET)
+            If g IsNot Nothing Then MoneySettings.CopySettingsFrom(g.GlobalMoneyTextBox)
+        End Sub
+
+        Public Overrides Function Clone() As Object
+            Dim c As TELTANORMoneyTextBoxColumn = CType(MyBase.Clone(), TELTANORMoneyTextBoxColumn)
+            c.MoneySettings.CopySettingsFrom(MoneySettings)
+            Return c
+        End Function
+    End Class
+
+End Namespace
