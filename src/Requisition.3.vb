@@ -575,7 +575,7 @@ Partial Public Class Requisition
         End Get
         Set(value As String)
             ' There is no Try here, so an error reaches the caller, unlike in the getter.
-            _MiscRecord.MiscProg() = value
+            _MiscRecord.MiscProg = value
         End Set
     End Property
 
@@ -601,7 +601,7 @@ Partial Public Class Requisition
         End Get
         Set(value As String)
             ' There is no Try here, so an error reaches the caller, unlike in the getter.
-            _MiscRecord.MiscRoom() = value
+            _MiscRecord.MiscRoom = value
         End Set
     End Property
 

@@ -36,7 +36,6 @@ Partial Public Class Requisition
         End If
         Dim LineNbr As Integer = _DLXRecord(intItem).LineNo
         Dim TempItemsXDXArr() As PO_REQ_ACCT = Nothing
-        Dim HoldItemAccts() As PO_REQ_ACCT = ItemPrint(intItem)
         'Rework Dx for Split Cost
         If ItemSplit(intItem) = "CP" Then
             Dim TotalCostItem As Decimal = ItemTotalCost(intItem)

@@ -165,7 +165,7 @@ Public Class SerializedObjectSaver
         '-- construct this searching command
         pcmd = New ServerCommandInfo(_socketProxy.TaskInfo, "08", "02", "02", "Y", strevt)
 
-        For Each str In theStringAry
+        For Each str As String In theStringAry
             strevt = str
             pcmd = New ServerCommandInfo(_socketProxy.TaskInfo, "08", "02", "02", "Y", strevt)
             pcmd.RecordSize = GetFixedLengthString(str.Length.ToString, 4, "0")

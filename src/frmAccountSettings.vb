@@ -27,7 +27,7 @@ Public Class frmAccountSettings
     End Sub
 
 
-    Private Sub frmAccountSettings_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frmAccountSettings_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Call SaveFormSettings(Me, "")
     End Sub
 

@@ -49,7 +49,7 @@ Partial Public Class frmChangeCancel
 #End Region
 
 #Region "MISC Private Variables"
-    Friend ReadOnly _Vendor As New GLDSYS.VENDOR("Initialize")
+    Friend _Vendor As New GLDSYS.VENDOR("Initialize")
     Friend Property CurrVendorAddtlAddresses() As Dictionary(Of String, GlobalServerCalls.VendorAddtlAddressRecord)
         Get
             Return _currVendorAddtlAddresses
@@ -213,8 +213,8 @@ Partial Public Class frmChangeCancel
                 'try to substitute the text
                 Me.Enabled = False
                 Dim OptionName As String = "PXFOB" & Mid(txtFOB.Text, 2, 1)
-                Dim TheOption As ProgramOptionRecord = GetProgamOptionRecord(_MySocketProxy, _
-                                    New GetProgOptionRecordParms(CurrentCO.District, OptionName))
+                Dim TheOption As GlobalServerCalls.ProgramOptionRecord = GlobalServerCalls.GetProgamOptionRecord(_MySocketProxy, _
+                                    New GlobalServerCalls.GetProgOptionRecordParms(CurrentCO.District, OptionName))
                 Me.Enabled = True
                 ' When no option exists, the message is shown and the typed "/" code stays in the
                 ' box.
@@ -243,9 +243,9 @@ Partial Public Class frmChangeCancel
                 ' Same substitution as the FOB box, using the "PXTRM" option prefix, so "/B" looks
                 ' up "PXTRMB".
                 Dim OptionName As String = "PXTRM" & Mid(txtTerms.Text, 2, 1)
-                Dim TheOption As ProgramOptionRecord _
-                    = GetProgamOptionRecord(_MySocketProxy, _
-                                    New GetProgOptionRecordParms(CurrentCO.District, OptionName))
+                Dim TheOption As GlobalServerCalls.ProgramOptionRecord _
+                    = GlobalServerCalls.GetProgamOptionRecord(_MySocketProxy, _
+                                    New GlobalServerCalls.GetProgOptionRecordParms(CurrentCO.District, OptionName))
                 Me.Enabled = True
 
                 If IsNothing(TheOption) Then

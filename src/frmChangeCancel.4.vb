@@ -5,7 +5,7 @@ Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
 Imports TELTANORSystem.GUI.Controls
 Imports TELTANORSystem.Databases.GLDSYS
 Imports TELTANORSystem.Databases
-Imports GlobalServerCalls
+Imports ZalvaLio.GlobalServerCalls
 Imports System.Threading
 
 #End Region

@@ -704,7 +704,7 @@ Partial Public Class frmChangeCancel
                 ' user's; otherwise the last load is reused.
                 If _SiteRecords.CurrentDist <> UserDiNo Then
                     _SiteRecords.District = UserDiNo
-                    GetLocationRecord(_SiteRecords)
+                    GlobalServerCalls.GetLocationRecord(_SiteRecords)
                 End If
 
                 If _SiteRecords.Records IsNot Nothing Then

@@ -2,7 +2,7 @@ Imports TELTANORSystem.Databases
 Imports TELTANORSystem.ConstantsAndStructures
 Imports TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures
 Imports TELTANORSystem.TELTANORNetBase
-Imports TELTANORSystem.TELTANORNetBase.MySocketCallBack
+Imports ZalvaLio.MySocketCallBack
 Imports TELTANORSystem.TELTANORNetBase.TELTANORControls
 Imports TELTANORSystem.TELTANORNetBase.TELTANORClass
 Imports TELTANORSystem.TELTANORNetBase.TELTANORTypes

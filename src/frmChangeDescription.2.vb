@@ -224,9 +224,9 @@ Partial Public Class frmChangeDescription
                     Exit Sub
                 End If
             ElseIf ret = DialogResult.No Then
-                ' With No, the item at ItemPointer is deleted when CurrentCO.Item reports True for
+                ' With No, the item at ItemPointer is deleted when CurrentCO(ItemPointer) reports True for
                 ' it.
-                If CurrentCO.Item(Me.ItemPointer) = True Then
+                If CurrentCO(Me.ItemPointer) = True Then
                     CurrentCO.DeleteItem(Me.ItemPointer)
                 End If
             End If

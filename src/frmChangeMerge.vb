@@ -317,7 +317,7 @@ Public Class frmChangeMerge
         End If
 
         'And, we want to see if no posting was chosen for this PO
-        If CurrentCO.PostMode = Requisition.BudgetCheckMode.NoPost Then
+        If CurrentCO.PostMode = Requisition.BudgetCheckMode.None Then
             Return True
         End If
 

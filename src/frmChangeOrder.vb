@@ -808,14 +808,14 @@ Public Class frmChangeOrder
 
         For i = 1 To Len(strSource)
             strWork = Mid(strSource, i, 1)
-            If strWork = Chr$(13) Then
+            If strWork = Chr(13) Then
                 ' True when more than one character follows the CR. A trailing CR/LF leaves
                 ' exactly one, so it adds no blank line.
                 If (Len(strSource) - i) > 1 Then
                     'This was not the last return
                     bLargeArray = True
                 End If
-            ElseIf strWork = Chr$(10) Then
+            ElseIf strWork = Chr(10) Then
                 'Ignore linefeed
             Else
                 strHold = strHold & strWork

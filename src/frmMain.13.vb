@@ -847,7 +847,7 @@ Partial Public Class frmMain
             ' for PO, RQ and PM.
             strInput = strInput.PadRight(84, " "c)
             Mid(strInput, 1, 2) = strDistrict.Trim.PadLeft(2, "0"c)
-            Mid(strInput, 3, 2) = Right(strYear.Trim, 2).PadLeft(2, "0"c)
+            Mid(strInput, 3, 2) = Strings.Right(strYear.Trim, 2).PadLeft(2, "0"c)
             Mid(strInput, 5, 4) = "PO  "
             Mid(strInput, 9, 20) = strPO.Trim.PadLeft(6, "0"c)
             Mid(strInput, 29, 4) = "RQ  "

@@ -1,6 +1,5 @@
 Option Explicit On
 
-Imports System.Data.SqlClient
 
 Imports TELTANORSystem.TELTANORNetBase
 Imports TELTANORSystem.DatabaseModule

@@ -602,7 +602,7 @@ Partial Public Class frmPOCopy
     ''' </summary>
     Private Sub HandleTimeout(ByVal sender As System.Object)
         Try
-            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessDatabaseReturn
+            RemoveHandler _SCB.NotifyProcessCommand, AddressOf ProcessDatabaseReturn
         Catch ex As Exception
         End Try
 

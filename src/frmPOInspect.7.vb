@@ -228,7 +228,7 @@ Partial Public Class frmPOInspect
                 End Select
             Case "32" 'QUERY THE PURCHASING DATABASE FOR BUGET CHECKING STATUS
                 Select Case MH.strOption
-                    Case "01" 'INITIALIZE BUGET CHECKING DLL (FIRST TABLE CALL)
+                    Case "03" 'FUNDS VERIFICATION (FundsVerification sends 32/03)
                         Select Case MH.strStatus
                             Case "01" 'start
                                 _IsProcessing = True
@@ -259,11 +259,11 @@ Partial Public Class frmPOInspect
                                 remDatabaseEventHandles()
                                 _IsProcessing = False
                         End Select
-                    Case "03"
+                    Case "01" 'INITIALIZE BUGET CHECKING DLL (InitializeBudgetCheck sends 32/01)
                         ' Every status on this option ends the request, so the handlers come off
                         ' on the first message. Only status 04 leaves the flag False; any other
                         ' status sets it True.
-                        Select Case MH.strStatus 'INITIALIZE BUGET CHECKING DLL (SECOND TABLE CALL)
+                        Select Case MH.strStatus
                             Case "04" 'COMPLETED
                                 DisplayStatus()
                                 _booBugetCheckingInit = False
@@ -336,7 +336,7 @@ Partial Public Class frmPOInspect
     Private Sub HandleTimeout(ByVal sender As Object)
 
         Try
-            RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessDatabaseReturn
+            RemoveHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf ProcessDatabaseReturn
         Catch ex1 As Exception
         End Try
         Try
@@ -490,8 +490,7 @@ Partial Public Class frmPOInspect
     End Function
 
     ''' <summary>
-    ''' The return value is always Nothing; the results are left in _FundsVerificationStatus and the
-    ''' message boxes.
+    ''' The return value is always Nothing; the result is left in _booBugetCheckingInit.
     ''' </summary>
     Protected Friend Function InitializeBudgetCheck() As String()
 

@@ -85,7 +85,7 @@ Partial Public Class frmRQInspect
                 If _SiteRecords.CurrentDist <> UserDiNo Then
                     _SiteRecords.District = UserDiNo
 
-                    GetLocationRecord(_SiteRecords)
+                    GlobalServerCalls.GetLocationRecord(_SiteRecords)
                 End If
 
                 If Not _SiteRecords.Records Is Nothing Then
@@ -153,7 +153,7 @@ Partial Public Class frmRQInspect
         Dim rw As DataRow
         ' Each early exit below must re-enable the form itself, because it leaves before the
         ' normal re-enable at the end.
-        On Error GoTo ERROR_HANDLER
+        Try
 
         'set form as disabled..
         Me.Enabled = False
@@ -511,11 +511,10 @@ Partial Public Class frmRQInspect
         'turn form back on
         Me.Enabled = True
         Exit Sub
-ERROR_HANDLER:
-        ' Any runtime error in this sub lands here and resumes past every remaining step, so
+        Catch ex As Exception
+        ' Any runtime error in this sub lands here and skips every remaining step, so
         ' nothing after the failing line runs, including Me.Enabled = True.
-        Resume NEXT_LINE
-NEXT_LINE:
+        End Try
 
     End Sub
     ''' <summary>
@@ -550,7 +549,7 @@ NEXT_LINE:
             P_PDFData.POYear = GetFourDigitYear(CurrentReq.Year)
             P_PDFData.PONumber = CurrentReq.PONumber
             P_PDFData.RecType = "P"
-            GetPDFRecord(P_PDFData)
+            GlobalServerCalls.GetPDFRecord(P_PDFData)
             ' Records is Nothing when none exist. The menus are enabled if either record type has
             ' entries.
             If Not IsNothing(P_PDFData.Records) Then
@@ -580,7 +579,7 @@ NEXT_LINE:
             C_PDFData.POYear = GetFourDigitYear(CurrentReq.Year)
             C_PDFData.PONumber = CurrentReq.PONumber
             C_PDFData.RecType = "C"
-            GetPDFRecord(C_PDFData)
+            GlobalServerCalls.GetPDFRecord(C_PDFData)
             If Not IsNothing(C_PDFData.Records) Then
                 tsbPDFMenu.Enabled = True
                 tsmPDFMenu.Enabled = True

@@ -710,7 +710,7 @@ Partial Public Class frmRQInspect
             End If
 
             MnuPONote.Enabled = False
-            If _USERSEC_GLNOTEPO.NoteMode <> eNoteSecurity.eNoteNone Then
+            If _USERSEC_GLNOTEPO.NoteMode <> UserSecurityManager.Note_Mode.Disabled Then
                 ' PONumber must not be Nothing here: the first comparison treats Nothing as empty
                 ' and passes, then Trim throws into the outer Try.
                 If CurrentReq.PONumber <> "000000" AndAlso CurrentReq.PONumber.Trim <> "" AndAlso CurrentReq.PONumber.Trim <> "*New*" Then
@@ -719,7 +719,7 @@ Partial Public Class frmRQInspect
             End If
 
             MnuRQNote.Enabled = False
-            If _USERSEC_GLNOTERQ.NoteMode <> eNoteSecurity.eNoteNone Then
+            If _USERSEC_GLNOTERQ.NoteMode <> UserSecurityManager.Note_Mode.Disabled Then
                 ' Only the "000000" placeholder blocks the requisition note; a blank number does
                 ' not, unlike the PO note checks, which also reject blank and "*New*".
                 If CurrentReq.ReqNumber <> "000000" Then
@@ -728,7 +728,7 @@ Partial Public Class frmRQInspect
             End If
 
             MnuPMNote.Enabled = False
-            If _USERSEC_GLNOTEPM.NoteMode <> eNoteSecurity.eNoteNone Then
+            If _USERSEC_GLNOTEPM.NoteMode <> UserSecurityManager.Note_Mode.Disabled Then
                 If CurrentReq.PONumber <> "000000" AndAlso CurrentReq.PONumber.Trim <> "" AndAlso CurrentReq.PONumber.Trim <> "*New*" Then
                     MnuPMNote.Enabled = True
                 End If

@@ -295,7 +295,7 @@ Partial Class frmRQInspect
         Me.mnuMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuOptions, Me.HelpToolStripMenuItem})
         Me.mnuMain.Location = New System.Drawing.Point(0, 0)
         Me.mnuMain.Name = "mnuMain"
-        Me.mnuMain.Size = New System.Drawing.Size(900, 24)
+        Me.mnuMain.Size = New System.Drawing.Size(924, 24)
         Me.mnuMain.TabIndex = 0
         '
         'mnuFile
@@ -745,7 +745,7 @@ Partial Class frmRQInspect
         Me.tsMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsbSaveAndReturn, Me.tsbSave, Me.tsbSaveDraft, Me.ToolStripSeparator1, Me.tsbChange, Me.tsbInspect, Me.tsbItems, Me.tsbOptions, Me.tsbClose, Me.ToolStripSeparator4, Me.tsbGridOutput, Me.tsbPrintScreen, Me.tsbPOQuickView, Me.tsbPDFMenu, Me.ToolStripSeparator5, Me.tsbFirst, Me.tsbPrevious, Me.tsbNext, Me.tsbLast, Me.ToolStripSeparator6, Me.tsbNotes})
         Me.tsMain.Location = New System.Drawing.Point(0, 24)
         Me.tsMain.Name = "tsMain"
-        Me.tsMain.Size = New System.Drawing.Size(900, 31)
+        Me.tsMain.Size = New System.Drawing.Size(924, 31)
         Me.tsMain.TabIndex = 1
         '
         'tsbSaveAndReturn
@@ -885,7 +885,7 @@ Partial Class frmRQInspect
         Me.ssStatus.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tslStatus, Me.tslCancelled, Me.tslPrinted, Me.tslDatePaid, Me.tslChangeOrder, Me.tslAudit})
         Me.ssStatus.Location = New System.Drawing.Point(0, 55)
         Me.ssStatus.Name = "ssStatus"
-        Me.ssStatus.Size = New System.Drawing.Size(900, 22)
+        Me.ssStatus.Size = New System.Drawing.Size(924, 22)
         Me.ssStatus.TabIndex = 2
         '
         'tslStatus
@@ -936,7 +936,7 @@ Partial Class frmRQInspect
         '
         'txtPONumber
         '
-        Me.txtPONumber.Location = New System.Drawing.Point(100, 17)
+        Me.txtPONumber.Location = New System.Drawing.Point(95, 17)
         Me.txtPONumber.MaxLength = 6
         Me.txtPONumber.Name = "txtPONumber"
         Me.txtPONumber.Size = New System.Drawing.Size(60, 20)
@@ -944,7 +944,7 @@ Partial Class frmRQInspect
         '
         'chkPOOverride
         '
-        Me.chkPOOverride.Location = New System.Drawing.Point(166, 18)
+        Me.chkPOOverride.Location = New System.Drawing.Point(161, 18)
         Me.chkPOOverride.Name = "chkPOOverride"
         Me.chkPOOverride.Size = New System.Drawing.Size(80, 17)
         Me.chkPOOverride.TabIndex = 1
@@ -954,13 +954,13 @@ Partial Class frmRQInspect
         'TeltanorLabel12
         '
         Me.TeltanorLabel12.AutoSize = True
-        Me.TeltanorLabel12.Location = New System.Drawing.Point(8, 46)
+        Me.TeltanorLabel12.Location = New System.Drawing.Point(8, 44)
         Me.TeltanorLabel12.Name = "TeltanorLabel12"
         Me.TeltanorLabel12.Text = "Requisition:"
         '
         'txtReqNum
         '
-        Me.txtReqNum.Location = New System.Drawing.Point(100, 43)
+        Me.txtReqNum.Location = New System.Drawing.Point(95, 41)
         Me.txtReqNum.MaxLength = 6
         Me.txtReqNum.Name = "txtReqNum"
         Me.txtReqNum.Size = New System.Drawing.Size(60, 20)
@@ -969,7 +969,7 @@ Partial Class frmRQInspect
         'lnkAttachments
         '
         Me.lnkAttachments.AutoSize = True
-        Me.lnkAttachments.Location = New System.Drawing.Point(166, 46)
+        Me.lnkAttachments.Location = New System.Drawing.Point(161, 44)
         Me.lnkAttachments.Name = "lnkAttachments"
         Me.lnkAttachments.TabIndex = 3
         Me.lnkAttachments.Text = ""
@@ -977,13 +977,13 @@ Partial Class frmRQInspect
         'TeltanorLabel13
         '
         Me.TeltanorLabel13.AutoSize = True
-        Me.TeltanorLabel13.Location = New System.Drawing.Point(8, 72)
+        Me.TeltanorLabel13.Location = New System.Drawing.Point(8, 68)
         Me.TeltanorLabel13.Name = "TeltanorLabel13"
         Me.TeltanorLabel13.Text = "Control #:"
         '
         'txtControl
         '
-        Me.txtControl.Location = New System.Drawing.Point(100, 69)
+        Me.txtControl.Location = New System.Drawing.Point(95, 65)
         Me.txtControl.Name = "txtControl"
         Me.txtControl.Size = New System.Drawing.Size(100, 20)
         Me.txtControl.TabIndex = 4
@@ -991,35 +991,35 @@ Partial Class frmRQInspect
         'TeltanorLabel2
         '
         Me.TeltanorLabel2.AutoSize = True
-        Me.TeltanorLabel2.Location = New System.Drawing.Point(8, 98)
+        Me.TeltanorLabel2.Location = New System.Drawing.Point(8, 92)
         Me.TeltanorLabel2.Name = "TeltanorLabel2"
         Me.TeltanorLabel2.Text = "Description:"
         '
         'txtDescription
         '
-        Me.txtDescription.Location = New System.Drawing.Point(100, 95)
+        Me.txtDescription.Location = New System.Drawing.Point(95, 89)
         Me.txtDescription.MaxLength = 30
         Me.txtDescription.Name = "txtDescription"
-        Me.txtDescription.Size = New System.Drawing.Size(190, 20)
+        Me.txtDescription.Size = New System.Drawing.Size(180, 20)
         Me.txtDescription.TabIndex = 5
         '
         'TeltanorLabel4
         '
         Me.TeltanorLabel4.AutoSize = True
-        Me.TeltanorLabel4.Location = New System.Drawing.Point(8, 124)
+        Me.TeltanorLabel4.Location = New System.Drawing.Point(8, 116)
         Me.TeltanorLabel4.Name = "TeltanorLabel4"
         Me.TeltanorLabel4.Text = "Vendor:"
         '
         'btnVendorLookup
         '
-        Me.btnVendorLookup.Location = New System.Drawing.Point(100, 119)
+        Me.btnVendorLookup.Location = New System.Drawing.Point(95, 111)
         Me.btnVendorLookup.Name = "btnVendorLookup"
         Me.btnVendorLookup.Size = New System.Drawing.Size(24, 24)
         Me.btnVendorLookup.TabIndex = 6
         '
         'txtVendor
         '
-        Me.txtVendor.Location = New System.Drawing.Point(128, 121)
+        Me.txtVendor.Location = New System.Drawing.Point(123, 113)
         Me.txtVendor.MaxLength = 6
         Me.txtVendor.Name = "txtVendor"
         Me.txtVendor.Size = New System.Drawing.Size(55, 20)
@@ -1028,23 +1028,23 @@ Partial Class frmRQInspect
         'TeltanorLabel5
         '
         Me.TeltanorLabel5.AutoSize = True
-        Me.TeltanorLabel5.Location = New System.Drawing.Point(186, 124)
+        Me.TeltanorLabel5.Location = New System.Drawing.Point(181, 116)
         Me.TeltanorLabel5.Name = "TeltanorLabel5"
         Me.TeltanorLabel5.Text = "/"
         '
         'cboAddressNum
         '
         Me.cboAddressNum.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboAddressNum.Location = New System.Drawing.Point(200, 121)
+        Me.cboAddressNum.Location = New System.Drawing.Point(195, 113)
         Me.cboAddressNum.Name = "cboAddressNum"
-        Me.cboAddressNum.Size = New System.Drawing.Size(90, 21)
+        Me.cboAddressNum.Size = New System.Drawing.Size(80, 21)
         Me.cboAddressNum.TabIndex = 8
         '
         'lblInactiveVendor
         '
         Me.lblInactiveVendor.AutoSize = True
         Me.lblInactiveVendor.ForeColor = System.Drawing.Color.Red
-        Me.lblInactiveVendor.Location = New System.Drawing.Point(100, 146)
+        Me.lblInactiveVendor.Location = New System.Drawing.Point(95, 136)
         Me.lblInactiveVendor.Name = "lblInactiveVendor"
         Me.lblInactiveVendor.Text = "INACTIVE VENDOR"
         Me.lblInactiveVendor.Visible = False
@@ -1053,7 +1053,7 @@ Partial Class frmRQInspect
         '
         Me.lblconflict.AutoSize = True
         Me.lblconflict.ForeColor = System.Drawing.Color.Black
-        Me.lblconflict.Location = New System.Drawing.Point(100, 160)
+        Me.lblconflict.Location = New System.Drawing.Point(95, 148)
         Me.lblconflict.Name = "lblconflict"
         Me.lblconflict.Text = "POSSIBLE CONFLICTS EXIST"
         Me.lblconflict.Visible = False
@@ -1061,27 +1061,27 @@ Partial Class frmRQInspect
         'TeltanorLabel7
         '
         Me.TeltanorLabel7.AutoSize = True
-        Me.TeltanorLabel7.Location = New System.Drawing.Point(8, 176)
+        Me.TeltanorLabel7.Location = New System.Drawing.Point(8, 164)
         Me.TeltanorLabel7.Name = "TeltanorLabel7"
         Me.TeltanorLabel7.Text = "Submitted By:"
         '
         'txtSubmittedBy
         '
-        Me.txtSubmittedBy.Location = New System.Drawing.Point(100, 173)
+        Me.txtSubmittedBy.Location = New System.Drawing.Point(95, 161)
         Me.txtSubmittedBy.Name = "txtSubmittedBy"
-        Me.txtSubmittedBy.Size = New System.Drawing.Size(190, 20)
+        Me.txtSubmittedBy.Size = New System.Drawing.Size(180, 20)
         Me.txtSubmittedBy.TabIndex = 9
         '
         'TeltanorLabel3
         '
         Me.TeltanorLabel3.AutoSize = True
-        Me.TeltanorLabel3.Location = New System.Drawing.Point(8, 202)
+        Me.TeltanorLabel3.Location = New System.Drawing.Point(8, 188)
         Me.TeltanorLabel3.Name = "TeltanorLabel3"
         Me.TeltanorLabel3.Text = "Remote Date:"
         '
         'dtpRemoteDate
         '
-        Me.dtpRemoteDate.Location = New System.Drawing.Point(100, 199)
+        Me.dtpRemoteDate.Location = New System.Drawing.Point(95, 185)
         Me.dtpRemoteDate.Name = "dtpRemoteDate"
         Me.dtpRemoteDate.Size = New System.Drawing.Size(100, 20)
         Me.dtpRemoteDate.TabIndex = 10
@@ -1089,13 +1089,13 @@ Partial Class frmRQInspect
         'TeltanorLabel24
         '
         Me.TeltanorLabel24.AutoSize = True
-        Me.TeltanorLabel24.Location = New System.Drawing.Point(8, 228)
+        Me.TeltanorLabel24.Location = New System.Drawing.Point(8, 212)
         Me.TeltanorLabel24.Name = "TeltanorLabel24"
         Me.TeltanorLabel24.Text = "PO Type:"
         '
         'txtPOType
         '
-        Me.txtPOType.Location = New System.Drawing.Point(100, 225)
+        Me.txtPOType.Location = New System.Drawing.Point(95, 209)
         Me.txtPOType.MaxLength = 2
         Me.txtPOType.Name = "txtPOType"
         Me.txtPOType.Size = New System.Drawing.Size(30, 20)
@@ -1104,21 +1104,21 @@ Partial Class frmRQInspect
         'cboPOType
         '
         Me.cboPOType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboPOType.Location = New System.Drawing.Point(100, 225)
+        Me.cboPOType.Location = New System.Drawing.Point(95, 209)
         Me.cboPOType.Name = "cboPOType"
-        Me.cboPOType.Size = New System.Drawing.Size(190, 21)
+        Me.cboPOType.Size = New System.Drawing.Size(180, 21)
         Me.cboPOType.TabIndex = 12
         '
         'TeltanorLabel18
         '
         Me.TeltanorLabel18.AutoSize = True
-        Me.TeltanorLabel18.Location = New System.Drawing.Point(8, 254)
+        Me.TeltanorLabel18.Location = New System.Drawing.Point(8, 236)
         Me.TeltanorLabel18.Name = "TeltanorLabel18"
         Me.TeltanorLabel18.Text = "Ship To:"
         '
         'txtShipping
         '
-        Me.txtShipping.Location = New System.Drawing.Point(100, 251)
+        Me.txtShipping.Location = New System.Drawing.Point(95, 233)
         Me.txtShipping.Name = "txtShipping"
         Me.txtShipping.Size = New System.Drawing.Size(45, 20)
         Me.txtShipping.TabIndex = 13
@@ -1126,21 +1126,21 @@ Partial Class frmRQInspect
         'cboShipLoc
         '
         Me.cboShipLoc.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboShipLoc.Location = New System.Drawing.Point(150, 251)
+        Me.cboShipLoc.Location = New System.Drawing.Point(145, 233)
         Me.cboShipLoc.Name = "cboShipLoc"
-        Me.cboShipLoc.Size = New System.Drawing.Size(140, 21)
+        Me.cboShipLoc.Size = New System.Drawing.Size(130, 21)
         Me.cboShipLoc.TabIndex = 14
         '
         'TeltanorLabel19
         '
         Me.TeltanorLabel19.AutoSize = True
-        Me.TeltanorLabel19.Location = New System.Drawing.Point(300, 20)
+        Me.TeltanorLabel19.Location = New System.Drawing.Point(285, 20)
         Me.TeltanorLabel19.Name = "TeltanorLabel19"
         Me.TeltanorLabel19.Text = "Site:"
         '
         'txtSite
         '
-        Me.txtSite.Location = New System.Drawing.Point(390, 17)
+        Me.txtSite.Location = New System.Drawing.Point(365, 17)
         Me.txtSite.MaxLength = 4
         Me.txtSite.Name = "txtSite"
         Me.txtSite.Size = New System.Drawing.Size(45, 20)
@@ -1149,21 +1149,21 @@ Partial Class frmRQInspect
         'cboSite
         '
         Me.cboSite.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboSite.Location = New System.Drawing.Point(440, 17)
+        Me.cboSite.Location = New System.Drawing.Point(415, 17)
         Me.cboSite.Name = "cboSite"
-        Me.cboSite.Size = New System.Drawing.Size(150, 21)
+        Me.cboSite.Size = New System.Drawing.Size(130, 21)
         Me.cboSite.TabIndex = 21
         '
         'TeltanorLabel14
         '
         Me.TeltanorLabel14.AutoSize = True
-        Me.TeltanorLabel14.Location = New System.Drawing.Point(300, 46)
+        Me.TeltanorLabel14.Location = New System.Drawing.Point(285, 44)
         Me.TeltanorLabel14.Name = "TeltanorLabel14"
         Me.TeltanorLabel14.Text = "Warehouse:"
         '
         'txtWarehouse
         '
-        Me.txtWarehouse.Location = New System.Drawing.Point(390, 43)
+        Me.txtWarehouse.Location = New System.Drawing.Point(365, 41)
         Me.txtWarehouse.MaxLength = 2
         Me.txtWarehouse.Name = "txtWarehouse"
         Me.txtWarehouse.Size = New System.Drawing.Size(45, 20)
@@ -1172,21 +1172,21 @@ Partial Class frmRQInspect
         'cboWarehouse
         '
         Me.cboWarehouse.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboWarehouse.Location = New System.Drawing.Point(390, 43)
+        Me.cboWarehouse.Location = New System.Drawing.Point(365, 41)
         Me.cboWarehouse.Name = "cboWarehouse"
-        Me.cboWarehouse.Size = New System.Drawing.Size(200, 21)
+        Me.cboWarehouse.Size = New System.Drawing.Size(180, 21)
         Me.cboWarehouse.TabIndex = 23
         '
         'TeltanorLabel10
         '
         Me.TeltanorLabel10.AutoSize = True
-        Me.TeltanorLabel10.Location = New System.Drawing.Point(300, 72)
+        Me.TeltanorLabel10.Location = New System.Drawing.Point(285, 68)
         Me.TeltanorLabel10.Name = "TeltanorLabel10"
         Me.TeltanorLabel10.Text = "Stores #:"
         '
         'txtStores
         '
-        Me.txtStores.Location = New System.Drawing.Point(390, 69)
+        Me.txtStores.Location = New System.Drawing.Point(365, 65)
         Me.txtStores.MaxLength = 6
         Me.txtStores.Name = "txtStores"
         Me.txtStores.Size = New System.Drawing.Size(60, 20)
@@ -1195,13 +1195,13 @@ Partial Class frmRQInspect
         'TeltanorLabel17
         '
         Me.TeltanorLabel17.AutoSize = True
-        Me.TeltanorLabel17.Location = New System.Drawing.Point(300, 98)
+        Me.TeltanorLabel17.Location = New System.Drawing.Point(285, 92)
         Me.TeltanorLabel17.Name = "TeltanorLabel17"
         Me.TeltanorLabel17.Text = "Buyer:"
         '
         'txtBuyer
         '
-        Me.txtBuyer.Location = New System.Drawing.Point(390, 95)
+        Me.txtBuyer.Location = New System.Drawing.Point(365, 89)
         Me.txtBuyer.Name = "txtBuyer"
         Me.txtBuyer.Size = New System.Drawing.Size(60, 20)
         Me.txtBuyer.TabIndex = 25
@@ -1209,51 +1209,51 @@ Partial Class frmRQInspect
         'cboBuyer
         '
         Me.cboBuyer.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboBuyer.Location = New System.Drawing.Point(390, 95)
+        Me.cboBuyer.Location = New System.Drawing.Point(365, 89)
         Me.cboBuyer.Name = "cboBuyer"
-        Me.cboBuyer.Size = New System.Drawing.Size(200, 21)
+        Me.cboBuyer.Size = New System.Drawing.Size(180, 21)
         Me.cboBuyer.TabIndex = 26
         '
         'TeltanorLabel16
         '
         Me.TeltanorLabel16.AutoSize = True
-        Me.TeltanorLabel16.Location = New System.Drawing.Point(300, 124)
+        Me.TeltanorLabel16.Location = New System.Drawing.Point(285, 116)
         Me.TeltanorLabel16.Name = "TeltanorLabel16"
         Me.TeltanorLabel16.Text = "Confirming:"
         '
         'cboConfirm
         '
         Me.cboConfirm.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboConfirm.Location = New System.Drawing.Point(390, 121)
+        Me.cboConfirm.Location = New System.Drawing.Point(365, 113)
         Me.cboConfirm.Name = "cboConfirm"
-        Me.cboConfirm.Size = New System.Drawing.Size(200, 21)
+        Me.cboConfirm.Size = New System.Drawing.Size(180, 21)
         Me.cboConfirm.TabIndex = 27
         '
         'lblReleased
         '
         Me.lblReleased.AutoSize = True
-        Me.lblReleased.Location = New System.Drawing.Point(300, 150)
+        Me.lblReleased.Location = New System.Drawing.Point(285, 140)
         Me.lblReleased.Name = "lblReleased"
         Me.lblReleased.Text = "Released:"
         '
         'cboReleased
         '
         Me.cboReleased.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboReleased.Location = New System.Drawing.Point(390, 147)
+        Me.cboReleased.Location = New System.Drawing.Point(365, 137)
         Me.cboReleased.Name = "cboReleased"
-        Me.cboReleased.Size = New System.Drawing.Size(200, 21)
+        Me.cboReleased.Size = New System.Drawing.Size(180, 21)
         Me.cboReleased.TabIndex = 28
         '
         'TeltanorLabel6
         '
         Me.TeltanorLabel6.AutoSize = True
-        Me.TeltanorLabel6.Location = New System.Drawing.Point(300, 176)
+        Me.TeltanorLabel6.Location = New System.Drawing.Point(285, 164)
         Me.TeltanorLabel6.Name = "TeltanorLabel6"
         Me.TeltanorLabel6.Text = "Delivery Date:"
         '
         'dtpDelDate
         '
-        Me.dtpDelDate.Location = New System.Drawing.Point(390, 173)
+        Me.dtpDelDate.Location = New System.Drawing.Point(365, 161)
         Me.dtpDelDate.Name = "dtpDelDate"
         Me.dtpDelDate.Size = New System.Drawing.Size(100, 20)
         Me.dtpDelDate.TabIndex = 29
@@ -1261,13 +1261,13 @@ Partial Class frmRQInspect
         'lblMiscDate
         '
         Me.lblMiscDate.AutoSize = True
-        Me.lblMiscDate.Location = New System.Drawing.Point(300, 202)
+        Me.lblMiscDate.Location = New System.Drawing.Point(285, 188)
         Me.lblMiscDate.Name = "lblMiscDate"
         Me.lblMiscDate.Text = "Misc Date:"
         '
         'dtpMiscDate
         '
-        Me.dtpMiscDate.Location = New System.Drawing.Point(390, 199)
+        Me.dtpMiscDate.Location = New System.Drawing.Point(365, 185)
         Me.dtpMiscDate.Name = "dtpMiscDate"
         Me.dtpMiscDate.Size = New System.Drawing.Size(100, 20)
         Me.dtpMiscDate.TabIndex = 30
@@ -1275,115 +1275,115 @@ Partial Class frmRQInspect
         'TeltanorLabel28
         '
         Me.TeltanorLabel28.AutoSize = True
-        Me.TeltanorLabel28.Location = New System.Drawing.Point(300, 228)
+        Me.TeltanorLabel28.Location = New System.Drawing.Point(285, 212)
         Me.TeltanorLabel28.Name = "TeltanorLabel28"
         Me.TeltanorLabel28.Text = "Commodity:"
         '
         'cboCommodity
         '
         Me.cboCommodity.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboCommodity.Location = New System.Drawing.Point(390, 225)
+        Me.cboCommodity.Location = New System.Drawing.Point(365, 209)
         Me.cboCommodity.Name = "cboCommodity"
-        Me.cboCommodity.Size = New System.Drawing.Size(200, 21)
+        Me.cboCommodity.Size = New System.Drawing.Size(180, 21)
         Me.cboCommodity.TabIndex = 31
         '
         'lblRouting
         '
         Me.lblRouting.AutoSize = True
-        Me.lblRouting.Location = New System.Drawing.Point(300, 254)
+        Me.lblRouting.Location = New System.Drawing.Point(285, 236)
         Me.lblRouting.Name = "lblRouting"
         Me.lblRouting.Text = "Routing:"
         '
         'cboRouting
         '
         Me.cboRouting.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboRouting.Location = New System.Drawing.Point(390, 251)
+        Me.cboRouting.Location = New System.Drawing.Point(365, 233)
         Me.cboRouting.Name = "cboRouting"
-        Me.cboRouting.Size = New System.Drawing.Size(200, 21)
+        Me.cboRouting.Size = New System.Drawing.Size(180, 21)
         Me.cboRouting.TabIndex = 32
         '
         'TeltanorLabel26
         '
         Me.TeltanorLabel26.AutoSize = True
-        Me.TeltanorLabel26.Location = New System.Drawing.Point(600, 20)
+        Me.TeltanorLabel26.Location = New System.Drawing.Point(555, 20)
         Me.TeltanorLabel26.Name = "TeltanorLabel26"
         Me.TeltanorLabel26.Text = "FOB:"
         '
         'txtFOB
         '
-        Me.txtFOB.Location = New System.Drawing.Point(690, 17)
+        Me.txtFOB.Location = New System.Drawing.Point(630, 17)
         Me.txtFOB.Name = "txtFOB"
-        Me.txtFOB.Size = New System.Drawing.Size(175, 20)
+        Me.txtFOB.Size = New System.Drawing.Size(140, 20)
         Me.txtFOB.TabIndex = 40
         '
         'TeltanorLabel25
         '
         Me.TeltanorLabel25.AutoSize = True
-        Me.TeltanorLabel25.Location = New System.Drawing.Point(600, 46)
+        Me.TeltanorLabel25.Location = New System.Drawing.Point(555, 44)
         Me.TeltanorLabel25.Name = "TeltanorLabel25"
         Me.TeltanorLabel25.Text = "Terms:"
         '
         'txtTerms
         '
-        Me.txtTerms.Location = New System.Drawing.Point(690, 43)
+        Me.txtTerms.Location = New System.Drawing.Point(630, 41)
         Me.txtTerms.Name = "txtTerms"
-        Me.txtTerms.Size = New System.Drawing.Size(175, 20)
+        Me.txtTerms.Size = New System.Drawing.Size(140, 20)
         Me.txtTerms.TabIndex = 41
         '
         'TeltanorLabel27
         '
         Me.TeltanorLabel27.AutoSize = True
-        Me.TeltanorLabel27.Location = New System.Drawing.Point(600, 72)
+        Me.TeltanorLabel27.Location = New System.Drawing.Point(555, 68)
         Me.TeltanorLabel27.Name = "TeltanorLabel27"
         Me.TeltanorLabel27.Text = "Program:"
         '
         'txtProg
         '
-        Me.txtProg.Location = New System.Drawing.Point(690, 69)
+        Me.txtProg.Location = New System.Drawing.Point(630, 65)
         Me.txtProg.MaxLength = 20
         Me.txtProg.Name = "txtProg"
-        Me.txtProg.Size = New System.Drawing.Size(175, 20)
+        Me.txtProg.Size = New System.Drawing.Size(140, 20)
         Me.txtProg.TabIndex = 42
         '
         'txtRm
         '
         Me.txtRm.AutoSize = True
-        Me.txtRm.Location = New System.Drawing.Point(600, 98)
+        Me.txtRm.Location = New System.Drawing.Point(555, 92)
         Me.txtRm.Name = "txtRm"
         Me.txtRm.Text = "Room:"
         '
         'txtRoom
         '
-        Me.txtRoom.Location = New System.Drawing.Point(690, 95)
+        Me.txtRoom.Location = New System.Drawing.Point(630, 89)
         Me.txtRoom.MaxLength = 20
         Me.txtRoom.Name = "txtRoom"
-        Me.txtRoom.Size = New System.Drawing.Size(175, 20)
+        Me.txtRoom.Size = New System.Drawing.Size(140, 20)
         Me.txtRoom.TabIndex = 43
         '
         'lblMisc
         '
         Me.lblMisc.AutoSize = True
-        Me.lblMisc.Location = New System.Drawing.Point(600, 124)
+        Me.lblMisc.Location = New System.Drawing.Point(555, 116)
         Me.lblMisc.Name = "lblMisc"
         Me.lblMisc.Text = "Misc:"
         '
         'txtMisc
         '
-        Me.txtMisc.Location = New System.Drawing.Point(690, 121)
+        Me.txtMisc.Location = New System.Drawing.Point(630, 113)
         Me.txtMisc.Name = "txtMisc"
-        Me.txtMisc.Size = New System.Drawing.Size(175, 20)
+        Me.txtMisc.Size = New System.Drawing.Size(140, 20)
         Me.txtMisc.TabIndex = 44
         '
         'TeltanorLabel21
         '
         Me.TeltanorLabel21.AutoSize = True
-        Me.TeltanorLabel21.Location = New System.Drawing.Point(600, 150)
+        Me.TeltanorLabel21.Location = New System.Drawing.Point(555, 140)
         Me.TeltanorLabel21.Name = "TeltanorLabel21"
         Me.TeltanorLabel21.Text = "Tax:"
         '
         'txtTax
         '
-        Me.txtTax.Location = New System.Drawing.Point(690, 147)
+        Me.txtTax.Location = New System.Drawing.Point(630, 137)
         Me.txtTax.Name = "txtTax"
         Me.txtTax.Size = New System.Drawing.Size(80, 20)
         Me.txtTax.TabIndex = 45
@@ -1391,28 +1391,28 @@ Partial Class frmRQInspect
         'TeltanorLabel22
         '
         Me.TeltanorLabel22.AutoSize = True
-        Me.TeltanorLabel22.Location = New System.Drawing.Point(600, 176)
+        Me.TeltanorLabel22.Location = New System.Drawing.Point(555, 164)
         Me.TeltanorLabel22.Name = "TeltanorLabel22"
         Me.TeltanorLabel22.Text = "Taxable:"
         '
         'cboTaxSetting
         '
         Me.cboTaxSetting.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboTaxSetting.Location = New System.Drawing.Point(690, 173)
+        Me.cboTaxSetting.Location = New System.Drawing.Point(630, 161)
         Me.cboTaxSetting.Name = "cboTaxSetting"
-        Me.cboTaxSetting.Size = New System.Drawing.Size(175, 21)
+        Me.cboTaxSetting.Size = New System.Drawing.Size(140, 21)
         Me.cboTaxSetting.TabIndex = 46
         '
         'lblDiscount
         '
         Me.lblDiscount.AutoSize = True
-        Me.lblDiscount.Location = New System.Drawing.Point(600, 202)
+        Me.lblDiscount.Location = New System.Drawing.Point(555, 188)
         Me.lblDiscount.Name = "lblDiscount"
         Me.lblDiscount.Text = "Discount:"
         '
         'txtDiscount
         '
-        Me.txtDiscount.Location = New System.Drawing.Point(690, 199)
+        Me.txtDiscount.Location = New System.Drawing.Point(630, 185)
         Me.txtDiscount.Name = "txtDiscount"
         Me.txtDiscount.Size = New System.Drawing.Size(60, 20)
         Me.txtDiscount.TabIndex = 47
@@ -1420,20 +1420,20 @@ Partial Class frmRQInspect
         'lblPercent
         '
         Me.lblPercent.AutoSize = True
-        Me.lblPercent.Location = New System.Drawing.Point(754, 202)
+        Me.lblPercent.Location = New System.Drawing.Point(694, 188)
         Me.lblPercent.Name = "lblPercent"
         Me.lblPercent.Text = "%"
         '
         'TeltanorLabel41
         '
         Me.TeltanorLabel41.AutoSize = True
-        Me.TeltanorLabel41.Location = New System.Drawing.Point(600, 228)
+        Me.TeltanorLabel41.Location = New System.Drawing.Point(555, 212)
         Me.TeltanorLabel41.Name = "TeltanorLabel41"
-        Me.TeltanorLabel41.Text = "Vendor Ship %:"
+        Me.TeltanorLabel41.Text = "Ship %:"
         '
         'txtShipPercent
         '
-        Me.txtShipPercent.Location = New System.Drawing.Point(690, 225)
+        Me.txtShipPercent.Location = New System.Drawing.Point(630, 209)
         Me.txtShipPercent.Name = "txtShipPercent"
         Me.txtShipPercent.Size = New System.Drawing.Size(60, 20)
         Me.txtShipPercent.TabIndex = 48
@@ -1512,7 +1512,7 @@ Partial Class frmRQInspect
         Me.grpMain.Controls.Add(Me.txtShipPercent)
         Me.grpMain.Location = New System.Drawing.Point(12, 82)
         Me.grpMain.Name = "grpMain"
-        Me.grpMain.Size = New System.Drawing.Size(876, 282)
+        Me.grpMain.Size = New System.Drawing.Size(900, 262)
         Me.grpMain.TabIndex = 3
         Me.grpMain.TabStop = False
         Me.grpMain.Text = "Requisition"
@@ -1525,10 +1525,10 @@ Partial Class frmRQInspect
         Me.TabAddresses.Controls.Add(Me.tabSiteShip)
         Me.TabAddresses.Controls.Add(Me.tabBegin)
         Me.TabAddresses.Controls.Add(Me.tabEnd)
-        Me.TabAddresses.Location = New System.Drawing.Point(12, 370)
+        Me.TabAddresses.Location = New System.Drawing.Point(12, 350)
         Me.TabAddresses.Name = "TabAddresses"
         Me.TabAddresses.SelectedIndex = 0
-        Me.TabAddresses.Size = New System.Drawing.Size(876, 200)
+        Me.TabAddresses.Size = New System.Drawing.Size(900, 170)
         Me.TabAddresses.TabIndex = 4
         '
         'TeltanorLabel8
@@ -1545,7 +1545,7 @@ Partial Class frmRQInspect
         Me.txtVenAddress.Name = "txtVenAddress"
         Me.txtVenAddress.ReadOnly = True
         Me.txtVenAddress.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.txtVenAddress.Size = New System.Drawing.Size(420, 140)
+        Me.txtVenAddress.Size = New System.Drawing.Size(420, 110)
         Me.txtVenAddress.TabIndex = 0
         Me.txtVenAddress.TabStop = False
         '
@@ -1563,7 +1563,7 @@ Partial Class frmRQInspect
         Me.txtRemitAddress.Name = "txtRemitAddress"
         Me.txtRemitAddress.ReadOnly = True
         Me.txtRemitAddress.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.txtRemitAddress.Size = New System.Drawing.Size(420, 140)
+        Me.txtRemitAddress.Size = New System.Drawing.Size(420, 110)
         Me.txtRemitAddress.TabIndex = 1
         Me.txtRemitAddress.TabStop = False
         '
@@ -1578,38 +1578,33 @@ Partial Class frmRQInspect
         '
         'tsFirstAdd
         '
-        Me.tsFirstAdd.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsFirstAdd.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsFirstAdd.Name = "tsFirstAdd"
-        Me.tsFirstAdd.Text = "First Address"
+        Me.tsFirstAdd.Text = "First"
         '
         'tsPrevAdd
         '
-        Me.tsPrevAdd.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsPrevAdd.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsPrevAdd.Name = "tsPrevAdd"
-        Me.tsPrevAdd.Text = "Previous Address"
+        Me.tsPrevAdd.Text = "Previous"
         '
         'tsNextAdd
         '
-        Me.tsNextAdd.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsNextAdd.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsNextAdd.Name = "tsNextAdd"
-        Me.tsNextAdd.Text = "Next Address"
+        Me.tsNextAdd.Text = "Next"
         '
         'tsLastAdd
         '
-        Me.tsLastAdd.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsLastAdd.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsLastAdd.Name = "tsLastAdd"
-        Me.tsLastAdd.Text = "Last Address"
+        Me.tsLastAdd.Text = "Last"
         '
         'tsReturnAdd
         '
-        Me.tsReturnAdd.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsReturnAdd.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsReturnAdd.Name = "tsReturnAdd"
-        Me.tsReturnAdd.Text = "Return Address"
+        Me.tsReturnAdd.Text = "Return"
         '
         'TeltanorLabel9
         '
@@ -1634,7 +1629,7 @@ Partial Class frmRQInspect
         Me.txtBrowseAddress.Name = "txtBrowseAddress"
         Me.txtBrowseAddress.ReadOnly = True
         Me.txtBrowseAddress.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.txtBrowseAddress.Size = New System.Drawing.Size(420, 100)
+        Me.txtBrowseAddress.Size = New System.Drawing.Size(420, 70)
         Me.txtBrowseAddress.TabIndex = 2
         Me.txtBrowseAddress.TabStop = False
         '
@@ -1645,7 +1640,7 @@ Partial Class frmRQInspect
         Me.txtAltAddress.Name = "txtAltAddress"
         Me.txtAltAddress.ReadOnly = True
         Me.txtAltAddress.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.txtAltAddress.Size = New System.Drawing.Size(420, 125)
+        Me.txtAltAddress.Size = New System.Drawing.Size(420, 95)
         Me.txtAltAddress.TabIndex = 3
         Me.txtAltAddress.TabStop = False
         '
@@ -1660,38 +1655,33 @@ Partial Class frmRQInspect
         '
         'tsFirstShip
         '
-        Me.tsFirstShip.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsFirstShip.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsFirstShip.Name = "tsFirstShip"
-        Me.tsFirstShip.Text = "First Location"
+        Me.tsFirstShip.Text = "First"
         '
         'tsPrevShip
         '
-        Me.tsPrevShip.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsPrevShip.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsPrevShip.Name = "tsPrevShip"
-        Me.tsPrevShip.Text = "Previous Location"
+        Me.tsPrevShip.Text = "Previous"
         '
         'tsNextShip
         '
-        Me.tsNextShip.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsNextShip.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsNextShip.Name = "tsNextShip"
-        Me.tsNextShip.Text = "Next Location"
+        Me.tsNextShip.Text = "Next"
         '
         'tsLastShip
         '
-        Me.tsLastShip.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsLastShip.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsLastShip.Name = "tsLastShip"
-        Me.tsLastShip.Text = "Last Location"
+        Me.tsLastShip.Text = "Last"
         '
         'tsReturnShip
         '
-        Me.tsReturnShip.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsReturnShip.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsReturnShip.Name = "tsReturnShip"
-        Me.tsReturnShip.Text = "Return Location"
+        Me.tsReturnShip.Text = "Return"
         '
         'txtShipNum
         '
@@ -1709,7 +1699,7 @@ Partial Class frmRQInspect
         Me.txtBrowseShip.Name = "txtBrowseShip"
         Me.txtBrowseShip.ReadOnly = True
         Me.txtBrowseShip.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.txtBrowseShip.Size = New System.Drawing.Size(420, 125)
+        Me.txtBrowseShip.Size = New System.Drawing.Size(420, 95)
         Me.txtBrowseShip.TabIndex = 2
         Me.txtBrowseShip.TabStop = False
         '
@@ -1724,66 +1714,57 @@ Partial Class frmRQInspect
         '
         'tsFirstBeg
         '
-        Me.tsFirstBeg.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsFirstBeg.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsFirstBeg.Name = "tsFirstBeg"
-        Me.tsFirstBeg.Text = "First Message"
+        Me.tsFirstBeg.Text = "First"
         '
         'tsPrevBeg
         '
-        Me.tsPrevBeg.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsPrevBeg.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsPrevBeg.Name = "tsPrevBeg"
-        Me.tsPrevBeg.Text = "Previous Message"
+        Me.tsPrevBeg.Text = "Previous"
         '
         'tsNextBeg
         '
-        Me.tsNextBeg.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsNextBeg.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsNextBeg.Name = "tsNextBeg"
-        Me.tsNextBeg.Text = "Next Message"
+        Me.tsNextBeg.Text = "Next"
         '
         'tsLastBeg
         '
-        Me.tsLastBeg.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsLastBeg.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsLastBeg.Name = "tsLastBeg"
-        Me.tsLastBeg.Text = "Last Message"
+        Me.tsLastBeg.Text = "Last"
         '
         'tsBeg1
         '
-        Me.tsBeg1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsBeg1.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsBeg1.Name = "tsBeg1"
-        Me.tsBeg1.Text = "Return to 1"
+        Me.tsBeg1.Text = "1"
         '
         'tsBeg2
         '
-        Me.tsBeg2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsBeg2.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsBeg2.Name = "tsBeg2"
-        Me.tsBeg2.Text = "Return to 2"
+        Me.tsBeg2.Text = "2"
         '
         'tsBeg3
         '
-        Me.tsBeg3.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsBeg3.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsBeg3.Name = "tsBeg3"
-        Me.tsBeg3.Text = "Return to 3"
+        Me.tsBeg3.Text = "3"
         '
         'tsBeg4
         '
-        Me.tsBeg4.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsBeg4.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsBeg4.Name = "tsBeg4"
-        Me.tsBeg4.Text = "Return to 4"
+        Me.tsBeg4.Text = "4"
         '
         'tsBeg5
         '
-        Me.tsBeg5.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsBeg5.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsBeg5.Name = "tsBeg5"
-        Me.tsBeg5.Text = "Return to 5"
+        Me.tsBeg5.Text = "5"
         '
         'txtBegID
         '
@@ -1801,21 +1782,21 @@ Partial Class frmRQInspect
         Me.txtBegText.Name = "txtBegText"
         Me.txtBegText.ReadOnly = True
         Me.txtBegText.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.txtBegText.Size = New System.Drawing.Size(420, 100)
+        Me.txtBegText.Size = New System.Drawing.Size(420, 70)
         Me.txtBegText.TabIndex = 2
         Me.txtBegText.TabStop = False
         '
         'TeltanorLabel30
         '
         Me.TeltanorLabel30.AutoSize = True
-        Me.TeltanorLabel30.Location = New System.Drawing.Point(440, 44)
+        Me.TeltanorLabel30.Location = New System.Drawing.Point(440, 39)
         Me.TeltanorLabel30.Name = "TeltanorLabel30"
         Me.TeltanorLabel30.Text = "Beg Message 1:"
         '
         'cboBeg1
         '
         Me.cboBeg1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboBeg1.Location = New System.Drawing.Point(560, 41)
+        Me.cboBeg1.Location = New System.Drawing.Point(560, 36)
         Me.cboBeg1.Name = "cboBeg1"
         Me.cboBeg1.Size = New System.Drawing.Size(300, 21)
         Me.cboBeg1.TabIndex = 3
@@ -1823,14 +1804,14 @@ Partial Class frmRQInspect
         'TeltanorLabel31
         '
         Me.TeltanorLabel31.AutoSize = True
-        Me.TeltanorLabel31.Location = New System.Drawing.Point(440, 66)
+        Me.TeltanorLabel31.Location = New System.Drawing.Point(440, 60)
         Me.TeltanorLabel31.Name = "TeltanorLabel31"
         Me.TeltanorLabel31.Text = "Beg Message 2:"
         '
         'cboBeg2
         '
         Me.cboBeg2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboBeg2.Location = New System.Drawing.Point(560, 63)
+        Me.cboBeg2.Location = New System.Drawing.Point(560, 57)
         Me.cboBeg2.Name = "cboBeg2"
         Me.cboBeg2.Size = New System.Drawing.Size(300, 21)
         Me.cboBeg2.TabIndex = 4
@@ -1838,14 +1819,14 @@ Partial Class frmRQInspect
         'TeltanorLabel32
         '
         Me.TeltanorLabel32.AutoSize = True
-        Me.TeltanorLabel32.Location = New System.Drawing.Point(440, 88)
+        Me.TeltanorLabel32.Location = New System.Drawing.Point(440, 81)
         Me.TeltanorLabel32.Name = "TeltanorLabel32"
         Me.TeltanorLabel32.Text = "Beg Message 3:"
         '
         'cboBeg3
         '
         Me.cboBeg3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboBeg3.Location = New System.Drawing.Point(560, 85)
+        Me.cboBeg3.Location = New System.Drawing.Point(560, 78)
         Me.cboBeg3.Name = "cboBeg3"
         Me.cboBeg3.Size = New System.Drawing.Size(300, 21)
         Me.cboBeg3.TabIndex = 5
@@ -1853,14 +1834,14 @@ Partial Class frmRQInspect
         'TeltanorLabel33
         '
         Me.TeltanorLabel33.AutoSize = True
-        Me.TeltanorLabel33.Location = New System.Drawing.Point(440, 110)
+        Me.TeltanorLabel33.Location = New System.Drawing.Point(440, 102)
         Me.TeltanorLabel33.Name = "TeltanorLabel33"
         Me.TeltanorLabel33.Text = "Beg Message 4:"
         '
         'cboBeg4
         '
         Me.cboBeg4.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboBeg4.Location = New System.Drawing.Point(560, 107)
+        Me.cboBeg4.Location = New System.Drawing.Point(560, 99)
         Me.cboBeg4.Name = "cboBeg4"
         Me.cboBeg4.Size = New System.Drawing.Size(300, 21)
         Me.cboBeg4.TabIndex = 6
@@ -1868,14 +1849,14 @@ Partial Class frmRQInspect
         'TeltanorLabel34
         '
         Me.TeltanorLabel34.AutoSize = True
-        Me.TeltanorLabel34.Location = New System.Drawing.Point(440, 132)
+        Me.TeltanorLabel34.Location = New System.Drawing.Point(440, 123)
         Me.TeltanorLabel34.Name = "TeltanorLabel34"
         Me.TeltanorLabel34.Text = "Beg Message 5:"
         '
         'cboBeg5
         '
         Me.cboBeg5.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboBeg5.Location = New System.Drawing.Point(560, 129)
+        Me.cboBeg5.Location = New System.Drawing.Point(560, 120)
         Me.cboBeg5.Name = "cboBeg5"
         Me.cboBeg5.Size = New System.Drawing.Size(300, 21)
         Me.cboBeg5.TabIndex = 7
@@ -1891,66 +1872,57 @@ Partial Class frmRQInspect
         '
         'tsFirstEnd
         '
-        Me.tsFirstEnd.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsFirstEnd.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsFirstEnd.Name = "tsFirstEnd"
-        Me.tsFirstEnd.Text = "First Message"
+        Me.tsFirstEnd.Text = "First"
         '
         'tsPrevEnd
         '
-        Me.tsPrevEnd.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsPrevEnd.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsPrevEnd.Name = "tsPrevEnd"
-        Me.tsPrevEnd.Text = "Previous Message"
+        Me.tsPrevEnd.Text = "Previous"
         '
         'tsNextEnd
         '
-        Me.tsNextEnd.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsNextEnd.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsNextEnd.Name = "tsNextEnd"
-        Me.tsNextEnd.Text = "Next Message"
+        Me.tsNextEnd.Text = "Next"
         '
         'tsLastEnd
         '
-        Me.tsLastEnd.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsLastEnd.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsLastEnd.Name = "tsLastEnd"
-        Me.tsLastEnd.Text = "Last Message"
+        Me.tsLastEnd.Text = "Last"
         '
         'tsEnd1
         '
-        Me.tsEnd1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsEnd1.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsEnd1.Name = "tsEnd1"
-        Me.tsEnd1.Text = "Return to 1"
+        Me.tsEnd1.Text = "1"
         '
         'tsEnd2
         '
-        Me.tsEnd2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsEnd2.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsEnd2.Name = "tsEnd2"
-        Me.tsEnd2.Text = "Return to 2"
+        Me.tsEnd2.Text = "2"
         '
         'tsEnd3
         '
-        Me.tsEnd3.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsEnd3.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsEnd3.Name = "tsEnd3"
-        Me.tsEnd3.Text = "Return to 3"
+        Me.tsEnd3.Text = "3"
         '
         'tsEnd4
         '
-        Me.tsEnd4.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsEnd4.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsEnd4.Name = "tsEnd4"
-        Me.tsEnd4.Text = "Return to 4"
+        Me.tsEnd4.Text = "4"
         '
         'tsEnd5
         '
-        Me.tsEnd5.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsEnd5.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsEnd5.Name = "tsEnd5"
-        Me.tsEnd5.Text = "Return to 5"
+        Me.tsEnd5.Text = "5"
         '
         'txtEndID
         '
@@ -1968,21 +1940,21 @@ Partial Class frmRQInspect
         Me.txtEndText.Name = "txtEndText"
         Me.txtEndText.ReadOnly = True
         Me.txtEndText.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.txtEndText.Size = New System.Drawing.Size(420, 100)
+        Me.txtEndText.Size = New System.Drawing.Size(420, 70)
         Me.txtEndText.TabIndex = 2
         Me.txtEndText.TabStop = False
         '
         'TeltanorLabel39
         '
         Me.TeltanorLabel39.AutoSize = True
-        Me.TeltanorLabel39.Location = New System.Drawing.Point(440, 44)
+        Me.TeltanorLabel39.Location = New System.Drawing.Point(440, 39)
         Me.TeltanorLabel39.Name = "TeltanorLabel39"
         Me.TeltanorLabel39.Text = "End Message 1:"
         '
         'cboEnd1
         '
         Me.cboEnd1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboEnd1.Location = New System.Drawing.Point(560, 41)
+        Me.cboEnd1.Location = New System.Drawing.Point(560, 36)
         Me.cboEnd1.Name = "cboEnd1"
         Me.cboEnd1.Size = New System.Drawing.Size(300, 21)
         Me.cboEnd1.TabIndex = 3
@@ -1990,14 +1962,14 @@ Partial Class frmRQInspect
         'TeltanorLabel38
         '
         Me.TeltanorLabel38.AutoSize = True
-        Me.TeltanorLabel38.Location = New System.Drawing.Point(440, 66)
+        Me.TeltanorLabel38.Location = New System.Drawing.Point(440, 60)
         Me.TeltanorLabel38.Name = "TeltanorLabel38"
         Me.TeltanorLabel38.Text = "End Message 2:"
         '
         'cboEnd2
         '
         Me.cboEnd2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboEnd2.Location = New System.Drawing.Point(560, 63)
+        Me.cboEnd2.Location = New System.Drawing.Point(560, 57)
         Me.cboEnd2.Name = "cboEnd2"
         Me.cboEnd2.Size = New System.Drawing.Size(300, 21)
         Me.cboEnd2.TabIndex = 4
@@ -2005,14 +1977,14 @@ Partial Class frmRQInspect
         'TeltanorLabel37
         '
         Me.TeltanorLabel37.AutoSize = True
-        Me.TeltanorLabel37.Location = New System.Drawing.Point(440, 88)
+        Me.TeltanorLabel37.Location = New System.Drawing.Point(440, 81)
         Me.TeltanorLabel37.Name = "TeltanorLabel37"
         Me.TeltanorLabel37.Text = "End Message 3:"
         '
         'cboEnd3
         '
         Me.cboEnd3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboEnd3.Location = New System.Drawing.Point(560, 85)
+        Me.cboEnd3.Location = New System.Drawing.Point(560, 78)
         Me.cboEnd3.Name = "cboEnd3"
         Me.cboEnd3.Size = New System.Drawing.Size(300, 21)
         Me.cboEnd3.TabIndex = 5
@@ -2020,14 +1992,14 @@ Partial Class frmRQInspect
         'TeltanorLabel36
         '
         Me.TeltanorLabel36.AutoSize = True
-        Me.TeltanorLabel36.Location = New System.Drawing.Point(440, 110)
+        Me.TeltanorLabel36.Location = New System.Drawing.Point(440, 102)
         Me.TeltanorLabel36.Name = "TeltanorLabel36"
         Me.TeltanorLabel36.Text = "End Message 4:"
         '
         'cboEnd4
         '
         Me.cboEnd4.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboEnd4.Location = New System.Drawing.Point(560, 107)
+        Me.cboEnd4.Location = New System.Drawing.Point(560, 99)
         Me.cboEnd4.Name = "cboEnd4"
         Me.cboEnd4.Size = New System.Drawing.Size(300, 21)
         Me.cboEnd4.TabIndex = 6
@@ -2035,14 +2007,14 @@ Partial Class frmRQInspect
         'TeltanorLabel35
         '
         Me.TeltanorLabel35.AutoSize = True
-        Me.TeltanorLabel35.Location = New System.Drawing.Point(440, 132)
+        Me.TeltanorLabel35.Location = New System.Drawing.Point(440, 123)
         Me.TeltanorLabel35.Name = "TeltanorLabel35"
         Me.TeltanorLabel35.Text = "End Message 5:"
         '
         'cboEnd5
         '
         Me.cboEnd5.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboEnd5.Location = New System.Drawing.Point(560, 129)
+        Me.cboEnd5.Location = New System.Drawing.Point(560, 120)
         Me.cboEnd5.Name = "cboEnd5"
         Me.cboEnd5.Size = New System.Drawing.Size(300, 21)
         Me.cboEnd5.TabIndex = 7
@@ -2056,7 +2028,7 @@ Partial Class frmRQInspect
         Me.tabMainAdd.Location = New System.Drawing.Point(4, 22)
         Me.tabMainAdd.Name = "tabMainAdd"
         Me.tabMainAdd.Padding = New System.Windows.Forms.Padding(3)
-        Me.tabMainAdd.Size = New System.Drawing.Size(868, 174)
+        Me.tabMainAdd.Size = New System.Drawing.Size(892, 144)
         Me.tabMainAdd.TabIndex = 0
         Me.tabMainAdd.Text = "Vendor"
         Me.tabMainAdd.UseVisualStyleBackColor = True
@@ -2071,7 +2043,7 @@ Partial Class frmRQInspect
         Me.tabExtraAdd.Location = New System.Drawing.Point(4, 22)
         Me.tabExtraAdd.Name = "tabExtraAdd"
         Me.tabExtraAdd.Padding = New System.Windows.Forms.Padding(3)
-        Me.tabExtraAdd.Size = New System.Drawing.Size(868, 174)
+        Me.tabExtraAdd.Size = New System.Drawing.Size(892, 144)
         Me.tabExtraAdd.TabIndex = 1
         Me.tabExtraAdd.Text = "Additional"
         Me.tabExtraAdd.UseVisualStyleBackColor = True
@@ -2084,7 +2056,7 @@ Partial Class frmRQInspect
         Me.tabSiteShip.Location = New System.Drawing.Point(4, 22)
         Me.tabSiteShip.Name = "tabSiteShip"
         Me.tabSiteShip.Padding = New System.Windows.Forms.Padding(3)
-        Me.tabSiteShip.Size = New System.Drawing.Size(868, 174)
+        Me.tabSiteShip.Size = New System.Drawing.Size(892, 144)
         Me.tabSiteShip.TabIndex = 2
         Me.tabSiteShip.Text = "Ship To Locations"
         Me.tabSiteShip.UseVisualStyleBackColor = True
@@ -2107,7 +2079,7 @@ Partial Class frmRQInspect
         Me.tabBegin.Location = New System.Drawing.Point(4, 22)
         Me.tabBegin.Name = "tabBegin"
         Me.tabBegin.Padding = New System.Windows.Forms.Padding(3)
-        Me.tabBegin.Size = New System.Drawing.Size(868, 174)
+        Me.tabBegin.Size = New System.Drawing.Size(892, 144)
         Me.tabBegin.TabIndex = 3
         Me.tabBegin.Text = "Beg Message"
         Me.tabBegin.UseVisualStyleBackColor = True
@@ -2130,7 +2102,7 @@ Partial Class frmRQInspect
         Me.tabEnd.Location = New System.Drawing.Point(4, 22)
         Me.tabEnd.Name = "tabEnd"
         Me.tabEnd.Padding = New System.Windows.Forms.Padding(3)
-        Me.tabEnd.Size = New System.Drawing.Size(868, 174)
+        Me.tabEnd.Size = New System.Drawing.Size(892, 144)
         Me.tabEnd.TabIndex = 4
         Me.tabEnd.Text = "End Message"
         Me.tabEnd.UseVisualStyleBackColor = True
@@ -2140,9 +2112,9 @@ Partial Class frmRQInspect
         Me.GroupBox1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.GroupBox1.Controls.Add(Me.grdMain)
         Me.GroupBox1.Controls.Add(Me.tsGrid)
-        Me.GroupBox1.Location = New System.Drawing.Point(12, 576)
+        Me.GroupBox1.Location = New System.Drawing.Point(12, 526)
         Me.GroupBox1.Name = "GroupBox1"
-        Me.GroupBox1.Size = New System.Drawing.Size(876, 176)
+        Me.GroupBox1.Size = New System.Drawing.Size(900, 190)
         Me.GroupBox1.TabIndex = 5
         Me.GroupBox1.TabStop = False
         Me.GroupBox1.Text = "Accounts"
@@ -2152,7 +2124,7 @@ Partial Class frmRQInspect
         Me.tsGrid.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsbAddRow, Me.tsbDeleteRow})
         Me.tsGrid.Location = New System.Drawing.Point(3, 16)
         Me.tsGrid.Name = "tsGrid"
-        Me.tsGrid.Size = New System.Drawing.Size(870, 25)
+        Me.tsGrid.Size = New System.Drawing.Size(894, 25)
         Me.tsGrid.TabIndex = 1
         '
         'tsbAddRow
@@ -2175,12 +2147,12 @@ Partial Class frmRQInspect
         Me.grdMain.Location = New System.Drawing.Point(3, 44)
         Me.grdMain.MultiSelect = False
         Me.grdMain.Name = "grdMain"
-        Me.grdMain.Size = New System.Drawing.Size(870, 129)
+        Me.grdMain.Size = New System.Drawing.Size(894, 143)
         Me.grdMain.TabIndex = 0
         '
         'inpMain
         '
-        Me.inpMain.Location = New System.Drawing.Point(880, 740)
+        Me.inpMain.Location = New System.Drawing.Point(900, 710)
         Me.inpMain.Name = "inpMain"
         Me.inpMain.Size = New System.Drawing.Size(10, 10)
         Me.inpMain.TabIndex = 6
@@ -2194,7 +2166,7 @@ Partial Class frmRQInspect
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(900, 760)
+        Me.ClientSize = New System.Drawing.Size(924, 723)
         Me.Controls.Add(Me.inpMain)
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.TabAddresses)

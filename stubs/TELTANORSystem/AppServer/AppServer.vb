@@ -22,6 +22,8 @@
 ' - Most commands answer 01 start, 02 data..., 03 end (or 01, 04 error text); a few callers act on
 '   the first message only and need one message with status 00 (e.g. 36/01: reply.Message("00", ...)).
 '   Read the caller's handler before choosing the shape.
+' - Diagnosis: with ZALVALIO_SERVER_LOG set to a file name, every command and the header of every
+'   reply message (or "no handler") is appended to that file; AppServer.Log keeps the requests.
 ' - ServerRequest: TaskApp, TaskModule, TaskTask, Command, CmdOption, Status, Flag, Criteria,
 '   RecordSize, DataType ("QDBI"), UserName, District, Year (the logged-on user's), Crit(start, len)
 '   (1-based, trimmed, blank past the end).
@@ -35,7 +37,10 @@
 '     SendRecords(records, recSize)  = Start + Data + Done (an empty list gives 01, 03)
 '     SendError(text)                = Start + Fail
 '   A handler that adds no message still answers (the caller gets nothing); only a command with no
-'   handler at all stays unanswered and ends in NotifyServerTimeout.
+'   handler at all stays unanswered and ends in NotifyServerTimeout (after ZALVALIO_SERVER_TIMEOUT_MS,
+'   default 1500). On the client, src/MySocketCallBack raises NotifyProcessCommand for every message;
+'   in CACHE_RECORDS mode it also keeps the strInfo of each 02 message in Records and raises
+'   NotifyReceiveComplete on the 03 (or 04) message, whose strRec_Size the callers use to split.
 ' - Data store (DataStore.vb): seed tables are tab-separated text files in stubs/data/<table>.tsv
 '   (header line of column names, '#' comment lines, \t \n \\ escapes). They are copied to the
 '   working folder (ZALVALIO_DATA_DIR, default <LocalApplicationData>/ZalvaLio/data) the first time a
@@ -50,6 +55,9 @@
 '     DataStore.Save(table)                              write the table back to the working folder
 '     DataStore.NextNumber(district, counter)            next value of a district counter (counters.tsv)
 '     StoreRow(col) reads/writes a column as text ("" when missing); row.Int(col), row.Dec(col)
+'     DataStore.Reset()                                  forget loaded tables (tests switch ZALVALIO_DATA_DIR)
+'   Table names are lower case. Core tables (net): users, usersec, settings, modulesec, districts,
+'   district_years, fiscal_years, counters, m_po_type, m_buyer_master.
 ' - Fixed-width helpers: Fixed.Left(s, n) pads right/cuts, Fixed.Right(s, n) pads left with spaces,
 '   Fixed.Zero(value, n) zero-fills numbers, Fixed.Signed(amount, n, decimals) writes a signed zoned
 '   number (sign in the last character, implied decimals; read back by CoreRoutines.HPSignedNumToVar).
@@ -281,6 +289,15 @@ Namespace TELTANORSystem.AppServer
             _Handlers = list
         End Sub
 
+        Private Shared Sub WriteLog(ByVal line As String)
+            Dim file As String = Environment.GetEnvironmentVariable("ZALVALIO_SERVER_LOG")
+            If String.IsNullOrWhiteSpace(file) Then Return
+            Try
+                IO.File.AppendAllText(file, Now.ToString("HH:mm:ss.fff") & " " & line & Environment.NewLine)
+            Catch ex As Exception
+            End Try
+        End Sub
+
         ''' <summary>Adds a handler at run time (tests); it is preferred to the marked methods for its command.</summary>
         Public Shared Sub Register(ByVal taskModule As String, ByVal command As String, ByVal cmdOption As String, ByVal handler As Action(Of ServerRequest, ServerReply))
             SyncLock _Lock
@@ -345,6 +362,7 @@ Namespace TELTANORSystem.AppServer
                 Dim h As HandlerEntry = FindHandler(req)
                 If h Is Nothing Then
                     Trace.WriteLine("AppServer: no handler for " & req.ToString)
+                    WriteLog(req.ToString & " -> no handler (timeout)")
                     Return Nothing
                 End If
                 Dim reply As New ServerReply(req)
@@ -355,6 +373,9 @@ Namespace TELTANORSystem.AppServer
                     reply = New ServerReply(req)
                     reply.SendError("Server error: " & ex.Message)
                 End Try
+                WriteLog(req.ToString & " -> " & h.Name & ": " &
+                         String.Join(", ", reply.Messages.Select(Function(m) m.Status & "(" & m.NumRecords & "x" & m.RecordSize & ")" &
+                                                                  If(m.Status = "04", " " & m.Info, ""))))
                 Return reply
             End SyncLock
         End Function

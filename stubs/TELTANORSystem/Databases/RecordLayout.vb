@@ -19,8 +19,12 @@ Namespace TELTANORSystem.Databases
 
     Public NotInheritable Class RecordLayout
 
-        ''' <summary>The value the records use for "no date" (the date picker's ZERO_DATE).</summary>
-        Public Shared ReadOnly ZeroDate As Date = #12/31/1899#
+        ''' <summary>The value the records use for "no date": the date picker's ZERO_DATE.</summary>
+        Public Shared ReadOnly Property ZeroDate As Date
+            Get
+                Return TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2.ZERO_DATE
+            End Get
+        End Property
 
         Private Class FieldSpec
             Public Name As String

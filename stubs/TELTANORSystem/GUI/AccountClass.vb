@@ -131,6 +131,31 @@ Namespace TELTANORSystem.GUI.Controls
             End Get
         End Property
 
+        ''' <summary>
+        ''' The district (and fiscal year) whose accounts the box takes. Setting a district that has a
+        ''' field layout while the box has none lays the box out by the district's fields.
+        ''' </summary>
+        Public Property CurrGLDSYSDistrict As Databases.GLDSYS.DISTRICT
+            Get
+                Return _District
+            End Get
+            Set(value As Databases.GLDSYS.DISTRICT)
+                _District = value
+                If _FldCount = 0 AndAlso value.AcNoFields > 0 AndAlso value.AcFieldLen IsNot Nothing Then
+                    Dim keep As String = MyBase.Text
+                    FldCount = value.AcNoFields
+                    For i As Integer = 0 To Math.Min(value.AcNoFields, value.AcFieldLen.Length) - 1
+                        FldLen(i) = value.AcFieldLen(i)
+                        If value.AcFieldDelim IsNot Nothing AndAlso i < value.AcFieldDelim.Length AndAlso Not String.IsNullOrEmpty(value.AcFieldDelim(i)) Then FldDelimiter(i) = value.AcFieldDelim(i)(0) Else FldDelimiter(i) = ChrW(0)
+                        FldNumeric(i) = value.AcFieldType IsNot Nothing AndAlso i < value.AcFieldType.Length AndAlso If(value.AcFieldType(i), "").Trim.ToUpper <> "A"
+                    Next
+                    If String.IsNullOrEmpty(AcctTitle) Then AcctTitle = value.AcctTitle
+                    MyBase.Text = keep
+                End If
+            End Set
+        End Property
+        Private _District As Databases.GLDSYS.DISTRICT
+
         ''' <summary>Forgets the field layout.</summary>
         Public Sub ClearAcctInfo()
             _FldCount = 0
@@ -472,6 +497,7 @@ Namespace TELTANORSystem.GUI.Controls
             AllowPseudo = other.AllowPseudo
             AcctTitle = other.AcctTitle
             DataName = other.DataName
+            _District = other.CurrGLDSYSDistrict
             _Accounts = other.ArrayForAccounts
             _PseudoCodes = other.ArrayForPsuedoCodes
             _PseudoMode = False

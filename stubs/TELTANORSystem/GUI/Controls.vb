@@ -476,21 +476,6 @@ Namespace TELTANORSystem.GUI.Controls
     Public Class TELTANORComboBox
         Inherits ComboBox
 
-        ''' <summary>One item of the list: the text shown and the tag the form gave with it.</summary>
-        Public Class ListItem
-            Public ReadOnly Text As String
-            Public ReadOnly Tag As Object
-
-            Public Sub New(ByVal text As String, ByVal tag As Object)
-                Me.Text = If(text, "")
-                Me.Tag = tag
-            End Sub
-
-            Public Overrides Function ToString() As String
-                Return Text
-            End Function
-        End Class
-
         Private ReadOnly _Caption As CaptionLabel
         Private ReadOnly _Colours As FocusColours
         Private _GrowToFit As TELTANORControlGrowToFitSpecs = TELTANORControlGrowToFitSpecs.None
@@ -505,7 +490,7 @@ Namespace TELTANORSystem.GUI.Controls
 #Region "Items"
         ''' <summary>Adds an item showing text and carrying tag; returns its index.</summary>
         Public Function AddItem(ByVal text As String, Optional ByVal tag As Object = Nothing) As Integer
-            Dim i As Integer = Items.Add(New ListItem(text, tag))
+            Dim i As Integer = Items.Add(New SharedClasses.TELTANORListItem(text, tag))
             If _GrowToFit = TELTANORControlGrowToFitSpecs.All Then FitDropDown()
             Return i
         End Function
@@ -528,8 +513,8 @@ Namespace TELTANORSystem.GUI.Controls
         Public ReadOnly Property ListItemTag(ByVal index As Integer) As Object
             Get
                 Dim item As Object = Items(index)
-                Dim li As ListItem = TryCast(item, ListItem)
-                If li IsNot Nothing Then Return li.Tag
+                Dim li As SharedClasses.TELTANORListItem = TryCast(item, SharedClasses.TELTANORListItem)
+                If li IsNot Nothing Then Return li.ListItemTag
                 If Not String.IsNullOrEmpty(ValueMember) Then Return FilterItemOnProperty(item, ValueMember)
                 Return item
             End Get
@@ -917,6 +902,25 @@ Namespace TELTANORSystem.GUI.Controls
                 End Using
             End If
         End Sub
+    End Class
+
+End Namespace
+
+Namespace TELTANORSystem.GUI.Controls.SharedClasses
+
+    ''' <summary>One item of a TELTANORComboBox list: the text shown and the tag the form gave with it.</summary>
+    Public Class TELTANORListItem
+        Public Property ListItemText As String
+        Public Property ListItemTag As Object
+
+        Public Sub New(ByVal text As String, ByVal tag As Object)
+            ListItemText = If(text, "")
+            ListItemTag = tag
+        End Sub
+
+        Public Overrides Function ToString() As String
+            Return ListItemText
+        End Function
     End Class
 
 End Namespace

@@ -9,8 +9,8 @@ Namespace TELTANORSystem.GUI.Controls
     Public Class TELTANORDateTimePicker2
         Inherits DateTimePicker
 
-        ''' <summary>The date that stands for "no date": the earliest date a picker can hold.</summary>
-        Public Shared ReadOnly ZERO_DATE As Date = DateTimePicker.MinimumDateTime.Date
+        ''' <summary>The date that stands for "no date" (the records read an empty 00000000 date as this one).</summary>
+        Public Shared ReadOnly ZERO_DATE As Date = #12/31/1899#
 
         Private ReadOnly _Caption As CaptionLabel
         Private ReadOnly _Colours As FocusColours

@@ -37,9 +37,17 @@ Namespace TELTANORSystem.GUI.Controls
             AccountWithDistrict = 3
         End Enum
 
-        ''' <summary>Which columns an import fills.</summary>
+        ''' <summary>Which columns an import fills (the designers name this choice three ways).</summary>
         Public Enum GridImportColumns
             AllRequiredImportColumns = 0
+        End Enum
+
+        Public Enum ImportColumnOptions
+            None = 0
+        End Enum
+
+        Public Enum DataImportColumns
+            None = 0
         End Enum
 
         ''' <summary>The user changed a cell (Reason tells what).</summary>
@@ -190,6 +198,16 @@ Namespace TELTANORSystem.GUI.Controls
             End Get
         End Property
 
+        ''' <summary>The district whose account layout the grid's account columns use.</summary>
+        Public Property GlobalGLDSYSDistrict As Databases.GLDSYS.DISTRICT
+            Get
+                Return _GlobalAccountClass.CurrGLDSYSDistrict
+            End Get
+            Set(value As Databases.GLDSYS.DISTRICT)
+                _GlobalAccountClass.CurrGLDSYSDistrict = value
+            End Set
+        End Property
+
         ''' <summary>The account layout that the account columns are edited with.</summary>
         Public ReadOnly Property GlobalAccountClass As TELTANORAccountClass
             Get
@@ -306,10 +324,15 @@ Namespace TELTANORSystem.GUI.Controls
             End Try
         End Sub
 
+        ''' <summary>The visible columns in the order they are shown.</summary>
+        Private Function VisibleColumns() As List(Of DataGridViewColumn)
+            Return Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList
+        End Function
+
         Private Function FirstVisibleColumn() As Integer
-            Dim c As DataGridViewColumn = Columns.GetFirstColumn(DataGridViewElementStates.Visible)
-            If c Is Nothing Then Return -1
-            Return c.Index
+            Dim cols As List(Of DataGridViewColumn) = VisibleColumns()
+            If cols.Count = 0 Then Return -1
+            Return cols(0).Index
         End Function
 
         ''' <summary>Removes row row.</summary>
@@ -365,12 +388,7 @@ Namespace TELTANORSystem.GUI.Controls
             Dim baseName As String = If(String.IsNullOrEmpty(Name), "Grid", Name)
             Dim fileName As String = Path.Combine(folder, baseName & "_" & DateTime.Now.ToString("yyyyMMdd_HHmmss") & ".csv")
 
-            Dim cols As New List(Of DataGridViewColumn)
-            Dim c As DataGridViewColumn = Columns.GetFirstColumn(DataGridViewElementStates.Visible)
-            While c IsNot Nothing
-                cols.Add(c)
-                c = Columns.GetNextColumn(c, DataGridViewElementStates.Visible, DataGridViewElementStates.None)
-            End While
+            Dim cols As List(Of DataGridViewColumn) = VisibleColumns()
 
             Dim sb As New StringBuilder
             sb.AppendLine(String.Join(",", cols.Select(Function(x) Quote(x.HeaderText))))

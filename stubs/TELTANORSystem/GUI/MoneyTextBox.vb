@@ -25,7 +25,7 @@ Namespace TELTANORSystem.GUI.Controls
         ''' <summary>An empty box shows (and returns) zero.</summary>
         Public Property DisplayZeroWhenEmpty As Boolean = True
         Public Property DisplayDollarSign As Boolean
-        Public Property DisplayCommas As Boolean = True
+        Public Property DisplayCommas As Boolean
 
         ''' <summary>Decimal places.</summary>
         Public Shadows Property MoneyPrecision As Integer
@@ -50,6 +50,57 @@ Namespace TELTANORSystem.GUI.Controls
 
         ''' <summary>Digits of UnformattedValue (zero-filled on the left).</summary>
         Public Property UnformattedLength As Integer
+
+        ' A money box offers none of a text box's completion, casing, line and scroll bar features; the
+        ' designers switch each of them off (False) and True turns the plain text box feature back on.
+        Public Shadows Property AutoCompleteMode As Boolean
+            Get
+                Return MyBase.AutoCompleteMode <> Windows.Forms.AutoCompleteMode.None
+            End Get
+            Set(value As Boolean)
+                MyBase.AutoCompleteMode = If(value, Windows.Forms.AutoCompleteMode.SuggestAppend, Windows.Forms.AutoCompleteMode.None)
+            End Set
+        End Property
+
+        Public Shadows Property AutoCompleteSource As Boolean
+            Get
+                Return MyBase.AutoCompleteSource <> Windows.Forms.AutoCompleteSource.None
+            End Get
+            Set(value As Boolean)
+                MyBase.AutoCompleteSource = If(value, Windows.Forms.AutoCompleteSource.CustomSource, Windows.Forms.AutoCompleteSource.None)
+            End Set
+        End Property
+
+        ''' <summary>True: the amounts typed before in this box are offered for completion.</summary>
+        Public Shadows Property AutoCompleteCustomSource As Boolean
+
+        Public Shadows Property CharacterCasing As Boolean
+            Get
+                Return MyBase.CharacterCasing <> Windows.Forms.CharacterCasing.Normal
+            End Get
+            Set(value As Boolean)
+                MyBase.CharacterCasing = If(value, Windows.Forms.CharacterCasing.Upper, Windows.Forms.CharacterCasing.Normal)
+            End Set
+        End Property
+
+        ''' <summary>True: the box may hold more than one line.</summary>
+        Public Shadows Property Lines As Boolean
+            Get
+                Return Multiline
+            End Get
+            Set(value As Boolean)
+                Multiline = value
+            End Set
+        End Property
+
+        Public Shadows Property ScrollBars As Boolean
+            Get
+                Return MyBase.ScrollBars <> Windows.Forms.ScrollBars.None
+            End Get
+            Set(value As Boolean)
+                MyBase.ScrollBars = If(value, Windows.Forms.ScrollBars.Vertical, Windows.Forms.ScrollBars.None)
+            End Set
+        End Property
 #End Region
 
 #Region "Parsing and formatting"
@@ -87,10 +138,15 @@ Namespace TELTANORSystem.GUI.Controls
             Return v
         End Function
 
-        Private Function NumberFormat(ByVal commas As Boolean) As String
-            Dim f As String = If(commas, "#,##0", "0")
-            If _Precision > 0 Then f &= "." & New String("0"c, _Precision)
-            Return f
+        ''' <summary>
+        ''' The shown layout: with commas #,##0.00; without, the whole part has no leading zero (.000),
+        ''' as the designers' boxes show it; plain (ClipText) always 0.00.
+        ''' </summary>
+        Private Function NumberFormat(ByVal commas As Boolean, Optional ByVal plain As Boolean = False) As String
+            Dim decimals As String = If(_Precision > 0, "." & New String("0"c, _Precision), "")
+            If plain Then Return "0" & decimals
+            If commas Then Return "#,##0" & decimals
+            Return If(_Precision > 0, "#" & decimals, "0")
         End Function
 
         ''' <summary>An amount laid out by this box's settings.</summary>
@@ -149,7 +205,7 @@ Namespace TELTANORSystem.GUI.Controls
                     If Not DisplayZeroWhenEmpty Then Return ""
                     d = 0D
                 End If
-                Return d.Value.ToString(NumberFormat(False), Inv)
+                Return d.Value.ToString(NumberFormat(False, True), Inv)
             End Get
             Set(value As String)
                 Text = value
@@ -158,15 +214,19 @@ Namespace TELTANORSystem.GUI.Controls
 
         ''' <summary>
         ''' The amount as whole units of the last decimal place, zero-filled to UnformattedLength
-        ''' (e.g. 12.34 at precision 2 gives "1234"; a negative amount starts with "-").
+        ''' (e.g. 12.34 at precision 2 gives "1234"; a negative amount starts with "-", within the length).
         ''' </summary>
         Public Property UnformattedValue As String
             Get
                 Dim d As Decimal = If(Amount(), 0D)
                 Dim units As Decimal = Math.Round(Math.Abs(d) * CDec(10 ^ _Precision), 0)
                 Dim s As String = units.ToString("0", Inv)
+                If d < 0 Then
+                    ' The sign takes the first of the UnformattedLength positions.
+                    If UnformattedLength > 1 Then s = s.PadLeft(UnformattedLength - 1, "0"c)
+                    Return "-" & s
+                End If
                 If UnformattedLength > 0 Then s = s.PadLeft(UnformattedLength, "0"c)
-                If d < 0 Then s = "-" & s
                 Return s
             End Get
             Set(value As String)
@@ -179,7 +239,7 @@ Namespace TELTANORSystem.GUI.Controls
                     Return
                 End If
                 Dim d As Decimal = units / CDec(10 ^ _Precision)
-                Text = If(negative, -d, d).ToString(NumberFormat(False), Inv)
+                Text = If(negative, -d, d).ToString(NumberFormat(False, True), Inv)
             End Set
         End Property
 #End Region
@@ -199,7 +259,7 @@ Namespace TELTANORSystem.GUI.Controls
             If d.HasValue AndAlso Editable Then
                 _Formatting = True
                 Try
-                    MyBase.Text = d.Value.ToString(NumberFormat(False), Inv)
+                    MyBase.Text = d.Value.ToString(NumberFormat(False, True), Inv)
                 Finally
                     _Formatting = False
                 End Try
@@ -224,6 +284,9 @@ Namespace TELTANORSystem.GUI.Controls
         Protected Overrides Sub OnLostFocus(ByVal e As EventArgs)
             MyBase.OnLostFocus(e)
             Reformat()
+            If AutoCompleteCustomSource AndAlso MyBase.Text.Trim <> "" AndAlso Not MyBase.AutoCompleteCustomSource.Contains(MyBase.Text) Then
+                MyBase.AutoCompleteCustomSource.Add(MyBase.Text)
+            End If
         End Sub
 #End Region
 

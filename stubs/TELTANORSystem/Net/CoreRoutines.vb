@@ -6,12 +6,12 @@ Namespace TELTANORSystem.TELTANORNetBase
     Public Module CoreRoutines
 
         ''' <summary>
-        ''' The text at exactly the length: left-aligned (filled on the right) or right-aligned (filled
+        ''' The text (or number) at exactly the length: left-aligned (filled on the right) or right-aligned (filled
         ''' on the left, e.g. "37" to 4 with "0" gives "0037"); longer text is cut on the fill side's
         ''' opposite end (the left n characters when left-aligned, the right n otherwise).
         ''' </summary>
-        Public Function GetFixedLengthString(ByVal value As String, ByVal length As Integer, ByVal fillChar As Char, Optional ByVal leftAlign As Boolean = False) As String
-            value = If(value, "")
+        Public Function GetFixedLengthString(ByVal data As Object, ByVal length As Integer, ByVal fillChar As Char, Optional ByVal leftAlign As Boolean = False) As String
+            Dim value As String = If(data Is Nothing, "", Convert.ToString(data, Globalization.CultureInfo.InvariantCulture))
             If length <= 0 Then Return ""
             If leftAlign Then
                 If value.Length >= length Then Return value.Substring(0, length)
