@@ -2968,8 +2968,8 @@ Public NotInheritable Class GlobalServerCalls
     ' If the connectin drops lets get back to a known state.'
     Private Shared Sub HandleTimeout(ByVal sender As Object)
         ' One handler serves every call, so this detaches all of them. Removing a handler that is
-        ' not attached changes nothing. Clearing _IsProcessing ends the active wait loop, and the
-        ' caller then gets whatever its result field held before sending.
+        ' not attached changes nothing. Clearing _IsSearching and _IsProcessing ends the active wait
+        ' loops, and the caller then gets whatever its result field held before sending.
         Try
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetAttachments
         Catch
@@ -3051,6 +3051,7 @@ Public NotInheritable Class GlobalServerCalls
         End Try
 
         _ServerResponse = False
+        _IsSearching = False
         _IsProcessing = False
     End Sub
 End Class

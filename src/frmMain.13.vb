@@ -588,6 +588,60 @@ Partial Public Class frmMain
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Switches the screen to the mode of the strip button clicked (Queue Management, Requisitions,
+    ''' Purchase Orders); each screen keeps the rows it last showed.
+    ''' </summary>
+    Private Sub ChangeScreenMode(ByVal newMode As LayoutMode)
+        MainMode = newMode
+        EnableDisableFields()
+        DisplayStatus("")
+    End Sub
+
+    Private Sub tsbQueueMgt_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbQueueMgt.Click
+        ChangeScreenMode(LayoutMode.Queue)
+    End Sub
+
+    Private Sub tsbRequisition_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbRequisition.Click
+        ChangeScreenMode(LayoutMode.Requisition)
+    End Sub
+
+    Private Sub tsbPurchaseOrder_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbPurchaseOrder.Click
+        ChangeScreenMode(LayoutMode.PurchaseOrder)
+    End Sub
+
+    ''' <summary>
+    ''' A strip button is checked exactly while its screen shows: CheckOnClick would clear the
+    ''' button of the current screen when it is clicked again, and check another one before its
+    ''' Click has switched the screen.
+    ''' </summary>
+    Private Sub tsbQueueMgt_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles tsbQueueMgt.CheckedChanged
+        tsbQueueMgt.Checked = (MainMode = LayoutMode.Queue)
+    End Sub
+
+    Private Sub tsbRequisition_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles tsbRequisition.CheckedChanged
+        tsbRequisition.Checked = (MainMode = LayoutMode.Requisition)
+    End Sub
+
+    Private Sub tsbPurchaseOrder_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles tsbPurchaseOrder.CheckedChanged
+        tsbPurchaseOrder.Checked = (MainMode = LayoutMode.PurchaseOrder)
+    End Sub
+
+#End Region
+
+#Region "File and Help Menus"
+
+    ''' <summary>
+    ''' Ends the program the way closing the window does (FormClosing saves the settings).
+    ''' </summary>
+    Private Sub mnuExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuExit.Click
+        Me.Close()
+    End Sub
+
+    Private Sub mnuAbout_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAbout.Click
+        EntryPoint.ShowAbout()
+    End Sub
+
 #End Region
 
 #Region "Grids"

@@ -601,7 +601,7 @@ Namespace TELTANORSystem.GUI.Controls
 
     ''' <summary>An account cell; it is edited with the grid's account layout (GlobalAccountClass).</summary>
     Public Class TELTANORAccountClassCell
-        Inherits DataGridViewTextBoxCell
+        Inherits TELTANOREditingTextCell
 
         Public Overrides ReadOnly Property EditType As Type
             Get

@@ -59,7 +59,8 @@ Namespace TELTANORSystem.GUI.Controls
         Private Sub OwnerGotFocus(ByVal sender As Object, ByVal e As EventArgs)
             If HighlightOnFocus AndAlso _Label IsNot Nothing Then
                 _NormalColor = _Label.ForeColor
-                _Label.ForeColor = Color.Blue
+                Dim own As TELTANORLabel = TryCast(_Label, TELTANORLabel)
+                _Label.ForeColor = If(own IsNot Nothing, own.OnFocusForeColor, Color.Blue)
             End If
         End Sub
 
@@ -218,7 +219,7 @@ Namespace TELTANORSystem.GUI.Controls
             End Set
         End Property
 
-        ''' <summary>The text colour while the label's control has the focus.</summary>
+        ''' <summary>The text colour while the control it is the caption of has the focus (AssociateLabelHighlightOnFocus).</summary>
         Public Property OnFocusForeColor As Color = Color.Blue
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)

@@ -395,9 +395,83 @@ Namespace TELTANORSystem.GUI.Controls
         End Sub
     End Class
 
+    ''' <summary>
+    ''' A text-showing cell edited with the framework's own editing control. It derives from DataGridViewCell
+    ''' (not the text box cell, which on Mono replaces any editing control with its own text box) and
+    ''' paints its formatted value itself.
+    ''' </summary>
+    Public MustInherit Class TELTANOREditingTextCell
+        Inherits DataGridViewCell
+
+        Protected Sub New()
+            MyBase.New()
+            ValueType = GetType(Object)
+        End Sub
+
+        Public Overrides ReadOnly Property FormattedValueType As Type
+            Get
+                Return GetType(String)
+            End Get
+        End Property
+
+        Public Overrides Function KeyEntersEditMode(ByVal e As KeyEventArgs) As Boolean
+            If e.KeyCode = Keys.F2 Then Return True
+            If e.Control OrElse e.Alt Then Return False
+            Return (e.KeyCode >= Keys.A AndAlso e.KeyCode <= Keys.Z) OrElse (e.KeyCode >= Keys.D0 AndAlso e.KeyCode <= Keys.D9) OrElse
+                   (e.KeyCode >= Keys.NumPad0 AndAlso e.KeyCode <= Keys.Divide) OrElse (e.KeyCode >= Keys.OemSemicolon AndAlso e.KeyCode <= Keys.OemBackslash) OrElse
+                   e.KeyCode = Keys.Space
+        End Function
+
+        Protected Overrides Sub Paint(ByVal graphics As Graphics, ByVal clipBounds As Rectangle, ByVal cellBounds As Rectangle, ByVal rowIndex As Integer,
+                                      ByVal cellState As DataGridViewElementStates, ByVal value As Object, ByVal formattedValue As Object, ByVal errorText As String,
+                                      ByVal cellStyle As DataGridViewCellStyle, ByVal advancedBorderStyle As DataGridViewAdvancedBorderStyle,
+                                      ByVal paintParts As DataGridViewPaintParts)
+            If (paintParts And DataGridViewPaintParts.Border) <> 0 Then PaintBorder(graphics, clipBounds, cellBounds, cellStyle, advancedBorderStyle)
+            Dim borders As Rectangle = BorderWidths(advancedBorderStyle)
+            Dim area As New Rectangle(cellBounds.X + borders.X, cellBounds.Y + borders.Y, cellBounds.Width - borders.X - borders.Width, cellBounds.Height - borders.Y - borders.Height)
+            Dim selected As Boolean = (cellState And DataGridViewElementStates.Selected) <> 0
+            If (paintParts And DataGridViewPaintParts.Background) <> 0 Then
+                Dim back As Color = If(selected AndAlso (paintParts And DataGridViewPaintParts.SelectionBackground) <> 0, cellStyle.SelectionBackColor, cellStyle.BackColor)
+                Using b As New SolidBrush(back)
+                    graphics.FillRectangle(b, area)
+                End Using
+            End If
+            If (paintParts And DataGridViewPaintParts.ContentForeground) <> 0 AndAlso formattedValue IsNot Nothing Then
+                Dim text As String = formattedValue.ToString
+                If text <> "" Then
+                    Dim fore As Color = If(selected, cellStyle.SelectionForeColor, cellStyle.ForeColor)
+                    Dim flags As TextFormatFlags = TextFormatFlags.NoPrefix Or TextFormatFlags.EndEllipsis
+                    Select Case cellStyle.Alignment
+                        Case DataGridViewContentAlignment.TopLeft, DataGridViewContentAlignment.TopCenter, DataGridViewContentAlignment.TopRight
+                            flags = flags Or TextFormatFlags.Top
+                        Case DataGridViewContentAlignment.BottomLeft, DataGridViewContentAlignment.BottomCenter, DataGridViewContentAlignment.BottomRight
+                            flags = flags Or TextFormatFlags.Bottom
+                        Case Else
+                            flags = flags Or TextFormatFlags.VerticalCenter
+                    End Select
+                    Select Case cellStyle.Alignment
+                        Case DataGridViewContentAlignment.TopRight, DataGridViewContentAlignment.MiddleRight, DataGridViewContentAlignment.BottomRight
+                            flags = flags Or TextFormatFlags.Right
+                        Case DataGridViewContentAlignment.TopCenter, DataGridViewContentAlignment.MiddleCenter, DataGridViewContentAlignment.BottomCenter
+                            flags = flags Or TextFormatFlags.HorizontalCenter
+                        Case Else
+                            flags = flags Or TextFormatFlags.Left
+                    End Select
+                    If cellStyle.WrapMode = DataGridViewTriState.True Then flags = flags Or TextFormatFlags.WordBreak
+                    Dim textArea As New Rectangle(area.X + 2, area.Y + 1, Math.Max(0, area.Width - 4), Math.Max(0, area.Height - 2))
+                    TextRenderer.DrawText(graphics, text, cellStyle.Font, textArea, fore, flags)
+                End If
+            End If
+            If (paintParts And DataGridViewPaintParts.Focus) <> 0 AndAlso DataGridView IsNot Nothing AndAlso DataGridView.Focused AndAlso
+               DataGridView.CurrentCell Is Me AndAlso Not DataGridView.IsCurrentCellInEditMode Then
+                ControlPaint.DrawFocusRectangle(graphics, area)
+            End If
+        End Sub
+    End Class
+
     ''' <summary>A money cell: shows its value formatted by the column's money settings.</summary>
     Public Class TELTANORMoneyTextBoxCell
-        Inherits DataGridViewTextBoxCell
+        Inherits TELTANOREditingTextCell
 
         Public Overrides ReadOnly Property EditType As Type
             Get

@@ -72,6 +72,7 @@ Namespace TELTANORSystem.TELTANORNetBase
             _Year = year
             _Returns = returns
             LookupData.AccountLayout(district, year, _Lengths, _Delimiters)
+            If _Delimiters.Count = 0 Then _Delimiters.Add("-")
             Text = "Account Lookup - District " & LookupData.District2(district) & ", Fiscal Year " & LookupData.Year2(year)
             Size = New Size(820, 520)
             StartPosition = FormStartPosition.CenterScreen

@@ -15,6 +15,8 @@ Namespace TELTANORSystem.TELTANORNetBase
         Friend Const VENDOR_TABLE As String = "vendor"
         Friend Const VENDOR_ADDRESS_TABLE As String = "vendor_address"
         Friend Const ACCOUNT_TABLE As String = "account"
+        ''' <summary>The district records by fiscal year (District, YrNo and the GLDSYS.DISTRICT fields; arrays comma-separated).</summary>
+        Friend Const DISTRICT_YEAR_TABLE As String = "district_years"
 
         ''' <summary>A district number as the store keeps it: two digits ("1", "001" and "01" give "01").</summary>
         Friend Shared Function District2(ByVal district As String) As String
@@ -66,14 +68,13 @@ Namespace TELTANORSystem.TELTANORNetBase
             Return account.Dec("Budget") - account.Dec("Encumbered") - account.Dec("Expended")
         End Function
 
-        ''' <summary>The field lengths and delimiters of a district's accounts (from its store row); empty when not stored.</summary>
+        ''' <summary>The field lengths and delimiters of a district's accounts in a fiscal year (its district_years row); empty when not stored.</summary>
         Friend Shared Function AccountLayout(ByVal district As String, ByVal year As String, ByRef lengths As List(Of Integer), ByRef delimiters As List(Of String)) As Boolean
             lengths = New List(Of Integer)
             delimiters = New List(Of String)
             Dim d As String = District2(district)
             Dim y As String = Year2(year)
-            Dim row As StoreRow = DataStore.Find("fiscal_years", Function(r) District2(r("District")) = d AndAlso Year2(r("Year")) = y AndAlso r("AcFieldLen").Trim <> "")
-            If row Is Nothing Then row = DataStore.Find("districts", Function(r) District2(r("District")) = d AndAlso r("AcFieldLen").Trim <> "")
+            Dim row As StoreRow = DataStore.Find(DISTRICT_YEAR_TABLE, Function(r) District2(r("District")) = d AndAlso Year2(r("YrNo")) = y AndAlso r("AcFieldLen").Trim <> "")
             If row Is Nothing Then Return False
             Dim count As Integer = row.Int("AcNoFields")
             Dim lens() As String = row("AcFieldLen").Split(","c)
