@@ -5,43 +5,14 @@
 ' comments of stubs/data/<table>.tsv.
 '
 ' Key18 of a queue row (columns 63-80 of the 03/01 record, frmMain.QueueSelectedSeqSuf): the
-' requisition and its route step, District(2) Year(2) PrNo(6) Series(4, zero-filled) Seq(2) Suffix(2).
-' The route handlers read it back with RouteKey.
+' requisition and its route step, District(2) Year(2) PrNo(6) Series(4) Seq(2) Suffix(2), all
+' zero-filled (MainHandlers.RouteKey). The commands on a queue row (03/03, 03/06, 03/07...) send it
+' back in their criteria.
 
 Imports System.Globalization
 Imports TELTANORSystem.Databases.GLDSYS
 
 Namespace TELTANORSystem.AppServer
-
-    ''' <summary>Requisition, step and queue of a route row, as the queue rows carry them (Key18).</summary>
-    Public NotInheritable Class RouteKey
-        Public District As String = ""
-        Public Year As String = ""
-        Public PrNo As String = ""
-        Public Series As String = ""
-        Public Seq As String = ""
-        Public Suffix As String = ""
-
-        ''' <summary>The 18-character key of a route row.</summary>
-        Public Shared Function KeyOf(ByVal routeRow As StoreRow) As String
-            Return Fixed.Zero(routeRow("District"), 2) & Fixed.Zero(routeRow("Year"), 2) & Fixed.Zero(routeRow("PrNo"), 6) &
-                   Fixed.Zero(routeRow("Series"), 4) & Fixed.Zero(routeRow("Seq"), 2) & Fixed.Zero(routeRow("Suffix"), 2)
-        End Function
-
-        ''' <summary>Reads a key (the first 18 characters of the text).</summary>
-        Public Shared Function Parse(ByVal key As String) As RouteKey
-            key = Fixed.Left(key, 18)
-            Return New RouteKey With {.District = key.Substring(0, 2).Trim, .Year = key.Substring(2, 2).Trim, .PrNo = key.Substring(4, 6).Trim,
-                                      .Series = key.Substring(10, 4).Trim, .Seq = key.Substring(14, 2).Trim, .Suffix = key.Substring(16, 2).Trim}
-        End Function
-
-        ''' <summary>The route row of the key, or Nothing.</summary>
-        Public Function Row() As StoreRow
-            Return DataStore.Find("route", Function(r) MainHandlers.Same(r("District"), District) AndAlso MainHandlers.Same(r("Year"), Year) AndAlso
-                                      MainHandlers.Same(r("PrNo"), PrNo) AndAlso MainHandlers.Same(r("Series"), Series) AndAlso
-                                      MainHandlers.Same(r("Seq"), Seq) AndAlso MainHandlers.Same(r("Suffix"), Suffix))
-        End Function
-    End Class
 
     Public NotInheritable Class MainHandlers
 
@@ -78,6 +49,12 @@ Namespace TELTANORSystem.AppServer
 
         Private Shared Function YesNo(ByVal value As Boolean) As String
             Return If(value, "Y", "N")
+        End Function
+
+        ''' <summary>Key18 of a route row (see the top of this file).</summary>
+        Public Shared Function RouteKey(ByVal routeRow As StoreRow) As String
+            Return Fixed.Zero(routeRow("District"), 2) & Fixed.Zero(routeRow("Year"), 2) & Fixed.Zero(routeRow("PrNo"), 6) &
+                   Fixed.Zero(routeRow("Series"), 4) & Fixed.Zero(routeRow("Seq"), 2) & Fixed.Zero(routeRow("Suffix"), 2)
         End Function
 #End Region
 
@@ -276,7 +253,7 @@ Namespace TELTANORSystem.AppServer
             sb.Append(Fixed.Zero(stepRow("Series"), 2))
             sb.Append(Fixed.Left(queue("RqqeQueue").Trim, 12))
             sb.Append(Fixed.Zero(legendNo, 2))
-            sb.Append(RouteKey.KeyOf(stepRow))
+            sb.Append(RouteKey(stepRow))
             sb.Append(YesNo(stepRow("Referred").Trim.ToUpper = "Y"))
             sb.Append(Fixed.Left(If(vendor Is Nothing, "", vendor("Name")), 30))
             sb.Append(Fixed.Right(RequisitionAmount(district, year, prNo).ToString("#,##0.00", Inv), 14))

@@ -1,0 +1,257 @@
+' What the tests share: a fresh data folder per test class, the program started the way a user starts
+' it (EntryPoint.main, in process, on its own UI thread), and waiting for the program with a timeout.
+'
+' Use in a test class:
+'     Public Class MyTests
+'         Implements IClassFixture(Of ProgramFixture)      ' or FreshDataFixture: data only, no program
+'         Private ReadOnly _Program As ProgramFixture
+'         Public Sub New(ByVal program As ProgramFixture)
+'             _Program = program
+'         End Sub
+'         <Fact> Public Sub Something()
+'             Dim rows As Integer = TestSupport.OnUi(Function() _Program.MainForm.grdQueueResults.RowCount)
+'             ...
+'
+' Rules:
+' - The program's forms live on its UI thread, and the stand-in server delivers each reply on the
+'   message loop of the thread that sent the command. So every call into the program (a form, a click
+'   handler, a server call) runs on the UI thread: OnUi(...), or BeginOnUi(...) when it opens a modal
+'   dialog (then WaitForForm(Of TDialog) and work on the dialog with OnUi; the modal loop runs them).
+' - Code that already runs on the UI thread waits for replies with PumpUntil; the test thread waits
+'   with WaitUntil. Both end with a timeout instead of hanging (a message box the program shows stops
+'   the UI thread: the timeout message lists the open windows).
+' - Never Close the main form: its FormClosing ends the process (End). StopProgram disposes it.
+
+Imports System.IO
+Imports System.Threading
+Imports TELTANORSystem.AppServer
+
+''' <summary>A fresh copy of the seed data for the test class (ZALVALIO_DATA_DIR and the user's folders in it).</summary>
+Public Class FreshDataFixture
+    Implements IDisposable
+
+    ''' <summary>The test class's folder: data\ (the server's tables), user\ and ixsarix\ (the user's folders).</summary>
+    Public ReadOnly Folder As String
+
+    Public Sub New()
+        Folder = TestSupport.UseFreshData()
+    End Sub
+
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        Try
+            Directory.Delete(Folder, True)
+        Catch ex As Exception
+        End Try
+    End Sub
+End Class
+
+''' <summary>Fresh data, and the program started on it to its loaded main window (stopped again after the class).</summary>
+Public Class ProgramFixture
+    Inherits FreshDataFixture
+
+    Public ReadOnly MainForm As frmMain
+
+    Public Sub New()
+        MyBase.New()
+        MainForm = TestSupport.StartProgram()
+    End Sub
+
+    Public Overrides Sub Dispose()
+        TestSupport.StopProgram()
+        MyBase.Dispose()
+    End Sub
+End Class
+
+Public Module TestSupport
+
+    Public Const DefaultTimeoutMs As Integer = 20000
+    Public Const StartTimeoutMs As Integer = 60000
+
+    Private _UiThread As Thread
+    Private _StartFailure As Exception
+    Private ReadOnly _StartRequested As New AutoResetEvent(False)
+    Private ReadOnly _ProgramEnded As New ManualResetEvent(True)
+
+    ''' <summary>
+    ''' Makes a new folder with a copy of every seed table, points the stand-in at it
+    ''' (ZALVALIO_DATA_DIR, ZALVALIO_USER_DIR, ZALVALIO_IXSARIX_DIR) and makes the store forget the
+    ''' tables it had loaded. Returns the folder.
+    ''' </summary>
+    Public Function UseFreshData() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "zalvalio-test-" & Guid.NewGuid.ToString("N").Substring(0, 12))
+        Dim data As String = Path.Combine(folder, "data")
+        Directory.CreateDirectory(data)
+        For Each seed As String In Directory.GetFiles(DataStore.SeedFolder, "*.tsv")
+            File.Copy(seed, Path.Combine(data, Path.GetFileName(seed)))
+        Next
+        Environment.SetEnvironmentVariable("ZALVALIO_DATA_DIR", data)
+        Environment.SetEnvironmentVariable("ZALVALIO_USER_DIR", Path.Combine(folder, "user"))
+        Environment.SetEnvironmentVariable("ZALVALIO_IXSARIX_DIR", Path.Combine(folder, "ixsarix"))
+        DataStore.Reset()
+        Return folder
+    End Function
+
+    ''' <summary>The main form of the running program (Nothing before StartProgram).</summary>
+    Public ReadOnly Property MainForm As frmMain
+        Get
+            Return EntryPoint._mainForm
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Starts the program as a user does: EntryPoint.main with no arguments, on the UI thread, and
+    ''' waits until the main form's Load has run through. Its last step starts the master-file worker,
+    ''' whose completion sets booM_PO_Type and booM_Buyer_Master, so those two flags mark the end.
+    ''' A program started before is stopped first (StopProgram). Every start runs on the same UI
+    ''' thread: Mono's WinForms posts the work of background workers to the first UI thread only.
+    ''' </summary>
+    Public Function StartProgram(Optional ByVal timeoutMs As Integer = StartTimeoutMs) As frmMain
+        StopProgram()
+        Dim previous As frmMain = EntryPoint._mainForm
+        modGlobal.booM_PO_Type = False
+        modGlobal.booM_Buyer_Master = False
+        _StartFailure = Nothing
+        If _UiThread Is Nothing Then
+            _UiThread = New Thread(AddressOf RunProgramWhenAsked)
+            _UiThread.SetApartmentState(ApartmentState.STA)
+            _UiThread.IsBackground = True
+            _UiThread.Name = "ZalvaLio UI"
+            _UiThread.Start()
+        End If
+        _ProgramEnded.Reset()
+        _StartRequested.Set()
+
+        Dim sw As Stopwatch = Stopwatch.StartNew
+        While Not (EntryPoint._mainForm IsNot Nothing AndAlso EntryPoint._mainForm IsNot previous AndAlso
+                   modGlobal.booM_PO_Type AndAlso modGlobal.booM_Buyer_Master)
+            If _StartFailure IsNot Nothing Then Throw New Exception("The program's start-up failed", _StartFailure)
+            If sw.ElapsedMilliseconds > timeoutMs Then
+                Throw New TimeoutException("The program did not reach its loaded main window within " & timeoutMs & " ms. " & Diagnosis())
+            End If
+            Thread.Sleep(50)
+        End While
+        ' Load has returned; let the messages queued behind it (Shown, the worker's end) run.
+        OnUi(Sub() PumpUntil(Function() False, 200))
+        Return EntryPoint._mainForm
+    End Function
+
+    ''' <summary>The UI thread: runs the program (EntryPoint.main) each time StartProgram asks.</summary>
+    Private Sub RunProgramWhenAsked()
+        Do
+            _StartRequested.WaitOne()
+            Try
+                EntryPoint.main(New String() {})
+            Catch ex As Exception
+                _StartFailure = ex
+            End Try
+            _ProgramEnded.Set()
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Hides and disposes the main form on the UI thread (never Close: that ends the process), which
+    ''' ends the program's message loop (Application.Run in EntryPoint.main returns).
+    ''' </summary>
+    Public Sub StopProgram()
+        If _ProgramEnded.WaitOne(0) Then Exit Sub
+        Dim form As frmMain = EntryPoint._mainForm
+        If form IsNot Nothing AndAlso Not form.IsDisposed Then
+            OnUi(Sub()
+                     form.Hide()
+                     form.Dispose()
+                 End Sub)
+        End If
+        If Not _ProgramEnded.WaitOne(DefaultTimeoutMs) Then
+            Throw New TimeoutException("The program's message loop did not end when its main form was disposed. " & Diagnosis())
+        End If
+    End Sub
+
+    ''' <summary>Runs the function on the program's UI thread and returns its result; fails after the timeout.</summary>
+    Public Function OnUi(Of T)(ByVal f As Func(Of T), Optional ByVal timeoutMs As Integer = DefaultTimeoutMs) As T
+        Dim form As frmMain = EntryPoint._mainForm
+        If form Is Nothing Then Throw New InvalidOperationException("The program is not started (TestSupport.StartProgram).")
+        Dim call_ As IAsyncResult = form.BeginInvoke(f)
+        If Not call_.AsyncWaitHandle.WaitOne(timeoutMs) Then
+            Throw New TimeoutException("The program's UI thread did not finish the call within " & timeoutMs & " ms. " & Diagnosis())
+        End If
+        Return CType(form.EndInvoke(call_), T)
+    End Function
+
+    ''' <summary>Runs the action on the program's UI thread; fails after the timeout.</summary>
+    Public Sub OnUi(ByVal action As Action, Optional ByVal timeoutMs As Integer = DefaultTimeoutMs)
+        OnUi(Function()
+                 action()
+                 Return True
+             End Function, timeoutMs)
+    End Sub
+
+    ''' <summary>
+    ''' Starts the action on the UI thread and returns at once (for an action that shows a modal
+    ''' dialog). OnUi calls keep running while the dialog is open. EndOnUi waits for its end.
+    ''' </summary>
+    Public Function BeginOnUi(ByVal action As Action) As IAsyncResult
+        Return EntryPoint._mainForm.BeginInvoke(action)
+    End Function
+
+    ''' <summary>Waits until an action started with BeginOnUi has ended (and rethrows its error).</summary>
+    Public Sub EndOnUi(ByVal started As IAsyncResult, Optional ByVal timeoutMs As Integer = DefaultTimeoutMs)
+        If Not started.AsyncWaitHandle.WaitOne(timeoutMs) Then
+            Throw New TimeoutException("The action on the UI thread did not end within " & timeoutMs & " ms. " & Diagnosis())
+        End If
+        EntryPoint._mainForm.EndInvoke(started)
+    End Sub
+
+    ''' <summary>
+    ''' On the UI thread: pumps the message loop (so server replies arrive) until the condition
+    ''' holds; False when the timeout passed first.
+    ''' </summary>
+    Public Function PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal timeoutMs As Integer = DefaultTimeoutMs) As Boolean
+        Dim sw As Stopwatch = Stopwatch.StartNew
+        Do
+            Application.DoEvents()
+            If condition() Then Return True
+            If sw.ElapsedMilliseconds > timeoutMs Then Return False
+            Thread.Sleep(10)
+        Loop
+    End Function
+
+    ''' <summary>
+    ''' On the test thread: waits until the condition, evaluated on the UI thread, holds; fails with
+    ''' "what" after the timeout.
+    ''' </summary>
+    Public Sub WaitUntil(ByVal condition As Func(Of Boolean), ByVal what As String, Optional ByVal timeoutMs As Integer = DefaultTimeoutMs)
+        Dim sw As Stopwatch = Stopwatch.StartNew
+        Do
+            If OnUi(condition, timeoutMs) Then Exit Sub
+            If sw.ElapsedMilliseconds > timeoutMs Then
+                Throw New TimeoutException("Not within " & timeoutMs & " ms: " & what & ". " & Diagnosis())
+            End If
+            Thread.Sleep(50)
+        Loop
+    End Sub
+
+    ''' <summary>On the test thread: waits until a form of the type is open and returns it.</summary>
+    Public Function WaitForForm(Of TForm As Form)(Optional ByVal timeoutMs As Integer = DefaultTimeoutMs) As TForm
+        Dim found As TForm = Nothing
+        WaitUntil(Function()
+                      found = Application.OpenForms.OfType(Of TForm).FirstOrDefault(Function(f) f.Visible)
+                      Return found IsNot Nothing
+                  End Function, "a " & GetType(TForm).Name & " opens", timeoutMs)
+        Return found
+    End Function
+
+    ''' <summary>The open windows and the last server command, for a failure message.</summary>
+    Private Function Diagnosis() As String
+        Dim text As String = ""
+        Try
+            text = "Open windows: " & String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType.Name & " """ & f.Text & """"))
+        Catch ex As Exception
+        End Try
+        Try
+            If AppServer.Log.Count > 0 Then text &= ". Last server command: " & AppServer.Log(AppServer.Log.Count - 1).ToString
+        Catch ex As Exception
+        End Try
+        Return text
+    End Function
+
+End Module
