@@ -1761,8 +1761,8 @@ Public NotInheritable Class GlobalServerCalls
             RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         Catch ex As Exception
         End Try
-        ' Nothing when the server sent no answer, a status other than "00", or a reply that was
-        ' too short.
+        ' Nothing when the server sent no answer, an end (status 03) without the account, or a
+        ' reply that was too short.
         Return _getResolvedAcctClassFromPseudoCodeResult
 
 
@@ -1771,7 +1771,7 @@ Public NotInheritable Class GlobalServerCalls
     Private Shared Sub ProcessGetResolvedAcctClassFromPseudoCode(ByVal sender As Object, ByRef MH As TELTANORSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As TELTANORSocketProxy.ServerRequestStatus)
         If MH.strCmd = "18" And MH.strOption = "03" Then
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetResolvedAcctClassFromPseudoCode
-            If MH.strStatus = "00" Then
+            If MH.strStatus = "03" Then
                 ' The minimum of 28 keeps Substring(27) in range. The two server data types differ
                 ' by 3 characters of prefix ahead of the account class. For other types, a reply
                 ' of 24-27 characters gives no result.

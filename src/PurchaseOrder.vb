@@ -10,17 +10,16 @@ Imports TELTANORSystem.ConstantsAndStructures
 ''' came from a requisition, that requisition's header. It talks to the server the way Requisition
 ''' does (the shared _IsProcessing wait, handlers on EntryPoint._SCB, task GLD/GLPXCM/GENERAL).
 '''
-''' Commands used (the server handler follows these layouts):
-'''  04/07 flag N  read a PO. Criteria 24 chars: 1-2 district, 3-4 year, 5-14 PO number
-'''                (zero-filled to 10), rest blank. Reply 02 (may come several times): tagged
-'''                segments, each a 4-char tag, a 4-digit length L and L chars of record:
-'''                "POH " PO_HEADER, "POD " PO_DETAIL (one per account line), "MD  " PO_REQ_HEADER
-'''                of the requisition the PO belongs to (absent for a PO without requisition).
-'''                strRec_Size is the length of the segment block. 03 done, 04 error text.
-'''  04/08 flag N  does a PO exist. Criteria 14 chars: 1-2 district, 3-4 year, 5-14 PO
-'''                (zero-filled to 10). Reply 02: char 1 "Y" = the PO exists, "N" = it does not.
-'''                03 done, 04 error text.
-'''  04/09 flag Y  maintain a PO. Criteria: a 20-char key, then tagged segments as in 04/07.
+''' Commands used:
+'''  05/03 flag Y  read a PO, through the requisition read Requisition.RequisitionRecord sends.
+'''                Criteria 74 chars: 1-2 district, 3-4 year, 5-14 requisition (zero here),
+'''                15-24 PO number (zero-filled to 10), rest blank. Reply 02 (may come several
+'''                times): tagged segments, each a 4-char tag, a 4-digit length L and L chars of
+'''                record; of them this class keeps "POH " PO_HEADER, "POD " PO_DETAIL (one per
+'''                account line) and "MD  " PO_REQ_HEADER of the requisition the PO belongs to
+'''                (absent for a PO without requisition). strRec_Size is the length of the
+'''                segment block. 03 done, 04 error text.
+'''  04/09 flag Y  maintain a PO. Criteria: a 20-char key, then tagged segments as in 05/03.
 '''                Key: 1 action, 2-3 district, 4-5 year, 6-11 PO number, 12 "Y" = give the
 '''                new PO the district's next automatic number (add only), 13-16 account line
 '''                (PodxAtLine, line actions only), 17-20 blank.
@@ -42,9 +41,8 @@ Public Class PurchaseOrder
     Private _intPODRecord As Integer = 0
 
     Private _MySocket As TELTANORSocketProxy
-    ' Which request the running reply belongs to: 1 read, 2 exists, 3 maintain.
+    ' Which request the running reply belongs to: 1 read, 3 maintain.
     Private _intRecordCall As Integer = 0
-    Private _booPOExists As Boolean = False
     Private _ReturnedPONumber As String = ""
     Private _ServerError As String = ""
     Private _booCallSuccessful As Boolean = False
@@ -308,7 +306,7 @@ Public Class PurchaseOrder
     End Property
 
     ''' <summary>
-    ''' True when the PO exists (04/08), so `Dim PO As New PurchaseOrder : If PO(di, yr, po)` asks
+    ''' True when the PO exists (05/03), so `Dim PO As New PurchaseOrder : If PO(di, yr, po)` asks
     ''' the server.
     ''' </summary>
     Default Public ReadOnly Property PO(ByVal District As String, ByVal Year As String, ByVal PONumber As String) As Boolean
@@ -349,7 +347,7 @@ Public Class PurchaseOrder
 
 #Region "Server calls"
     ''' <summary>
-    ''' Reads the PO (04/07). Returns Nothing on success, otherwise an array whose first element is
+    ''' Reads the PO (05/03). Returns Nothing on success, otherwise an array whose first element is
     ''' the error text.
     ''' </summary>
     Protected Friend Function PurchaseOrderRecord(ByVal District As String, ByVal Year As String, ByVal PONumber As String) As String()
@@ -359,9 +357,9 @@ Public Class PurchaseOrder
         _PODRecord = Nothing
         _POReqHeader = Nothing
 
-        Dim strCommand As String = BuildKey(24, District, Year, PONumber)
+        Dim strCommand As String = BuildKey(74, District, Year, PONumber)
         _ServerError = ""
-        SendToServer(1, "07", "N", strCommand)
+        SendToServer(1, "05", "03", "Y", strCommand)
 
         If _ServerError <> "" Then
             Return New String() {_ServerError}
@@ -378,13 +376,10 @@ Public Class PurchaseOrder
     End Function
 
     ''' <summary>
-    ''' Asks the server whether the PO number is taken in the district and year (04/08).
+    ''' Whether the PO number is taken in the district and year: the PO reads (05/03).
     ''' </summary>
     Public Function POExist(ByVal District As String, ByVal Year As String, ByVal PONumber As String) As Boolean
-        _booPOExists = False
-        _ServerError = ""
-        SendToServer(2, "08", "N", BuildKey(14, District, Year, PONumber))
-        Return _booPOExists
+        Return IsNothing(PurchaseOrderRecord(District, Year, PONumber))
     End Function
 
     ''' <summary>
@@ -514,12 +509,13 @@ Public Class PurchaseOrder
         _ServerError = ""
         _ReturnedPONumber = ""
         _booCallSuccessful = False
-        SendToServer(3, "09", "Y", strCommand)
+        SendToServer(3, "04", "09", "Y", strCommand)
         Return _booCallSuccessful AndAlso _ServerError = ""
     End Function
 
     ''' <summary>
-    ''' District in 1-2, year in 3-4 and the PO zero-filled to 10 in 5-14, padded to Length.
+    ''' District in 1-2, year in 3-4, no requisition (zeros) in 5-14 and the PO zero-filled to 10
+    ''' in 15-24, padded to Length.
     ''' </summary>
     Private Function BuildKey(ByVal Length As Integer, ByVal District As String, ByVal Year As String, ByVal PONumber As String) As String
         Dim strKey As String = ""
@@ -527,7 +523,8 @@ Public Class PurchaseOrder
             strKey = strKey.PadRight(Length, " "c)
             Mid(strKey, 1, 2) = District.Trim.PadLeft(2, "0"c)
             Mid(strKey, 3, 2) = Year.Trim.PadLeft(2, "0"c)
-            Mid(strKey, 5, 10) = PONumber.Trim.PadLeft(10, "0"c)
+            Mid(strKey, 5, 10) = "0000000000"
+            Mid(strKey, 15, 10) = PONumber.Trim.PadLeft(10, "0"c)
         Catch ex As Exception
         End Try
         Return strKey
@@ -564,7 +561,7 @@ Public Class PurchaseOrder
         holdCmd.Append(Line.AsString(_MySocket.ServerDataType))
     End Sub
 
-    Private Sub SendToServer(ByVal RecordCall As Integer, ByVal CommandOption As String, ByVal Flag As String, ByVal strCommand As String)
+    Private Sub SendToServer(ByVal RecordCall As Integer, ByVal Command As String, ByVal CommandOption As String, ByVal Flag As String, ByVal strCommand As String)
         ' Waits for any earlier request to finish, pumping messages so its callback can run.
         Do While modGlobal._IsProcessing
             Application.DoEvents()
@@ -580,7 +577,7 @@ Public Class PurchaseOrder
 
         _intRecordCall = RecordCall
         _MySocket.TaskInfo = New TELTANORDataStructures.ServerTaskInfo("GLD", "GLPXCM", "GENERAL")
-        Dim cmdInfo As New TELTANORDataStructures.ServerCommandInfo(_MySocket.TaskInfo, "04", CommandOption, "00", Flag, strCommand)
+        Dim cmdInfo As New TELTANORDataStructures.ServerCommandInfo(_MySocket.TaskInfo, Command, CommandOption, "00", Flag, strCommand)
         With _MySocket
             .CommandInfo = cmdInfo
             .SendCommand(.TaskInfo, .CommandInfo)
@@ -595,13 +592,13 @@ Public Class PurchaseOrder
 
 #Region "Replies"
     Private Sub ProcessDatabaseReturn(ByVal sender As Object, ByRef MH As TELTANORSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As TELTANORSocketProxy.ServerRequestStatus)
-        If MH.strCmd <> "04" Then Exit Sub
-        If MH.strOption <> "07" AndAlso MH.strOption <> "08" AndAlso MH.strOption <> "09" Then Exit Sub
+        ' 05/03 answers the read, 04/09 the maintenance.
+        If Not ((MH.strCmd = "05" AndAlso MH.strOption = "03") OrElse (MH.strCmd = "04" AndAlso MH.strOption = "09")) Then Exit Sub
 
         Select Case MH.strStatus
             Case "01"
                 modGlobal._IsProcessing = True
-                If MH.strOption = "07" Then
+                If MH.strOption = "03" Then
                     _POHeaderRec = New PO_HEADER("Initialize")
                     _PODRecord = Nothing
                     _POReqHeader = Nothing
@@ -610,10 +607,8 @@ Public Class PurchaseOrder
             Case "02"
                 modGlobal._IsProcessing = True
                 Select Case MH.strOption
-                    Case "07"
+                    Case "03"
                         ReadSegments(strInfo, CInt(MH.strRec_Size))
-                    Case "08"
-                        _booPOExists = (Mid(strInfo, 1, 1) = "Y")
                     Case "09"
                         _ReturnedPONumber = Mid(strInfo, 1, 6)
                         _booCallSuccessful = True
@@ -635,7 +630,8 @@ Public Class PurchaseOrder
     End Sub
 
     ''' <summary>
-    ''' Walks the tagged segments of a 04/07 reply (tag 4, length 4, data).
+    ''' Walks the tagged segments of a 05/03 reply (tag 4, length 4, data); other tags are the
+    ''' requisition's and are skipped.
     ''' </summary>
     Private Sub ReadSegments(ByVal strInfo As String, ByVal lngSize As Integer)
         Try

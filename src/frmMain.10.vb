@@ -586,7 +586,7 @@ Partial Public Class frmMain
         Catch ex As Exception
         End Try
         Try
-            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessDatabaseReturn
+            RemoveHandler _SCB.NotifyProcessCommand, AddressOf ProcessDatabaseReturn
         Catch ex As Exception
         End Try
 

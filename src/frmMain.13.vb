@@ -769,11 +769,20 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Cancels the selected queue requisition: the inspect form's "XR" action asks for
-    ''' confirmation and cancels it.
+    ''' Cancels the selected queue requisition (05/07: checked first, then cancelled once the user
+    ''' agrees); a cancelled requisition leaves the queue.
     ''' </summary>
     Private Sub CancelRequisition()
-        InspectReq("XR")
+        Dim oReq As New Requisition
+        oReq.RequisitionRecord(UserDiNo, _QueueCurrentYear, QueueSelectedReq, "000000")
+        If oReq.CancelRequisitionCall(True) Then
+            If MsgBox("Do you want to cancel the requistion?", MsgBoxStyle.YesNo, "Requisition Entry") <> MsgBoxResult.Yes Then Exit Sub
+            If oReq.CancelRequisitionCall(False) Then
+                RefreshQueue()
+                Exit Sub
+            End If
+        End If
+        MsgBox(oReq.CancelRequisitionError, MsgBoxStyle.OkOnly, "Requisition Entry")
     End Sub
 
     ''' <summary>
@@ -1019,6 +1028,277 @@ Partial Public Class frmMain
         Catch ex As Exception
 
         End Try
+    End Sub
+
+#End Region
+
+#Region "Toolbar and Menu Commands"
+
+    ''' <summary>
+    ''' Opens one of the queue's dialogs (approval with note, refer, re-route, assign PO, show,
+    ''' repair route, set absence) over this form, which the dialog reads through its Owner. A
+    ''' dialog that changed a requisition's route sets _booRereadQueue, and the queue is read again.
+    ''' </summary>
+    Private Sub ShowQueueForm(ByVal theForm As Form, ByVal booNeedsRow As Boolean, ByVal booQueueAction As Boolean)
+        If Me.Cursor Is Cursors.WaitCursor Then Exit Sub
+        Try
+            If booQueueAction AndAlso DIYRPOXDSecurity.QueueMangErrorType = "W" Then
+                If MsgBox(DIYRPOXDSecurity.WarningMessage, MsgBoxStyle.OkCancel, "Requisition Queue Warning") = MsgBoxResult.Cancel Then Exit Sub
+            End If
+            Me.Cursor = Cursors.WaitCursor
+            If booNeedsRow AndAlso Not QueueRowSelected(True) Then Exit Sub
+            _booRereadQueue = False
+            Try
+                theForm.ShowDialog(Me)
+            Catch ex As Exception
+            End Try
+            If _booRereadQueue Then RefreshQueue()
+            EnableDisableFields()
+        Catch ex As Exception
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Approves the checked queue requisitions one after the other (03/06). When the server cannot
+    ''' number the PO itself, the user enters the number in frmPONumber and the approval is sent
+    ''' again with it. The queue is read again after any approval.
+    ''' </summary>
+    Private Sub ApproveRequisitions()
+        _booRereadQueue = False
+        Do While QueueRowSelected(False)
+            GetReqApproval(_MySocketProxy)
+            If _booUpdateSuccess = False AndAlso _booEnterPONumber Then
+                _frmPONumber = New frmPONumber
+                _booPONumEntered = False
+                _frmPONumber.ShowDialog(Me)
+                If _booPONumEntered Then GetReqApproval(_MySocketProxy)
+            End If
+            If Not _booUpdateSuccess Then Exit Do
+            _booRereadQueue = True
+            ClearCheckForRow()
+        Loop
+        If _booRereadQueue Then RefreshQueue()
+    End Sub
+
+    Private Sub tsbSearch_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbSearch.Click, mnuSearch.Click
+        If Me.Cursor Is Cursors.WaitCursor Then Exit Sub
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            Me.Enabled = False
+            LoadSearch()
+        Catch ex As Exception
+        Finally
+            Me.Enabled = True
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub tsbRefresh_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbRefresh.Click, mnuRefresh.Click
+        If Me.Cursor Is Cursors.WaitCursor Then Exit Sub
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            RefreshQueue()
+        Catch ex As Exception
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub tsbApprove_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbApprove.Click, mnuApprove.Click, cmnuApprove.Click
+        If Me.Cursor Is Cursors.WaitCursor Then Exit Sub
+        Try
+            If DIYRPOXDSecurity.QueueMangErrorType = "W" Then
+                If MsgBox(DIYRPOXDSecurity.WarningMessage, MsgBoxStyle.OkCancel, "Requisition Queue Warning") = MsgBoxResult.Cancel Then Exit Sub
+            End If
+            Me.Cursor = Cursors.WaitCursor
+            If Not QueueRowSelected(True) Then Exit Sub
+            ApproveRequisitions()
+        Catch ex As Exception
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub tsbApproveWithNote_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbApproveWithNote.Click, mnuApproveWithNote.Click, cmnuApproveWithNote.Click
+        _frmReqNotes = New frmReqNotes
+        ShowQueueForm(_frmReqNotes, True, True)
+    End Sub
+
+    Private Sub tsbRefer_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbRefer.Click, mnuRefer.Click, cmnuRefer.Click
+        _frmRefer = New frmRefer
+        ShowQueueForm(_frmRefer, True, True)
+    End Sub
+
+    Private Sub tsbReRoute_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbReRoute.Click, mnuReRoute.Click, cmnuReRoute.Click
+        _frmReRoute = New frmReRoute
+        ShowQueueForm(_frmReRoute, True, True)
+    End Sub
+
+    Private Sub tsbAssnPO_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbAssnPO.Click, mnuAssnPO.Click, cmnuAssnPO.Click
+        _frmAssignPONote = New frmAssignPONote
+        ShowQueueForm(_frmAssignPONote, True, True)
+    End Sub
+
+    Private Sub tsbShow_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbShow.Click, mnuShow.Click, cmnuShow2.Click
+        _frmShow = New frmShow()
+        ShowQueueForm(_frmShow, True, False)
+    End Sub
+
+    Private Sub tsbRepairRoute_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbRepairRoute.Click, mnuRepairRoute.Click
+        ShowQueueForm(New frmRepairRoute, False, True)
+    End Sub
+
+    ''' <summary>
+    ''' The legend shows who is absent and until when, so the queue is read again afterwards.
+    ''' </summary>
+    Private Sub tsbSetAbsence_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbSetAbsence.Click, mnuSetAbsence.Click
+        _frmSetAbsence = New frmSetAbsence
+        ShowQueueForm(_frmSetAbsence, False, False)
+        RefreshQueue()
+    End Sub
+
+    Private Sub tsbInspect_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbInspect.Click, mnuInspect.Click, cmnuInspect.Click, cmnuInspect2.Click
+        If Me.Cursor Is Cursors.WaitCursor Then Exit Sub
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            If MainMode = LayoutMode.PurchaseOrder Then
+                InspectPO()
+            Else
+                InspectReq(" ")
+            End If
+        Catch ex As Exception
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub tsbAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbAdd.Click, mnuAdd.Click
+        If Me.Cursor Is Cursors.WaitCursor Then Exit Sub
+        If DIYRPOXDSecurity.CanAddReqErrorType = "W" Then
+            If MsgBox(DIYRPOXDSecurity.WarningMessage, MsgBoxStyle.OkCancel, "Requisition Add Warning") = MsgBoxResult.Cancel Then Exit Sub
+        End If
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            _frmRQInspect = New frmRQInspect(DATA_FORM_MODE.ADD_MODE, " ")
+            Try
+                _frmRQInspect.ShowDialog(Me)
+            Catch ex As Exception
+            End Try
+            EnableDisableFields()
+        Catch ex As Exception
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub tsbFirst_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbFirst.Click, mnuFirst.Click
+        MoveToFirstInGrid()
+    End Sub
+
+    Private Sub tsbPrevious_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbPrevious.Click, mnuPrevious.Click
+        MoveToPreviousInGrid()
+    End Sub
+
+    Private Sub tsbNext_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbNext.Click, mnuNext.Click
+        MoveToNextInGrid()
+    End Sub
+
+    Private Sub tsbLast_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbLast.Click, mnuLast.Click
+        MoveToLastInGrid()
+    End Sub
+
+    Private Sub tsbGridOutput_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbGridOutput.Click, mnuGridOutput.Click
+        If Me.Cursor Is Cursors.WaitCursor Then Exit Sub
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            GridOutput()
+        Catch ex As Exception
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub tsbPrintScreen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbPrintScreen.Click, mnuPrintScreen.Click
+        Try
+            PrintForm()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub mnuApprovedPOs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuApprovedPOs.Click
+        If Me.Cursor Is Cursors.WaitCursor Then Exit Sub
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            _frmApprovedPOs = New frmApprovedPOs
+            _frmApprovedPOs.ShowDialog(Me)
+        Catch ex As Exception
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows who is signed on to which district and year, and the profile and purchasing security
+    ''' in force (the status strip's security line).
+    ''' </summary>
+    Private Sub mnuShowStatus_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuShowStatus.Click
+        MsgBox("User: " & UserName & vbCrLf &
+               "District: " & UserDiNo & "  Year: " & UserYear & "  Queue Year: " & _QueueCurrentYear & vbCrLf &
+               StatusStripDisplayLine(), MsgBoxStyle.Information, "Status")
+    End Sub
+
+    Private Sub mnuClearSettings_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuClearSettings.Click
+        ClearSettingsOnExit = Not ClearSettingsOnExit
+        mnuClearSettings.Checked = ClearSettingsOnExit
+    End Sub
+
+    ''' <summary>
+    ''' Select All / Clear All set or clear the check box (column 0) of every queue row.
+    ''' </summary>
+    Private Sub CheckAllQueueRows(ByVal booChecked As Boolean)
+        Try
+            For i As Integer = 0 To grdQueueResults.RowCount - 1
+                grdQueueResults.SetCellValue(0, i, booChecked)
+            Next
+            grdQueueResults.EndEdit()
+        Catch ex As Exception
+        End Try
+        EnableDisableFields()
+    End Sub
+
+    Private Sub btnSelect_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSelect.Click
+        CheckAllQueueRows(True)
+    End Sub
+
+    Private Sub btnClear_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClear.Click
+        CheckAllQueueRows(False)
+    End Sub
+
+    ''' <summary>
+    ''' The date columns of the three grids sort as dates; the others keep the grid's own sort.
+    ''' </summary>
+    Private Sub grdResults_SortCompare(ByVal sender As Object, ByVal e As DataGridViewSortCompareEventArgs) Handles grdPOResults.SortCompare, grdReqResults.SortCompare, grdQueueResults.SortCompare
+        Dim booDateColumn As Boolean
+        If sender Is grdPOResults Then
+            booDateColumn = (e.Column.Index = POGDate OrElse e.Column.Index = POGDateEntered OrElse e.Column.Index = POGDatePrinted)
+        ElseIf sender Is grdReqResults Then
+            booDateColumn = (e.Column.Index = RQGDate OrElse e.Column.Index = RQGDateEntered OrElse e.Column.Index = RQGDatePrinted OrElse e.Column.Index = RQGDateWait)
+        Else
+            booDateColumn = (e.Column.Index = CDateAdded OrElse e.Column.Index = CDeliveryDate OrElse e.Column.Index = CRQARDate)
+        End If
+        If Not booDateColumn Then Exit Sub
+        e.SortResult = modGlobal.GridSortDates(e.CellValue1, e.CellValue2)
+        e.Handled = True
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the toolbar (First/Previous/Next/Last and the row commands) right for the current row.
+    ''' </summary>
+    Private Sub grdResults_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs) Handles grdPOResults.CurrentCellChanged, grdReqResults.CurrentCellChanged, grdQueueResults.CurrentCellChanged
+        If _booLoadingGrid Then Exit Sub
+        EnableDisableFields()
     End Sub
 
 #End Region

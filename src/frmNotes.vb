@@ -756,9 +756,9 @@ Public Class frmNotes
 
     Private Sub EnableDisableFields()
 
-        ' Add mode and security flag "R" both disable every save command and the text box. Only
-        ' viewing and printing remain.
-        If Mode = DATA_FORM_MODE.ADD_RECORD_MODE Or modGlobal.__GlobalSecurityFlag = "R" Then
+        ' View-only mode and security flag "R" both disable every save command and the text box.
+        ' Only viewing and printing remain.
+        If Mode = DATA_FORM_MODE.FORM_VIEW_ONLY Or modGlobal.__GlobalSecurityFlag = "R" Then
 
             mnuSave.Enabled = False
             tsbSave.Enabled = False

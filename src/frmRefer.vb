@@ -296,7 +296,7 @@ Public Class frmRefer
             _booRereadQueue = True
             ReDim _strCommentArray(0)
             CType(Owner, frmMain).ClearCheckForRow()
-            If Not (CType(Owner, frmMain).GridHasCheckedRow()) Then Me.Close()
+            If Not (CType(Owner, frmMain).GridHasCheckedRow()) Then Me.Close() : Exit Sub
             CType(Owner, frmMain).MoveToNextInGrid()
             Call setUpStatusStrips()
             Call GetRequisition()
@@ -711,7 +711,7 @@ Public Class frmRefer
 
 
         Try
-            RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf Me.ProcessDatabaseReturn
+            RemoveHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf Me.ProcessDatabaseReturn
         Catch ex As System.Exception
         End Try
 

@@ -29,7 +29,7 @@ Public Class frmReqNotes
 
 #Region "Form Events Methods"
     Private Sub frmReqNotes_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        LoadSettings()
+        SaveSettings()
     End Sub
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -37,7 +37,7 @@ Public Class frmReqNotes
         SeupToolbar()
         SetupMenuIcons()
         setUpStatusStrips()
-        SaveSettings()
+        LoadSettings()
     End Sub
 
     Private Sub frmReqNotes_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
@@ -522,7 +522,7 @@ Public Class frmReqNotes
     ' if the server hung for a SET command, then hooks should still be hooked, so we 'll try and remove
     Private Sub HandleTimeout(ByVal sender As Object)
         Try
-            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessDatabaseReturn
+            RemoveHandler _SCB.NotifyProcessCommand, AddressOf ProcessDatabaseReturn
         Catch ex As Exception
         End Try
 

@@ -27,6 +27,7 @@ Public Class frmSetAbsence
         Call setUpStatusStrips()
         Call LoadSettings()
         Call LoadDropDowns()
+        Call EnableDisableFields()
     End Sub
 
     Private Sub frmSetAbsence_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown

@@ -1003,7 +1003,7 @@ Public Class frmShow
 
     Private Sub HandleTimeout(ByVal sender As Object)
         Try
-            RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessDatabaseReturn
+            RemoveHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf ProcessDatabaseReturn
         Catch ex As Exception
 
         End Try

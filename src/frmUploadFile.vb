@@ -364,7 +364,7 @@ Public Class frmUploadFile
             'Build a string from the Byte array
             Dim tempStr As New StringBuilder()
             For Each b As Byte In byteArray
-                tempStr.Append(Chr(b))
+                tempStr.Append(ChrW(b))
             Next b
 
             Return tempStr.ToString()

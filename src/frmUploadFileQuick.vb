@@ -51,7 +51,7 @@ Public Class frmUploadFileQuick
                 ReDim Preserve lvArray(lvRecord)
                 ' A remainder of exactly 128 also falls to the Else branch and still comes out as
                 ' one full piece.
-                If lvLast + 128 < lvEndPos Then
+                If lvLast + 128 <= lvEndPos Then
                     lvArray(lvRecord) = Mid(FileData, lvLast, 128)
                     lvLast = lvLast + 128
                 Else
@@ -553,10 +553,10 @@ EndImportFile:
 
 
             ' One character per byte, so the string length equals the file length and each
-            ' 128-character piece holds 128 bytes. Chr maps bytes 128-255 through the current ANSI
-            ' code page.
+            ' 128-character piece holds 128 bytes. ChrW keeps bytes 128-255 as they are (Latin-1),
+            ' whatever the code page.
             For Each byteValue As Byte In byteArray
-                stringBuilder.Append(Chr(byteValue))
+                stringBuilder.Append(ChrW(byteValue))
             Next
 
             Return stringBuilder.ToString

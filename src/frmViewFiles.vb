@@ -124,7 +124,7 @@ Public Class frmViewFiles
             Try
                 Dim holdDeletedData As String = ""
                 Try
-                    holdDeletedData = grdMain.GetCellValue(12, grdMain.GetCurrentRow).ToString
+                    holdDeletedData = grdMain.GetCellValue(11, grdMain.GetCurrentRow).ToString
                 Catch ex As Exception
                 End Try
                 If holdDeletedData = "Y" Then
@@ -136,7 +136,7 @@ Public Class frmViewFiles
             If holdIsDeleted Then
                 myFile = New DeleteFileData
                 With myFile
-                    .DocID = grdMain.GetCellValue(1, grdMain.GetCurrentRow).ToString
+                    .DocID = grdMain.GetCellValue(0, grdMain.GetCurrentRow).ToString
                     .UnDelete = True
                 End With
 
@@ -205,7 +205,7 @@ Public Class frmViewFiles
                 Dim holdDeletedData As String
                 holdDeletedData = ""
                 Try
-                    holdDeletedData = grdMain.GetCellValue(12, grdMain.GetCurrentRow).ToString
+                    holdDeletedData = grdMain.GetCellValue(11, grdMain.GetCurrentRow).ToString
                 Catch ex As Exception
                 End Try
                 If holdDeletedData = "Y" Then
@@ -233,7 +233,7 @@ Public Class frmViewFiles
                 Dim holdData As String
                 holdData = ""
                 Try
-                    holdData = grdMain.GetCellValue(12, grdMain.GetCurrentRow).ToString
+                    holdData = grdMain.GetCellValue(11, grdMain.GetCurrentRow).ToString
                 Catch ex As Exception
                 End Try
                 If holdData = "Y" Then
@@ -317,7 +317,7 @@ Public Class frmViewFiles
             Dim holdFileOk As Boolean
 
             Try
-                Dim objWriter As New StreamWriter(holdFullFile, True, System.Text.Encoding.Default)
+                Dim objWriter As New StreamWriter(holdFullFile, True, System.Text.Encoding.GetEncoding(28591))
                 objWriter.Write(myFile.FileAsString)
                 objWriter.Close()
                 holdFileOk = True
@@ -874,7 +874,15 @@ Public Class frmViewFiles
 
 #Region "Delphi Functions"
 
-    Public Declare Function ShellExecuteA Lib "shell32.dll" (ByVal hWnd As IntPtr, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Int32) As IntPtr
+    ' shell32.dll is Windows only: the file goes to the system's program for it; 31 (no association) when there is none.
+    Public Function ShellExecuteA(ByVal hWnd As IntPtr, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Int32) As IntPtr
+        Try
+            Process.Start(lpFile)
+            Return New IntPtr(42)
+        Catch ex As Exception
+            Return New IntPtr(31)
+        End Try
+    End Function
 
 #End Region
 

@@ -10,7 +10,15 @@ Public Class frmViewFilesQuick
     Private _SSManager As TELTANORSystem.TELTANORNetBase.TELTANORStatusStripManager
     Private _InitialLoad As Boolean = False
     Dim _Mode As ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE
-    Public Declare Function ShellExecuteA Lib "shell32.dll" (ByVal hWnd As IntPtr, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As IntPtr
+    ' shell32.dll is Windows only: the file goes to the system's program for it; 31 (no association) when there is none.
+    Public Function ShellExecuteA(ByVal hWnd As IntPtr, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As IntPtr
+        Try
+            Process.Start(lpFile)
+            Return New IntPtr(42)
+        Catch ex As Exception
+            Return New IntPtr(31)
+        End Try
+    End Function
     Private Shared mySocket As TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy
     Private Shared numOfReturns As Integer
     Private Shared prevPercent As Integer
@@ -443,7 +451,7 @@ Public Class frmViewFilesQuick
                 Dim tempPath As String = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.TELTANORPathDataQCCUser + "\temp\" + fileData2.FileName
                 Dim tempSave As Boolean
                 Try
-                    Dim w As New StreamWriter(tempPath, True, System.Text.Encoding.Default)
+                    Dim w As New StreamWriter(tempPath, True, System.Text.Encoding.GetEncoding(28591))
                     w.Write(fileData2.FileAsString)
                     w.Close()
                     tempSave = True

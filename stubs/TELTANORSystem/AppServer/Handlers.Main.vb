@@ -274,6 +274,12 @@ Namespace TELTANORSystem.AppServer
             Return Fixed.Left(sb.ToString, QueueRecordSize)
         End Function
 
+        ''' <summary>A cancelled requisition (po_req_header.RemoteReqStatus X) waits in no queue.</summary>
+        Public Shared Function IsCancelled(ByVal district As String, ByVal year As String, ByVal prNo As String) As Boolean
+            Dim h As StoreRow = DataStore.Find("po_req_header", Function(x) Same(x("RefDist"), district) AndAlso Same(x("PrRefYear"), year) AndAlso Same(x("PrNo"), prNo))
+            Return h IsNot Nothing AndAlso h("RemoteReqStatus").Trim.ToUpper = "X"
+        End Function
+
         ''' <summary>
         ''' 03/01: the requisitions waiting in the user's queues (see QueuesOf) for the district and
         ''' fiscal year. Criteria: district (2), year (2), user (5-12), picked queue (21-32). Reply:
@@ -289,7 +295,7 @@ Namespace TELTANORSystem.AppServer
                                                                       x("Status").Trim.ToUpper = "W")
             For Each stepRow As StoreRow In waiting.OrderBy(Function(x) x("PrNo").Trim)
                 Dim n As Integer = queues.FindIndex(Function(q) Same(q("RqqeQueue"), stepRow("Queue")))
-                If n < 0 Then Continue For
+                If n < 0 OrElse IsCancelled(district, year, stepRow("PrNo")) Then Continue For
                 records.Add(QueueRecord(stepRow, queues(n), n + 1))
             Next
             reply.SendRecords(records, QueueRecordSize)
@@ -313,6 +319,277 @@ Namespace TELTANORSystem.AppServer
                             YesNo(absent) & Fixed.Left(If(absent, ShowDate(owner("AbsentEnds")), ""), 10))
             Next
             reply.SendRecords(records, LegendRecordSize)
+        End Sub
+#End Region
+
+#Region "PO quick view (05/02)"
+        ''' <summary>Length of a quick view record (05/02).</summary>
+        Public Const QuickViewRecordSize As Integer = 120
+
+        ''' <summary>
+        ''' A 120-character quick view record (frmMain.ProcessDatabaseReturn, DisplayQuickView): type
+        ''' 1-2 (01 header, 02 items, 03 accounts), subtype 3-4, line 5-8, special subtype 9-10, text
+        ''' 21-120.
+        ''' </summary>
+        Private Shared Function QuickViewLine(ByVal type As String, ByVal subType As String, ByVal line As Integer, ByVal text As String) As String
+            Return type & subType & Fixed.Zero(line, 4) & "  " & Space(10) & Fixed.Left(text, 100)
+        End Function
+
+        Private Shared Function Money(ByVal amount As Decimal) As String
+            Return amount.ToString("#,##0.00", Inv)
+        End Function
+
+        ''' <summary>
+        ''' 05/02: the quick view of a purchase order or requisition. Criteria: district (2), year
+        ''' (3-4), requisition (5-14) and PO (15-24), zero-filled (blank or zero = none). Reply: the
+        ''' header (title, numbers, dates, vendor and its address, ship-to site, amount), the
+        ''' requisition's beginning and end messages (01/02 their codes, 01/03 their text lines after
+        ''' a 9-character code and level prefix), its items with their description lines, then the
+        ''' account lines (the PO's po_detail lines, else the requisition's d_req_enc lines). Nothing
+        ''' when neither is stored.
+        ''' </summary>
+        <ServerCommand("*", "05", "02")>
+        Public Shared Sub GetPOQuickView(ByVal req As ServerRequest, ByVal reply As ServerReply)
+            Dim district As String = req.Crit(1, 2)
+            Dim year As String = Year2(req.Crit(3, 2))
+            Dim prNo As String = req.Crit(5, 10)
+            Dim poNo As String = req.Crit(15, 10)
+            If Same(prNo, "0") Then prNo = ""
+            If Same(poNo, "0") Then poNo = ""
+
+            Dim po As StoreRow = Nothing
+            If poNo <> "" Then po = DataStore.Find("po_header", Function(x) Same(x("PohxDist"), district) AndAlso Same(x("PohxYear"), year) AndAlso Same(x("PohxNo"), poNo))
+            If prNo = "" AndAlso po IsNot Nothing AndAlso Not Same(po("PohxReqNo"), "0") AndAlso po("PohxReqNo").Trim <> "" Then prNo = po("PohxReqNo")
+            Dim h As StoreRow = Nothing
+            If prNo <> "" Then h = DataStore.Find("po_req_header", Function(x) Same(x("RefDist"), district) AndAlso Same(x("PrRefYear"), year) AndAlso Same(x("PrNo"), prNo))
+            If po Is Nothing AndAlso h IsNot Nothing AndAlso h("PoNo").Trim <> "" AndAlso Not Same(h("PoNo"), "0") Then
+                po = DataStore.Find("po_header", Function(x) Same(x("PohxDist"), district) AndAlso Same(x("PohxYear"), year) AndAlso Same(x("PohxNo"), h("PoNo")))
+            End If
+            If po Is Nothing AndAlso h Is Nothing Then
+                reply.SendRecords(New List(Of String), QuickViewRecordSize)
+                Return
+            End If
+
+            Dim lines As New List(Of String)
+            Dim vendorNo As String = If(po IsNot Nothing, po("PohxVeNo"), h("RemoteVeNo"))
+            Dim vendor As StoreRow = DataStore.Find("vendor", Function(x) Same(x("District"), district) AndAlso Same(x("No"), vendorNo))
+            lines.Add(QuickViewLine("01", "00", 0, ""))
+            lines.Add(QuickViewLine("01", "01", 0, "PO: " & If(po Is Nothing, "", po("PohxNo").Trim).PadRight(8) &
+                                                   "Req: " & If(h Is Nothing, "", Fixed.Zero(h("PrNo"), 6)).PadRight(8) &
+                                                   "District: " & Fixed.Zero(district, 2) & "  Year: " & year))
+            If po IsNot Nothing Then
+                lines.Add(QuickViewLine("01", "01", 0, "PO Date: " & ShowDate(po("PohxDate")).PadRight(12) & "Entered: " & ShowDate(po("PohxDateEnt"))))
+            End If
+            If h IsNot Nothing Then
+                lines.Add(QuickViewLine("01", "01", 0, "Req Added: " & ShowDate(h("DateAdded")).PadRight(12) & "Deliver By: " & ShowDate(h("RequiredDeliveryDate"))))
+            End If
+            lines.Add(QuickViewLine("01", "01", 0, "Description: " & If(po IsNot Nothing, po("PohxDesc"), h("BoardDesc")).Trim))
+            lines.Add(QuickViewLine("01", "01", 0, "Vendor: " & Fixed.Zero(vendorNo, 6) & " " & If(vendor Is Nothing, "", vendor("Name").Trim)))
+            If vendor IsNot Nothing Then
+                For Each a As String In {vendor("Addr1"), vendor("Addr2"), vendor("Addr3"),
+                                         (vendor("City").Trim & " " & vendor("State").Trim & " " & vendor("Zip").Trim)}
+                    If a.Trim <> "" Then lines.Add(QuickViewLine("01", "01", 0, "        " & a.Trim))
+                Next
+            End If
+            If h IsNot Nothing Then
+                Dim site As StoreRow = DataStore.Find("location", Function(x) Same(x("District"), district) AndAlso Same(x("No"), h("Site")))
+                lines.Add(QuickViewLine("01", "07", 0, "Ship To: " & h("Site").Trim & " " & If(site Is Nothing, "", site("Name").Trim)))
+                lines.Add(QuickViewLine("01", "01", 0, "Requested By: " & h("Requestor").Trim))
+            End If
+
+            Dim amountAt As Integer = lines.Count
+
+            'The requisition's beginning (F) and end (L) messages
+            If h IsNot Nothing Then
+                For Each m As StoreRow In DataStore.FindAll("po_req_msg", Function(x) Same(x("RefDist"), district) AndAlso Same(x("RefYear"), year) AndAlso Same(x("PrNo"), prNo)).
+                                              OrderBy(Function(x) x("Kind").Trim).ThenBy(Function(x) x("SeqNo").Trim)
+                    Dim level As String = If(m("Kind").Trim.ToUpper = "L", "E", "B")
+                    lines.Add(QuickViewLine("01", "02", 0, Fixed.Left(m("MsgId").Trim, 6) & " " & level))
+                    Dim msg As StoreRow = DataStore.Find("d_msg_library", Function(x) Same(x("District"), district) AndAlso Same(x("MsgId"), m("MsgId")))
+                    If msg Is Nothing Then Continue For
+                    For Each t As String In msg("Text").Split(ControlChars.Lf)
+                        lines.Add(QuickViewLine("01", "03", 0, Fixed.Left(m("MsgId").Trim, 6) & " " & level & " " & t.TrimEnd))
+                    Next
+                Next
+            End If
+
+            'Items
+            Dim total As Decimal = 0D
+            If h IsNot Nothing Then
+                Dim items As List(Of StoreRow) = DataStore.FindAll("po_req_item", Function(x) Same(x("RefDist"), district) AndAlso Same(x("RefYear"), year) AndAlso Same(x("PrNo"), prNo))
+                If items.Count > 0 Then lines.Add(QuickViewLine("02", "00", 0, "Line      Quantity  Unit        Price        Amount"))
+                For Each i As StoreRow In items.OrderBy(Function(x) x("LineNo").Trim)
+                    Dim amount As Decimal = i.Dec("Quantity") * i.Dec("Price") - i.Dec("DiscountAmt")
+                    total += amount
+                    Dim line As Integer = i.Int("LineNo")
+                    lines.Add(QuickViewLine("02", "01", line, Fixed.Zero(line, 4) & "  " & Fixed.Right(i.Dec("Quantity").ToString("0.##", Inv), 12) & "  " &
+                                                             Fixed.Left(i("UnitIssue").Trim, 4) & Fixed.Right(Money(i.Dec("Price")), 13) & Fixed.Right(Money(amount), 14)))
+                    For Each d As StoreRow In DataStore.FindAll("po_req_desc", Function(x) Same(x("RefDist"), district) AndAlso Same(x("RefYear"), year) AndAlso
+                                                                                     Same(x("PrNo"), prNo) AndAlso Same(x("LineNo"), i("LineNo"))).OrderBy(Function(x) x("Seq").Trim)
+                        lines.Add(QuickViewLine("02", "03", line, "      " & d("Desc").Trim))
+                    Next
+                Next
+            End If
+
+            'Account lines: the PO's, else the requisition's
+            Dim accounts As New List(Of String)
+            If po IsNot Nothing Then
+                Dim poTotal As Decimal = 0D
+                For Each d As StoreRow In DataStore.FindAll("po_detail", Function(x) Same(x("PohxDist"), district) AndAlso Same(x("PohxYear"), year) AndAlso Same(x("PohxNo"), po("PohxNo"))).
+                                              OrderBy(Function(x) x("PodxAtLine").Trim)
+                    poTotal += d.Dec("PodxAtAmt")
+                    accounts.Add(Fixed.Zero(d("PodxAtLine"), 4) & "  " & Fixed.Left(d("PodxAtAcctclass").Trim, 30) & Fixed.Right(Money(d.Dec("PodxAtAmt")), 14) & "  " & d("PodxAtStat").Trim)
+                Next
+                If h Is Nothing Then total = poTotal
+            Else
+                For Each e As StoreRow In DataStore.FindAll("d_req_enc", Function(x) Same(x("RqeDist"), district) AndAlso Same(x("RqeYear"), year) AndAlso Same(x("RqeNo"), prNo)).
+                                              OrderBy(Function(x) x("RqeSeqNo").Trim.PadLeft(4, "0"c))
+                    accounts.Add(Fixed.Zero(e("RqeSeqNo"), 4) & "  " & Fixed.Left(e("RqeAcctclass").Trim, 30) & Fixed.Right(Money(e.Dec("RqeAmount")), 14))
+                Next
+            End If
+            lines.Insert(amountAt, QuickViewLine("01", "01", 0, "Amount: " & Money(total)))
+            If accounts.Count > 0 Then
+                lines.Add(QuickViewLine("03", "00", 0, "Line  Account" & Space(25) & "        Amount  St"))
+                For n As Integer = 0 To accounts.Count - 1
+                    lines.Add(QuickViewLine("03", "01", n + 1, accounts(n)))
+                Next
+            End If
+
+            reply.SendRecords(lines, QuickViewRecordSize)
+        End Sub
+#End Region
+
+#Region "Profiles (12/04), absence (03/14), users (02/05)"
+        ''' <summary>The user's USERSEC string of a security id (usersec.tsv), "" when none.</summary>
+        Private Shared Function UserSecurity(ByVal userName As String, ByVal secId As String) As String
+            Dim r As StoreRow = DataStore.Find("usersec", Function(x) Same(x("UserName"), userName) AndAlso Same(x("SecId"), secId))
+            Return If(r Is Nothing, "", r("Value"))
+        End Function
+
+        ''' <summary>
+        ''' 12/04: switch to one of the user's three purchasing profiles. Criteria: the profile
+        ''' number (1-3). The profiles are in the user's GUIPURCH security (columns 5-9 profile 1;
+        ''' 15 Y and 16-20 profile 2; 21 Y and 22-26 profile 3, five digits each). Reply: the
+        ''' profile's five option digits, or an error when the profile is not enabled.
+        ''' </summary>
+        <ServerCommand("*", "12", "04")>
+        Public Shared Sub SwitchProfile(ByVal req As ServerRequest, ByVal reply As ServerReply)
+            Dim profile As String = req.Crit(1, 1)
+            Dim guipurch As String = UserSecurity(req.UserName, "GUIPURCH").PadRight(60)
+            Dim settings As String = ""
+            Dim enabled As Boolean = False
+            Select Case profile
+                Case "1"
+                    settings = guipurch.Substring(4, 5)
+                    enabled = True
+                Case "2"
+                    settings = guipurch.Substring(15, 5)
+                    enabled = (guipurch.Substring(14, 1) = "Y")
+                Case "3"
+                    settings = guipurch.Substring(21, 5)
+                    enabled = (guipurch.Substring(20, 1) = "Y")
+            End Select
+            If Not enabled OrElse Not settings.All(Function(c) Char.IsDigit(c)) Then
+                reply.SendError("Profile " & profile & " is not set up for user " & req.UserName & ".")
+                Return
+            End If
+            reply.SendRecords({settings}, 5)
+        End Sub
+
+        ''' <summary>
+        ''' 03/14: the logged-on user's absence (route_users: Absent, AbsentNotify, AbsentEnds).
+        ''' Criteria: 1 "Y" = update, district 2-3, absent 12 (Y/N), notify 13 (Y/N), end date 14-23
+        ''' (MM/DD/YYYY, blank = none). Reply to a read: absent (1), notify (1), end date (10,
+        ''' MM/dd/yyyy); to an update: the stored values the same way.
+        ''' </summary>
+        <ServerCommand("*", "03", "14")>
+        Public Shared Sub Absence(ByVal req As ServerRequest, ByVal reply As ServerReply)
+            Dim district As String = req.Crit(2, 2)
+            Dim u As StoreRow = RouteUser(district, req.UserName)
+            If u Is Nothing Then
+                reply.SendError("User " & req.UserName & " does not take part in routing in district " & district & ".")
+                Return
+            End If
+            If req.Crit(1, 1) = "Y" Then
+                Dim absent As String = req.Crit(12, 1).ToUpper
+                Dim notify As String = req.Crit(13, 1).ToUpper
+                Dim endText As String = req.Crit(14, 10)
+                Dim ends As Date
+                If (absent <> "Y" AndAlso absent <> "N") OrElse (notify <> "Y" AndAlso notify <> "N") Then
+                    reply.SendError("Absent and Notify must be Y or N.")
+                    Return
+                End If
+                If endText <> "" AndAlso Not Date.TryParseExact(endText, "MM/dd/yyyy", Inv, DateTimeStyles.None, ends) Then
+                    reply.SendError("The end date " & endText & " is not a date.")
+                    Return
+                End If
+                If absent = "N" AndAlso endText <> "" Then
+                    reply.SendError("An End Date cannot be entered if the Absent value is No.")
+                    Return
+                End If
+                DataStore.Update("route_users", Function(x) x Is u, Sub(x)
+                                                                        x("Absent") = absent
+                                                                        x("AbsentNotify") = notify
+                                                                        x("AbsentEnds") = If(endText = "", "", ends.ToString("yyyyMMdd", Inv))
+                                                                    End Sub)
+            End If
+            reply.SendRecords({Fixed.Left(u("Absent").Trim, 1) & Fixed.Left(u("AbsentNotify").Trim, 1) & Fixed.Left(ShowDate(u("AbsentEnds")), 10)}, 12)
+        End Sub
+
+        ''' <summary>
+        ''' 02/05 (GLRQCM): the users who take part in routing in the district (View Users Queues).
+        ''' Criteria: district (2). Reply: 48-character records: district (2), user (16), name (30).
+        ''' </summary>
+        <ServerCommand("GLRQCM", "02", "05")>
+        Public Shared Sub GetRoutingUsers(ByVal req As ServerRequest, ByVal reply As ServerReply)
+            Dim district As String = req.Crit(1, 2)
+            Dim records As New List(Of String)
+            For Each u As StoreRow In DataStore.FindAll("route_users", Function(x) Same(x("District"), district)).OrderBy(Function(x) x("UserName").Trim)
+                records.Add(Fixed.Zero(district, 2) & Fixed.Left(u("UserName").Trim, 16) & Fixed.Left(u("FullName").Trim, 30))
+            Next
+            reply.SendRecords(records, 48)
+        End Sub
+#End Region
+
+#Region "Pseudo codes (18/03) and the CSSF option (10/03)"
+        ''' <summary>
+        ''' 18/03 (GLD): the account a pseudo code stands for (pseudo_codes.tsv). Criteria: district
+        ''' (2), year (2), pseudo code (12). Reply: one message (status 03, the end the caller waits
+        ''' for) of the criteria (16), 7 blanks, the account's length (4) and the account (50); only
+        ''' the status when the code is not stored or its account is not an active account of the
+        ''' year.
+        ''' </summary>
+        <ServerCommand("*", "18", "03")>
+        Public Shared Sub ResolvePseudoCode(ByVal req As ServerRequest, ByVal reply As ServerReply)
+            Dim district As String = req.Crit(1, 2)
+            Dim year As String = req.Crit(3, 2)
+            Dim code As String = req.Crit(5, 12)
+            Dim p As StoreRow = DataStore.Find("pseudo_codes", Function(x) Same(x("District"), district) AndAlso Same(x("Year"), year) AndAlso Same(x("PseudoCode"), code))
+            Dim account As StoreRow = Nothing
+            If p IsNot Nothing Then account = DataStore.Find("account", Function(x) Same(x("District"), district) AndAlso Same(x("Year"), year) AndAlso
+                                                                             x("Account").Trim = p("Account").Trim AndAlso x("Status").Trim.ToUpper = "A")
+            If account Is Nothing Then
+                reply.Message("03", "", 0, 0)
+                Return
+            End If
+            Dim acct As String = account("Account").Trim
+            reply.Message("03", Fixed.Left(req.Crit(1, 16).PadRight(16), 16) & Space(7) & Fixed.Zero(acct.Length, 4) & Fixed.Left(acct, 50), 77, 1)
+        End Sub
+
+        ''' <summary>
+        ''' 10/03 (AP): the CSSF option record (cssf_option.tsv): the range of GL objects whose
+        ''' budget is not verified (GlBeg, GlEnd).
+        ''' </summary>
+        <ServerCommand("*", "10", "03")>
+        Public Shared Sub GetCSSFOption(ByVal req As ServerRequest, ByVal reply As ServerReply)
+            Dim records As New List(Of String)
+            For Each r As StoreRow In DataStore.Rows("cssf_option")
+                Dim o As New CSSF_OPTION("Initialize")
+                o.GlBeg = r("GlBeg").Trim
+                o.GlEnd = r("GlEnd").Trim
+                records.Add(o.AsString(req.DataType))
+            Next
+            reply.SendRecords(records, CSSF_OPTION.GetSize(req.DataType))
         End Sub
 #End Region
 
