@@ -422,9 +422,9 @@ Partial Public Class Requisition
                     For i As Integer = 0 To UBound(_RQERecord)
                         Dim NewACC As New PO_DETAIL("Initialize")
                         With NewACC
-                            ' Numbered from zero: three lines give "0000", "0001", "0002". Item
-                            ' renumbering starts at "0001".
-                            .PodxAtLine = i.ToString.PadLeft(4, "0"c)
+                            ' Numbered from one like the account lines of the items (AcctLine
+                            ' "0001", "0002", ...), which ComputeAccountTotals matches them by.
+                            .PodxAtLine = (i + 1).ToString.PadLeft(4, "0"c)
                             .PodxAtAcctclass = _RQERecord(i).RqeAcctclass
                             .PodxAtAmt = _RQERecord(i).RqeAmount
                             .PodxAtStat = ""                          '*2.4.1.17    2/23/2006     TTS#929

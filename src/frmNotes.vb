@@ -732,10 +732,9 @@ Public Class frmNotes
             Next iICount
 
             ' Build grid to print
-            If _NoteResults.Length > 1 Then
-                ' This adds one row fewer than there are records, while the loop below writes rows
-                ' 0 to UBound. Row 0 must therefore already exist. A single record adds no rows.
-                grdPrintGrid.AddRow(UBound(_NoteResults))
+            If _NoteResults.Length > 0 Then
+                ' One row for each record, as the loop below writes rows 0 to UBound.
+                grdPrintGrid.AddRow(_NoteResults.Length)
             End If
             ' The print grid gets one row per record, including blank separator records, with its
             ' sequence number. It is not grouped like grdNotes.

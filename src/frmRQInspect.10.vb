@@ -171,9 +171,9 @@ Partial Public Class frmRQInspect
         If DirectCast(Me.Owner, frmMain).MainMode = frmMain.LayoutMode.Requisition Then
             CurrentReq.RequisitionRecord(DirectCast(Me.Owner, frmMain).ReqSelectedDist, DirectCast(Me.Owner, frmMain).ReqSelectedFY, DirectCast(Me.Owner, frmMain).ReqGridSelectedReq, DirectCast(Me.Owner, frmMain).ReqGridSelectedPO)
         Else
-            ' In queue mode the user's own district and year are used, and "000000" stands for no
-            ' PO. GetPDFFiles treats the same value as no PO.
-            CurrentReq.RequisitionRecord(UserDiNo, UserYear, DirectCast(Me.Owner, frmMain).QueueSelectedReq, "000000")
+            ' In queue mode the user's own district and the year the queue shows are used, and
+            ' "000000" stands for no PO. GetPDFFiles treats the same value as no PO.
+            CurrentReq.RequisitionRecord(UserDiNo, DirectCast(Me.Owner, frmMain).QueueCurrentYear, DirectCast(Me.Owner, frmMain).QueueSelectedReq, "000000")
         End If
 
         'display message

@@ -28,7 +28,7 @@ Partial Public Class frmRQInspect
     ''' </summary>
     Private Sub HandleTimeout(ByVal sender As Object)
         Try
-            RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessDatabaseReturn
+            RemoveHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf ProcessDatabaseReturn
         Catch
         End Try
         Try

@@ -165,7 +165,7 @@ Public Class frmSecurity
         SaveCustomSettings.LoadFormSettings(Me, 809, 707, "")
     End Sub
 
-    Private Sub tsbPrintForm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbPrintForm.Click
+    Private Sub tsbPrintForm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbPrintForm.Click, tsbPrintGrid.Click, mnuPrint.Click
         PrintForm()
     End Sub
 

@@ -289,7 +289,7 @@ Public Class frmUploadFileChange
     Private Sub LoadSettings()
 
         'Loading Form Control Settings 
-        LoadFormSettings(Me, 579, 131, "")
+        LoadFormSettings(Me, 626, 274, "")
 
     End Sub
 

@@ -33,11 +33,32 @@ Public Class ChangeOrderTests
     End Function
 #End Region
 
+    Private Shared Sub Shot(ByVal name As String)
+        Shell("import -window root /tmp/chgjobs-" & name & ".png", AppWinStyle.Hide, True)
+    End Sub
+
     <Fact>
     Public Sub Scratch()
+        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
         Dim f As frmChangeOrder = OpenChangeOrder("000501")
-        Threading.Thread.Sleep(1500)
-        Shell("import -window root /tmp/chgjobs-shot.png", AppWinStyle.Hide, True)
+        For Each item As String In Environment.GetEnvironmentVariable("CHG_ITEMS").Split(","c)
+            Dim mi As ToolStripMenuItem = CType(CallByName(f, item, CallType.Get), ToolStripMenuItem)
+            TestSupport.BeginOnUi(Sub() mi.PerformClick())
+            Threading.Thread.Sleep(2500)
+            Shot(item)
+            TestSupport.OnUi(Sub()
+                                 For Each o As Form In Application.OpenForms.Cast(Of Form).ToList
+                                     If o IsNot f AndAlso o IsNot _Program.MainForm Then
+                                         Try
+                                             o.GetType.GetField("_IsDirty", BindingFlags.Instance Or BindingFlags.NonPublic)?.SetValue(o, False)
+                                         Catch
+                                         End Try
+                                         o.Close()
+                                     End If
+                                 Next
+                             End Sub)
+            Threading.Thread.Sleep(500)
+        Next
         TestSupport.OnUi(Sub() f.Close())
     End Sub
 

@@ -471,22 +471,9 @@ Namespace TELTANORSystem.AppServer
             Return list
         End Function
 
-        Private Shared Function POHeaderRow(ByVal district As String, ByVal year As String, ByVal poNo As String) As StoreRow
-            Return DataStore.Find("po_header", Function(x) Same(x("PohxDist"), district) AndAlso Same(x("PohxYear"), year) AndAlso Same(x("PohxNo"), poNo))
-        End Function
-
-        ''' <summary>The stored PO header that goes with a requisition (by its PO number, else its own), or Nothing.</summary>
-        Private Shared Function StoredPOHeader(ByVal key As ReqKey, ByVal h As StoreRow) As StoreRow
-            If h IsNot Nothing AndAlso Not IsZero(h("PoNo")) Then
-                Dim po As StoreRow = POHeaderRow(key.District, key.Year, h("PoNo"))
-                If po IsNot Nothing Then Return po
-            End If
-            Return DataStore.Find("po_req_poh", Function(x) key.Matches(x, "RefDist", "RefYear", "PrNo"))
-        End Function
-
         ''' <summary>The stored PO account lines that go with a requisition, by line.</summary>
         Private Shared Function StoredPODetails(ByVal key As ReqKey, ByVal h As StoreRow) As List(Of StoreRow)
-            If h IsNot Nothing AndAlso Not IsZero(h("PoNo")) AndAlso POHeaderRow(key.District, key.Year, h("PoNo")) IsNot Nothing Then
+            If h IsNot Nothing AndAlso Not IsZero(h("PoNo")) AndAlso POHandlers.POHeaderRow(key.District, key.Year, h("PoNo")) IsNot Nothing Then
                 Return DataStore.FindAll("po_detail", Function(x) Same(x("PohxDist"), key.District) AndAlso Same(x("PohxYear"), key.Year) AndAlso Same(x("PohxNo"), h("PoNo"))).
                     OrderBy(Function(x) x("PodxAtLine").Trim).ToList
             End If
@@ -550,18 +537,23 @@ Namespace TELTANORSystem.AppServer
                 sb.Append(Segment("RQE", e.AsString(dataType)))
             Next
 
-            Dim poh As StoreRow = StoredPOHeader(key, h)
-            If poh IsNot Nothing Then
-                Dim details As List(Of StoreRow) = StoredPODetails(key, h)
-                Dim ph As PO_HEADER = RowToRecord(Of PO_HEADER)(poh)
-                ph.PohxDist = key.District
-                ph.PohxYear = key.Year
-                If ph.PohxNo.Trim = "" Then ph.PohxNo = Fixed.Zero(h("PoNo"), 6)
-                ph.PohxAtiMax = details.Count
-                sb.Append(Segment("POH", ph.AsString(dataType)))
-                For Each r As StoreRow In details
-                    sb.Append(Segment("POD", RowToRecord(Of PO_DETAIL)(r).AsString(dataType)))
-                Next
+            Dim poSegments As String = If(IsZero(h("PoNo")), "", POHandlers.POSegments(key.District, key.Year, Fixed.Zero(h("PoNo"), 6), dataType))
+            If poSegments <> "" Then
+                sb.Append(poSegments)
+            Else
+                Dim poh As StoreRow = DataStore.Find("po_req_poh", Function(x) key.Matches(x, "RefDist", "RefYear", "PrNo"))
+                If poh IsNot Nothing Then
+                    Dim details As List(Of StoreRow) = StoredPODetails(key, h)
+                    Dim ph As PO_HEADER = RowToRecord(Of PO_HEADER)(poh)
+                    ph.PohxDist = key.District
+                    ph.PohxYear = key.Year
+                    If ph.PohxNo.Trim = "" Then ph.PohxNo = "000000"
+                    ph.PohxAtiMax = details.Count
+                    sb.Append(Segment("POH", ph.AsString(dataType)))
+                    For Each r As StoreRow In details
+                        sb.Append(Segment("POD", RowToRecord(Of PO_DETAIL)(r).AsString(dataType)))
+                    Next
+                End If
             End If
 
             Dim accts As List(Of StoreRow) = DataStore.FindAll("po_req_acct", Function(x) key.Matches(x, "RefDist", "RefYear", "PrNo")).
@@ -604,7 +596,7 @@ Namespace TELTANORSystem.AppServer
         ''' cancelling and add columns; the PO header and lines go to po_header/po_detail when the
         ''' requisition has a PO number, else to po_req_poh/po_req_pod.
         ''' </summary>
-        Private Shared Sub StoreSegments(ByVal key As ReqKey, ByVal segments As List(Of KeyValuePair(Of String, String)), ByVal dataType As String)
+        Public Shared Sub StoreSegments(ByVal key As ReqKey, ByVal segments As List(Of KeyValuePair(Of String, String)), ByVal dataType As String)
             Dim h As StoreRow = HeaderRow(key)
             Dim isNew As Boolean = h Is Nothing
             If isNew Then h = DataStore.NewRow("po_req_header")
@@ -680,7 +672,7 @@ Namespace TELTANORSystem.AppServer
                 ph.PohxReqNo = key.PrNo
                 If poNo <> "" Then
                     ph.PohxNo = poNo
-                    Dim po As StoreRow = POHeaderRow(key.District, key.Year, poNo)
+                    Dim po As StoreRow = POHandlers.POHeaderRow(key.District, key.Year, poNo)
                     If po Is Nothing Then
                         DataStore.Add("po_header", NewRecordRow("po_header", ph))
                     Else
@@ -749,7 +741,7 @@ Namespace TELTANORSystem.AppServer
 
         ''' <summary>
         ''' Puts a requisition on the route of its routing group (req_route_group): one row a step of
-        ''' series 01, the first waiting from today, the others pending. Rows of an earlier route are
+        ''' series 01 (Rule = the group), the first waiting from today, the others pending. Rows of an earlier route are
         ''' dropped. Nothing happens when the group has no steps.
         ''' </summary>
         Public Shared Sub StartRoute(ByVal key As ReqKey, ByVal group As String)
@@ -773,31 +765,10 @@ Namespace TELTANORSystem.AppServer
                 r("WaitDate") = If(n = 1, Today8(), "")
                 r("Referred") = "N"
                 r("ReferredBack") = "N"
+                r("Rule") = s("Group").Trim
                 DataStore.Rows("route").Add(r)
             Next
             DataStore.Save("route")
-            SyncQueueCode(key)
-        End Sub
-
-        ''' <summary>
-        ''' Approves the waiting step as the user with the comment and sets the next pending step of
-        ''' the route waiting; when none is left the requisition leaves the queues.
-        ''' </summary>
-        Public Shared Sub ApproveWaitingStep(ByVal key As ReqKey, ByVal userName As String, ByVal comment As String)
-            Dim w As StoreRow = WaitingStep(key)
-            If w IsNot Nothing Then
-                w("Status") = "A"
-                w("ActionUser") = userName
-                w("ActionDate") = Today8()
-                If comment <> "" Then w("Comment") = comment
-                Dim nextStep As StoreRow = RouteOf(key).Where(Function(x) x("Status").Trim.ToUpper = "P").
-                                           OrderBy(Function(x) x("Series").Trim).ThenBy(Function(x) x("Seq").Trim).ThenBy(Function(x) x("Suffix").Trim).FirstOrDefault
-                If nextStep IsNot Nothing Then
-                    nextStep("Status") = "W"
-                    nextStep("WaitDate") = Today8()
-                End If
-                DataStore.Save("route")
-            End If
             SyncQueueCode(key)
         End Sub
 
@@ -814,67 +785,13 @@ Namespace TELTANORSystem.AppServer
 #Region "Assign PO (05/16)"
         ''' <summary>A PO of the district and year is on file (po_header).</summary>
         Public Shared Function POExists(ByVal district As String, ByVal year As String, ByVal poNo As String) As Boolean
-            Return POHeaderRow(district, year, poNo) IsNot Nothing
+            Return POHandlers.POHeaderRow(district, year, poNo) IsNot Nothing
         End Function
 
-        ''' <summary>The next free PO number from the district's counter PO.</summary>
-        Public Shared Function NextPONumber(ByVal district As String, ByVal year As String) As String
-            Dim n As String
-            Do
-                n = Fixed.Zero(DataStore.NextNumber(Fixed.Zero(district, 2), "PO"), 6)
-            Loop While POExists(district, year, n)
-            Return n
-        End Function
-
-        ''' <summary>
-        ''' Makes the requisition's purchase order poNo: the header gets the number, po_header a row
-        ''' (from the requisition's own PO header when it has one) and po_detail its account lines
-        ''' (its PO account lines, else its encumbrance lines).
-        ''' </summary>
-        Public Shared Sub CreatePO(ByVal key As ReqKey, ByVal poNo As String)
-            Dim h As StoreRow = HeaderRow(key)
-            Dim own As StoreRow = DataStore.Find("po_req_poh", Function(x) key.Matches(x, "RefDist", "RefYear", "PrNo"))
-            Dim ph As PO_HEADER = If(own Is Nothing, New PO_HEADER("Initialize"), RowToRecord(Of PO_HEADER)(own))
-            ph.PohxDist = key.District
-            ph.PohxYear = key.Year
-            ph.PohxNo = poNo
-            ph.PohxReqNo = key.PrNo
-            If ph.PohxDesc.Trim = "" Then ph.PohxDesc = h("BoardDesc")
-            ph.PohxDate = Date.Today
-            ph.PohxDateEnt = Date.Today
-            If ph.PohxType.Trim = "" Then ph.PohxType = h("PoType").Trim
-            If IsZero(ph.PohxVeNo) Then ph.PohxVeNo = Fixed.Zero(h("RemoteVeNo"), 6)
-            If ph.PohxVeAddrNo.Trim = "" Then ph.PohxVeAddrNo = h("RemoteVeAddrNo").Trim
-            If ph.PohxApprovedFlag.Trim = "" Then ph.PohxApprovedFlag = "Y"
-
-            Dim lines As New List(Of PO_DETAIL)
-            Dim ownLines As List(Of StoreRow) = DataStore.FindAll("po_req_pod", Function(x) key.Matches(x, "RefDist", "RefYear", "PrNo")).OrderBy(Function(x) x("PodxAtLine").Trim).ToList
-            If ownLines.Count > 0 Then
-                lines.AddRange(ownLines.Select(Function(x) RowToRecord(Of PO_DETAIL)(x)))
-            Else
-                For Each e As StoreRow In DataStore.FindAll("d_req_enc", Function(x) key.Matches(x, "RqeDist", "RqeYear", "RqeNo") AndAlso x("RqeAcctclass").Trim <> "").OrderBy(Function(x) x.Int("RqeSeqNo"))
-                    Dim d As New PO_DETAIL("Initialize")
-                    d.PodxAtLine = Fixed.Zero(lines.Count + 1, 4)
-                    d.PodxAtAcctclass = e("RqeAcctclass").Trim
-                    d.PodxAtAmt = e.Dec("RqeAmount")
-                    d.PodxAtStat = "OP"
-                    lines.Add(d)
-                Next
-            End If
-            ph.PohxAtiMax = lines.Count
-
-            DataStore.Delete("po_req_poh", Function(x) key.Matches(x, "RefDist", "RefYear", "PrNo"))
-            DataStore.Delete("po_req_pod", Function(x) key.Matches(x, "RefDist", "RefYear", "PrNo"))
-            DataStore.Delete("po_header", Function(x) Same(x("PohxDist"), key.District) AndAlso Same(x("PohxYear"), key.Year) AndAlso Same(x("PohxNo"), poNo))
-            DataStore.Delete("po_detail", Function(x) Same(x("PohxDist"), key.District) AndAlso Same(x("PohxYear"), key.Year) AndAlso Same(x("PohxNo"), poNo))
-            DataStore.Add("po_header", NewRecordRow("po_header", ph))
-            For Each d As PO_DETAIL In lines
-                DataStore.Add("po_detail", NewRecordRow("po_detail", d, "PohxDist", key.District, "PohxYear", key.Year, "PohxNo", poNo))
-            Next
-            h("PoNo") = poNo
-            h("PoRefDist") = key.District
-            h("PoRefYear") = key.Year
-            DataStore.Save("po_req_header")
+        ''' <summary>A remote requisition (Status R) is released to purchasing with its PO: RemoteReqStatus R.</summary>
+        Private Shared Sub ReleaseWithPO(ByVal key As ReqKey)
+            DataStore.Update("po_req_header", Function(x) key.Matches(x, "RefDist", "PrRefYear", "PrNo") AndAlso x("Status").Trim.ToUpper = "R" AndAlso Not IsCancelled(x),
+                             Sub(x) x("RemoteReqStatus") = "R")
         End Sub
 
         ''' <summary>
@@ -899,9 +816,10 @@ Namespace TELTANORSystem.AppServer
         ''' year, requisition, site), "Y" at 15 to verify only, "Y" at 16 for a number chosen by hand
         ''' at 17-22 (else the district's counter PO gives it). Verify refuses a requisition that is
         ''' missing, cancelled, a draft, not the user's, already has a PO, or waits in a queue that
-        ''' does not assign POs. The assignment makes the PO (po_header/po_detail), approves the
-        ''' waiting step and moves the requisition on. Reply: 01, 02 (the criteria to 49, the PO
-        ''' number at 50-55), 03; or 04 with the reason.
+        ''' does not assign POs. The assignment is POHandlers.AssignPO (the PO made from the
+        ''' requisition, its waiting step approved, as the queue's assign PO does); a remote
+        ''' requisition is then released with it (RemoteReqStatus R). Reply: 01, 02 (the criteria
+        ''' to 49, the PO number at 50-55), 03; or 04 with the reason.
         ''' </summary>
         <ServerCommand("*", "05", "16")>
         Public Shared Sub AssignPO(ByVal req As ServerRequest, ByVal reply As ServerReply)
@@ -927,18 +845,14 @@ Namespace TELTANORSystem.AppServer
                 Return
             End If
 
-            Dim poNo As String
-            If req.Crit(16, 1) = "Y" Then
-                poNo = Fixed.Zero(req.Crit(17, 6), 6)
-                If IsZero(poNo) OrElse POExists(key.District, key.Year, poNo) Then
-                    reply.SendError("Error: Manually selected PO Number is already in use (" & poNo & ").")
-                    Return
-                End If
-            Else
-                poNo = NextPONumber(key.District, key.Year)
+            Dim errorText As String = ""
+            Dim poNo As String = POHandlers.AssignPO(key.District, key.Year, key.PrNo, If(req.Crit(16, 1) = "Y", req.Crit(17, 6), ""), req.UserName, errorText,
+                                                     New List(Of String) From {"PO assigned"})
+            If poNo = "" Then
+                reply.SendError(errorText)
+                Return
             End If
-            CreatePO(key, poNo)
-            ApproveWaitingStep(key, req.UserName, "PO " & poNo & " assigned")
+            ReleaseWithPO(key)
             reply.Start(55)
             reply.Data({Fixed.Left(req.Criteria, 49) & poNo}, 55)
             reply.Done(55)
@@ -955,7 +869,8 @@ Namespace TELTANORSystem.AppServer
 
         ''' <summary>
         ''' 05/03: one requisition. Criteria: district 1-2, year 3-4, requisition 5-14 (zero-filled;
-        ''' zero to look it up by the PO number at 15-24). Reply: 01, one 02 message holding the
+        ''' zero to look it up by the PO number at 15-24: the PO's requisition, or the PO's segments
+        ''' alone when it has none; 04 "Purchase Order ... not found"). Reply: 01, one 02 message holding the
         ''' segment block (RequisitionSegments; its strRec_Size is the block's length), 03; or 04
         ''' "not on file" (the number is free).
         ''' </summary>
@@ -969,7 +884,20 @@ Namespace TELTANORSystem.AppServer
             If Not IsZero(prNo) Then
                 h = HeaderRow(New ReqKey(district, year, prNo))
             ElseIf Not IsZero(poNo) Then
-                h = DataStore.Find("po_req_header", Function(x) Same(x("RefDist"), district) AndAlso Same(x("PrRefYear"), year) AndAlso Same(x("PoNo"), poNo))
+                ' By the PO: its requisition (po_header.PohxReqNo), or the PO alone when it has none.
+                Dim po As StoreRow = POHandlers.POHeaderRow(district, year, Fixed.Zero(poNo, 6))
+                If po Is Nothing Then
+                    reply.SendError("Purchase Order " & Fixed.Zero(poNo, 6) & " not found")
+                    Return
+                End If
+                If Not IsZero(po("PohxReqNo")) Then h = HeaderRow(New ReqKey(district, year, po("PohxReqNo")))
+                If h Is Nothing Then
+                    Dim poBlock As String = POHandlers.POSegments(district, year, Fixed.Zero(poNo, 6), req.DataType)
+                    reply.Start(poBlock.Length)
+                    reply.Message("02", poBlock, poBlock.Length, 1)
+                    reply.Done(poBlock.Length)
+                    Return
+                End If
             End If
             If h Is Nothing Then
                 reply.SendError("Requisition " & Fixed.Zero(prNo, 6) & " is not on file for district " & district & " year " & year & ".")
@@ -1137,7 +1065,11 @@ Namespace TELTANORSystem.AppServer
                     Dim poNo As String = ""
                     If pending.Segments.Any(Function(s) s.Key = "POH") Then
                         If IsZero(header.PoNo) Then
-                            poNo = NextPONumber(key.District, key.Year)
+                            If Not POHandlers.AutoNumbersPOs(key.District, key.Year) Then
+                                reply.SendError("Error: Could not automatically assign PO number; enter the PO number.")
+                                Return
+                            End If
+                            poNo = POHandlers.NextPONumber(key.District, key.Year)
                         ElseIf POExists(key.District, key.Year, header.PoNo) Then
                             reply.SendError("PO number " & Fixed.Zero(header.PoNo, 6) & " already exists.")
                             Return
@@ -1301,8 +1233,9 @@ Namespace TELTANORSystem.AppServer
             End If
             If Refused(reply, refusal) Then Return
             If req.Crit(15, 1) <> "Y" Then
+                Dim nextQueue As String = ""
                 Do While Not WaitsAtPurchasing(key) AndAlso WaitingStep(key) IsNot Nothing
-                    ApproveWaitingStep(key, req.UserName, "Signed off to purchasing")
+                    If RouteHandlers.ApproveWaitingStep(key.District, key.Year, key.PrNo, New List(Of String) From {"Signed off to purchasing"}, req.UserName, nextQueue) <> "" Then Exit Do
                 Loop
             End If
             Allowed(reply)

@@ -165,7 +165,7 @@ Namespace TELTANORSystem.AppServer
         ''' district's next PO number when it numbers POs automatically. Returns the number, or ""
         ''' with the reason in errorText.
         ''' </summary>
-        Private Shared Function AssignPO(ByVal h As StoreRow, ByVal manualPO As String, ByVal now As Date, ByRef errorText As String) As String
+        Private Shared Function AssignPO(ByVal h As StoreRow, ByVal manualPO As String, ByVal userName As String, ByRef errorText As String) As String
             errorText = ""
             Dim district As String = h("RefDist").Trim
             Dim year As String = h("PrRefYear").Trim
@@ -180,13 +180,13 @@ Namespace TELTANORSystem.AppServer
                     errorText = "Error: Manually selected PO Number is already in use (" & poNo & ")"
                     Return ""
                 End If
-            ElseIf POHandlersBridge.AutoNumbersPO(district, year) Then
-                poNo = POHandlersBridge.NextPONumber(district, year)
+            ElseIf POHandlers.AutoNumbersPOs(district, year) Then
+                poNo = POHandlers.NextPONumber(district, year)
             Else
                 errorText = "Error: Could not automatically assign PO number for requisition " & h("PrNo").Trim
                 Return ""
             End If
-            POHandlersBridge.WritePO(h, poNo, now)
+            POHandlers.WritePO(h, poNo, userName)
             Return poNo
         End Function
 
@@ -217,10 +217,8 @@ Namespace TELTANORSystem.AppServer
             Dim nextStep As StoreRow = NextStepOf(stepRow)
             If nextStep Is Nothing Then
                 Dim errorText As String = ""
-                poNo = AssignPO(h, manualPO, now, errorText)
+                poNo = AssignPO(h, manualPO, userName, errorText)
                 If poNo = "" Then Return errorText
-                Dim assigned As String = poNo
-                DataStore.Update("po_req_header", Function(x) x Is h, Sub(x) x("PoNo") = assigned)
             End If
             nextQueue = Advance(stepRow, nextStep, comments, userName, now)
             Return ""
@@ -1216,43 +1214,6 @@ Namespace TELTANORSystem.AppServer
         End Sub
 #End Region
 
-    End Class
-
-    ''' <summary>
-    ''' The PO side of an approval at a requisition's last step, until the PO area's handlers offer it:
-    ''' whether the district numbers POs itself, its next number, and the PO written from the requisition.
-    ''' </summary>
-    Friend NotInheritable Class POHandlersBridge
-        Private Sub New()
-        End Sub
-
-        ''' <summary>district_years.AutoNumberPO = Y when the district numbers its POs itself.</summary>
-        Public Shared Function AutoNumbersPO(ByVal district As String, ByVal year As String) As Boolean
-            Dim d As StoreRow = DataStore.Find("district_years", Function(x) MainHandlers.Same(x("District"), district) AndAlso MainHandlers.Same(x("YrNo"), year))
-            Return d IsNot Nothing AndAlso d("AutoNumberPO").Trim.ToUpper = "Y"
-        End Function
-
-        ''' <summary>The district's next PO number (counter PO), six digits.</summary>
-        Public Shared Function NextPONumber(ByVal district As String, ByVal year As String) As String
-            Return Fixed.Zero(DataStore.NextNumber(district, "PO"), 6)
-        End Function
-
-        ''' <summary>Writes the PO header of the requisition.</summary>
-        Public Shared Sub WritePO(ByVal h As StoreRow, ByVal poNo As String, ByVal now As Date)
-            Dim po As StoreRow = DataStore.NewRow("po_header")
-            po("PohxDist") = h("RefDist").Trim
-            po("PohxYear") = h("PrRefYear").Trim
-            po("PohxNo") = poNo
-            po("PohxReqNo") = h("PrNo").Trim
-            po("PohxDesc") = h("BoardDesc").Trim
-            po("PohxDate") = now.ToString("yyyyMMdd", CultureInfo.InvariantCulture)
-            po("PohxDateEnt") = po("PohxDate")
-            po("PohxApprovedFlag") = "Y"
-            po("PohxType") = h("PoType").Trim
-            po("PohxVeNo") = h("RemoteVeNo").Trim
-            po("PohxVeAddrNo") = h("RemoteVeAddrNo").Trim
-            DataStore.Add("po_header", po)
-        End Sub
     End Class
 
 End Namespace

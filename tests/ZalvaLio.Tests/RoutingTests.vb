@@ -1,0 +1,533 @@
+' The approval, routing, notes and attachment jobs, run from the program's start through its menu
+' items and the dialogs they open: approve (with a note), refer, re-route, show, approval notes,
+' repair a lost route, list waiting, the notes and the attachments (an uploaded file downloads back
+' byte for byte); then the rules those jobs rest on and the mistakes their code checks for.
+
+Imports System.IO
+Imports System.Reflection
+Imports TELTANORSystem.AppServer
+Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
+
+Public Class RoutingTests
+    Implements IClassFixture(Of ProgramFixture)
+
+    Private ReadOnly _Program As ProgramFixture
+
+    Public Sub New(ByVal program As ProgramFixture)
+        _Program = program
+        ' Each test starts on the user's own queue, read again from the store.
+        TestSupport.OnUi(Sub()
+                             modGlobal.strSuperuserQueue = ""
+                             Main.tsbQueueMgt.PerformClick()
+                             Invoke(Main, "RefreshQueue")
+                         End Sub)
+    End Sub
+
+    Private ReadOnly Property Main As frmMain
+        Get
+            Return _Program.MainForm
+        End Get
+    End Property
+
+#Region "Helpers"
+    Private Shared Function Invoke(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Dim m As MethodInfo = target.GetType.GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
+            First(Function(x) x.Name = name AndAlso x.GetParameters.Length = args.Length)
+        Return m.Invoke(target, args)
+    End Function
+
+    Private Shared Function Field(Of T)(ByVal target As Object, ByVal name As String) As T
+        Return CType(target.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(target), T)
+    End Function
+
+    Private Function QueueReqs() As List(Of String)
+        Return TestSupport.OnUi(Function() Enumerable.Range(0, Main.grdQueueResults.RowCount).
+                                              Select(Function(i) CStr(Main.grdQueueResults.GetCellValue(2, i)).Trim).ToList)
+    End Function
+
+    ''' <summary>Checks the queue row of the requisition (and clears the others).</summary>
+    Private Sub CheckQueueRow(ByVal prNo As String)
+        TestSupport.OnUi(Sub()
+                             Dim grid = Main.grdQueueResults
+                             For i As Integer = 0 To grid.RowCount - 1
+                                 grid.SetCellValue(0, i, CStr(grid.GetCellValue(2, i)).Trim = prNo)
+                             Next
+                             grid.EndEdit()
+                         End Sub)
+        Assert.Contains(prNo, QueueReqs())
+    End Sub
+
+    ''' <summary>Shows the queue of another queue (Select Processing Queue, JBUYER is a routing superuser).</summary>
+    Private Sub ShowQueue(ByVal queue As String)
+        TestSupport.OnUi(Sub()
+                             modGlobal.strSuperuserQueue = queue
+                             Invoke(Main, "RefreshQueue")
+                         End Sub)
+    End Sub
+
+    ''' <summary>Starts the action on the UI thread (it opens a modal form) and returns the form once it is enabled.</summary>
+    Private Function OpenDialog(Of TForm As Form)(ByVal open As Action) As TForm
+        TestSupport.BeginOnUi(open)
+        Dim f As TForm = TestSupport.WaitForForm(Of TForm)()
+        TestSupport.WaitUntil(Function() f.Enabled AndAlso Not modGlobal._IsProcessing, "the " & GetType(TForm).Name & " has read its data")
+        Return f
+    End Function
+
+    Private Sub WaitClosed(ByVal f As Form)
+        TestSupport.WaitUntil(Function() Not f.Visible, "the " & f.GetType.Name & " closes")
+    End Sub
+
+    Private Sub CloseForm(ByVal f As Form)
+        TestSupport.OnUi(Sub() f.Close())
+        WaitClosed(f)
+    End Sub
+
+    ''' <summary>Waits for the program's message box, answers it and returns its text.</summary>
+    Private Function AnswerMessageBox(Optional ByVal answer As DialogResult = DialogResult.OK) As String
+        Dim box As Form = Nothing
+        TestSupport.WaitUntil(Function()
+                                  box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible)
+                                  Return box IsNot Nothing
+                              End Function, "a message box opens")
+        Return TestSupport.OnUi(Function()
+                                    Dim fi As FieldInfo = box.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                    Dim text As String = If(fi Is Nothing, box.Text, CStr(fi.GetValue(box)))
+                                    box.DialogResult = answer
+                                    Return text
+                                End Function)
+    End Function
+
+    ''' <summary>The route rows of a requisition of district 01, year 27, in step order.</summary>
+    Private Shared Function Route(ByVal prNo As String) As List(Of StoreRow)
+        Return DataStore.FindAll("route", "District", "01", "Year", "27", "PrNo", prNo).
+            OrderBy(Function(r) r.Int("Series") * 1000000 + r.Int("Seq") * 1000 + r.Int("Suffix")).ToList
+    End Function
+
+    Private Shared Function Waiting(ByVal prNo As String) As StoreRow
+        Return Route(prNo).SingleOrDefault(Function(r) r("Status") = "W")
+    End Function
+
+    Private Shared Function Header(ByVal prNo As String) As StoreRow
+        Return DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", "27", "PrNo", prNo)
+    End Function
+
+    ''' <summary>Test set-up: the requisition waits at step seq of its series 01 (earlier steps approved, later ones pending).</summary>
+    Private Shared Sub PutWaitingAt(ByVal prNo As String, ByVal seq As Integer)
+        DataStore.Delete("route", Function(r) r("PrNo") = prNo AndAlso r("Year") = "27" AndAlso r.Int("Series") <> 1)
+        Dim queue As String = ""
+        DataStore.Update("route", Function(r) r("PrNo") = prNo AndAlso r("Year") = "27",
+                         Sub(r)
+                             r("Status") = If(r.Int("Seq") < seq, "A", If(r.Int("Seq") = seq, "W", "P"))
+                             If r.Int("Seq") = seq Then queue = r("Queue")
+                         End Sub)
+        DataStore.Update("po_req_header", Function(h) h("PrNo") = prNo AndAlso h("PrRefYear") = "27", Sub(h) h("QueueCode") = queue)
+    End Sub
+
+    ''' <summary>A file of every byte value whose length leaves a remainder of 129 after the 128-byte pieces of an upload.</summary>
+    Private Shared Function TestFile(ByVal name As String) As String
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath, "routingtests-" & name)
+        File.WriteAllBytes(path, Enumerable.Range(0, 128 * 4 + 129).Select(Function(i) CByte((i * 7 + 3) Mod 256)).ToArray)
+        Return path
+    End Function
+
+    ''' <summary>Answers the file dialog a form opened (Mono's FileDialog) with the file.</summary>
+    Private Sub PickFile(ByVal dialog As FileDialog, ByVal path As String)
+        TestSupport.WaitUntil(Function() CType(dialog.GetType.GetField("form", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog), Form).Visible,
+                              "the file dialog opens")
+        TestSupport.OnUi(Sub()
+                             Field(Of ComboBox)(dialog, "fileNameComboBox").Text = path
+                             Field(Of Button)(dialog, "openSaveButton").PerformClick()
+                         End Sub)
+    End Sub
+
+    ''' <summary>The bytes a downloaded attachment was written with, from the user's temp folder.</summary>
+    Private Shared Function Downloaded(ByVal fileName As String) As Byte()
+        Dim folder As String = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.TELTANORPathDataQCCUser
+        Dim candidates() As String = {Path.Combine(folder, "temp", fileName), folder & "\temp\" & fileName}
+        Return File.ReadAllBytes(candidates.First(Function(c) File.Exists(c)))
+    End Function
+
+    Private Shared Function StoredBytes(ByVal docID As String) As Byte()
+        Return Convert.FromBase64String(DataStore.Find("attachments", Function(r) r.Int("DocID") = CInt(docID))("Content"))
+    End Function
+#End Region
+
+#Region "Approve"
+    <Fact>
+    Public Sub ApproveWithNote_MovesTheRequisitionOnWithTheComment()
+        PutWaitingAt("000104", 1)
+        TestSupport.OnUi(Sub() Invoke(Main, "RefreshQueue"))
+        CheckQueueRow("000104")
+        Dim f As frmReqNotes = OpenDialog(Of frmReqNotes)(Sub() Main.mnuApproveWithNote.PerformClick())
+        TestSupport.OnUi(Sub()
+                             f.txtComments.Text = "Custodial stock checked against the inventory."
+                             f.tsbSave.PerformClick()
+                         End Sub)
+        WaitClosed(f)
+
+        Dim steps As List(Of StoreRow) = Route("000104")
+        Assert.Equal("A", steps(0)("Status"))
+        Assert.Equal("JBUYER", steps(0)("ActionUser"))
+        Assert.Equal("Custodial stock checked against the inventory.", steps(0)("Comment"))
+        Assert.Equal("PURCH", Waiting("000104")("Queue"))
+        Assert.Equal("PURCH", Header("000104")("QueueCode"))
+        ' The queue was read again: the requisition now waits in the user's Purchasing queue.
+        Assert.Contains("000104", QueueReqs())
+    End Sub
+
+    <Fact>
+    Public Sub Approve_AtTheLastStep_ApprovesTheRequisitionWithTheDistrictsNextPO()
+        CheckQueueRow("000102")
+        TestSupport.OnUi(Sub() Main.tsbApprove.PerformClick())
+        TestSupport.WaitUntil(Function() Not QueueReqs().Contains("000102"), "000102 leaves the queue")
+
+        Dim poNo As String = Header("000102")("PoNo")
+        Assert.NotEqual("", poNo)
+        Assert.NotNull(DataStore.Find("po_header", "PohxDist", "01", "PohxYear", "27", "PohxNo", poNo, "PohxReqNo", "000102"))
+        Assert.Null(Waiting("000102"))
+        Assert.Equal("", Header("000102")("QueueCode"))
+    End Sub
+
+    <Fact>
+    Public Sub Approve_WhenTheDistrictDoesNotNumberPOs_AsksForTheNumber()
+        DataStore.Update("po_options", Function(o) o("Year") = "27", Sub(o) o("AutoNumber") = "N")
+        Try
+            CheckQueueRow("000110")
+            TestSupport.BeginOnUi(Sub() Main.mnuApprove.PerformClick())
+            Dim ask As frmPONumber = TestSupport.WaitForForm(Of frmPONumber)()
+            TestSupport.OnUi(Sub()
+                                 ask.txtPONumber.Text = "000777"
+                                 ask.btnOK.PerformClick()
+                             End Sub)
+            TestSupport.WaitUntil(Function() Not QueueReqs().Contains("000110"), "000110 leaves the queue")
+            Assert.Equal("000777", Header("000110")("PoNo"))
+        Finally
+            DataStore.Update("po_options", Function(o) o("Year") = "27", Sub(o) o("AutoNumber") = "Y")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Approve_WithoutAccounts_IsRefusedByAQueueThatNeedsThem()
+        PutWaitingAt("000104", 2)
+        TestSupport.OnUi(Sub() Invoke(Main, "RefreshQueue"))
+        CheckQueueRow("000104")
+        TestSupport.BeginOnUi(Sub() Main.tsbApprove.PerformClick())
+        Assert.Equal("Requisition 000104 has no accounts: queue PURCH cannot approve it without accounts.", AnswerMessageBox())
+        TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing, "the approval ends")
+        Assert.Equal("PURCH", Waiting("000104")("Queue"))
+    End Sub
+#End Region
+
+#Region "Refer"
+    <Fact>
+    Public Sub Refer_SendsTheRequisitionToAnEarlierQueue_AndItsApprovalBringsItBack()
+        CheckQueueRow("000101")
+        Dim f As frmRefer = OpenDialog(Of frmRefer)(Sub() Main.mnuRefer.PerformClick())
+        Dim queues As List(Of String) = TestSupport.OnUi(Function() Enumerable.Range(0, f.grdMain.RowCount).Select(Function(i) CStr(f.grdMain.GetCellValue(1, i))).ToList)
+        Assert.Equal({"PRINC1", "BUDGET"}, queues)
+        TestSupport.OnUi(Sub()
+                             f.grdMain.GoToRow(1)
+                             f.txtComments.Text = "Please recheck the supplies balance."
+                             f.tsbSave.PerformClick()
+                         End Sub)
+        WaitClosed(f)
+
+        Dim referred As StoreRow = Waiting("000101")
+        Assert.Equal("BUDGET", referred("Queue"))
+        Assert.Equal("Y", referred("Referred"))
+        Assert.Equal("01", referred("Suffix"))
+        Dim referrer As StoreRow = Route("000101").Single(Function(r) r("Queue") = "PURCH")
+        Assert.Equal("P", referrer("Status"))
+        Assert.Equal("Please recheck the supplies balance.", referrer("Comment"))
+        Assert.DoesNotContain("000101", QueueReqs())
+
+        ' Referring it again from the queue it was referred to is refused; approving sends it back.
+        ShowQueue("BUDGET")
+        CheckQueueRow("000101")
+        TestSupport.BeginOnUi(Sub() Main.mnuRefer.PerformClick())
+        Assert.Equal("Requisition 000101 was referred to queue BUDGET by queue PURCH: approve it to send it back.", AnswerMessageBox())
+        Dim again As frmRefer = TestSupport.WaitForForm(Of frmRefer)()
+        TestSupport.WaitUntil(Function() again.Enabled, "the refer form is read")
+        Assert.False(TestSupport.OnUi(Function() again.tsbSave.Enabled), "a referred requisition can't be referred again")
+        CloseForm(again)
+
+        CheckQueueRow("000101")
+        TestSupport.OnUi(Sub() Main.tsbApprove.PerformClick())
+        TestSupport.WaitUntil(Function() Not QueueReqs().Contains("000101"), "000101 leaves the BUDGET queue")
+        Assert.Equal("PURCH", Waiting("000101")("Queue"))
+        Assert.Equal("Y", Waiting("000101")("ReferredBack"))
+    End Sub
+
+    <Fact>
+    Public Sub Refer_AtTheFirstStep_HasNoQueueToReferTo()
+        ShowQueue("ATHDIR")
+        CheckQueueRow("000105")
+        TestSupport.BeginOnUi(Sub() Main.mnuRefer.PerformClick())
+        Assert.Equal("Requisition 000105 has no earlier approval step to refer it to.", AnswerMessageBox())
+        Dim f As frmRefer = TestSupport.WaitForForm(Of frmRefer)()
+        TestSupport.WaitUntil(Function() f.Enabled, "the refer form is read")
+        Assert.False(TestSupport.OnUi(Function() f.tsbSave.Enabled))
+        CloseForm(f)
+        Assert.Equal("ATHDIR", Waiting("000105")("Queue"))
+    End Sub
+#End Region
+
+#Region "Re-route"
+    <Fact>
+    Public Sub ReRoute_ReplacesTheRemainingStepsWithARoute()
+        ShowQueue("TECHDIR")
+        PutWaitingAt("000103", 1)
+        TestSupport.OnUi(Sub() Invoke(Main, "RefreshQueue"))
+        CheckQueueRow("000103")
+        Dim f As frmReRoute = OpenDialog(Of frmReRoute)(Sub() Main.mnuReRoute.PerformClick())
+        TestSupport.OnUi(Sub()
+                             f.rbtRoute.Checked = True
+                             f.grdMain.Item("Action", 1).Value = "Replace"
+                             Dim routes As DataGridViewComboBoxColumn = CType(f.grdRoute.Columns("Route"), DataGridViewComboBoxColumn)
+                             f.grdRoute.Item("Route", 0).Value = routes.Items.Cast(Of String).First(Function(s) s.StartsWith("PURCHASING"))
+                             f.txtComments.Text = "Laptops go through buyer review."
+                             f.tsbSave.PerformClick()
+                         End Sub)
+        WaitClosed(f)
+
+        Dim steps As List(Of StoreRow) = Route("000103")
+        ' Series 01: TECHDIR waiting when re-routed at its BUDGET step, which with PURCH became history.
+        Assert.Equal({"W", "X", "X"}, steps.Where(Function(r) r.Int("Series") = 1).Select(Function(r) r("Status")))
+        Dim newSeries As List(Of StoreRow) = steps.Where(Function(r) r.Int("Series") = 2).ToList
+        Assert.Equal({"TECHDIR", "BUYREV", "PURCH"}, newSeries.Select(Function(r) r("Queue")))
+        Assert.Equal({"W", "P", "P"}, newSeries.Select(Function(r) r("Status")))
+        Assert.Equal("TECHDIR", Header("000103")("QueueCode"))
+    End Sub
+
+    <Fact>
+    Public Sub ReRoute_WithoutAnAction_SaysToPickAStep()
+        ShowQueue("ATHDIR")
+        CheckQueueRow("000105")
+        Dim f As frmReRoute = OpenDialog(Of frmReRoute)(Sub() Main.mnuReRoute.PerformClick())
+        TestSupport.BeginOnUi(Sub() f.tsbSave.PerformClick())
+        Assert.Equal("You must select a node to insert/replace with a route/queue.", AnswerMessageBox())
+        CloseForm(f)
+        Assert.Equal(1, Route("000105").Max(Function(r) r.Int("Series")))
+    End Sub
+#End Region
+
+#Region "Show, approval notes, repair"
+    <Fact>
+    Public Sub Show_FromTheQueue_ListsTheRouteWithItsCommentsAndApprovers()
+        CheckQueueRow("000110")
+        Dim f As frmShow = OpenDialog(Of frmShow)(Sub() Main.tsbShow.PerformClick())
+        TestSupport.OnUi(Sub() f.chkApprove.Checked = True)
+        Dim lines As List(Of String) = TestSupport.OnUi(Function() f.lstData.Items.Cast(Of Object).Select(Function(o) o.ToString.TrimEnd).ToList)
+        Assert.Contains(lines, Function(l) l.StartsWith("01  02  01  PRINC2"))
+        Assert.Contains("    Quantities confirmed with the science teacher", lines)
+        Assert.Contains(lines, Function(l) l.Contains("MGARCIA Maria Garcia") AndAlso l.Contains("Absent until 12/31/2026"))
+        Assert.Contains("000110", TestSupport.OnUi(Function() f.lblReqNo.Text))
+        CloseForm(f)
+    End Sub
+
+    <Fact>
+    Public Sub Show_FromARequisition_ShowsItsPOOrNoHistory()
+        Dim approved As New Requisition
+        TestSupport.OnUi(Sub() approved.RequisitionRecord("01", "27", "000106", "000000"))
+        Dim f As frmShow = OpenDialog(Of frmShow)(Sub() Call New frmShow("frmRQInspect", approved).ShowDialog(Main))
+        Assert.Equal("000501", TestSupport.OnUi(Function() f.lblPONumber.Text))
+        Assert.Equal("JBUYER", TestSupport.OnUi(Function() f.lblAssignedBy.Text.Trim))
+        CloseForm(f)
+
+        Dim draft As New Requisition
+        TestSupport.OnUi(Sub() draft.RequisitionRecord("01", "27", "000108", "000000"))
+        Dim g As frmShow = OpenDialog(Of frmShow)(Sub() Call New frmShow("frmRQInspect", draft).ShowDialog(Main))
+        Assert.Equal("No history available", TestSupport.OnUi(Function() g.lstData.Items(0).ToString))
+        CloseForm(g)
+    End Sub
+
+    <Fact>
+    Public Sub ApprovalNotes_ListTheCommentsOfTheRoute()
+        CheckQueueRow("000110")
+        Dim key As String = TestSupport.OnUi(Function()
+                                                 Main.QueueRowSelected(False)
+                                                 Return Main.QueueSelectedSeqSuf
+                                             End Function)
+        Dim f As frmApprovalNotes = OpenDialog(Of frmApprovalNotes)(Sub() Call New frmApprovalNotes(key, "000110").ShowDialog(Main))
+        Dim rows As List(Of String) = TestSupport.OnUi(Function() Enumerable.Range(0, f.grdData.RowCount).
+                                                              Select(Function(i) CStr(f.grdData.GetCellValue(0, i)).Trim & "|" & CStr(f.grdData.GetCellValue(1, i)).Trim & "|" & CStr(f.grdData.GetCellValue(2, i))).ToList)
+        Assert.Equal({"MGARCIA|PRINC2|Quantities confirmed with the science teacher", "|PURCH|Please confirm the lab quantities"}, rows)
+        CloseForm(f)
+    End Sub
+
+    <Fact>
+    Public Sub RepairRoute_VerifiesThenSetsTheLostRouteWaiting()
+        Dim f As frmRepairRoute = OpenDialog(Of frmRepairRoute)(Sub() Main.mnuRepairRoute.PerformClick())
+        TestSupport.BeginOnUi(Sub()
+                                  f.txtReqNumber.Text = "102"
+                                  f.tsbSave.PerformClick()
+                              End Sub)
+        Assert.Contains("is not lost: it waits in queue", AnswerMessageBox())
+
+        TestSupport.OnUi(Sub()
+                             f.txtReqNumber.Text = "111"
+                             f.tsbSave.PerformClick()
+                         End Sub)
+        Assert.Equal("PURCH", Waiting("000111")("Queue"))
+        Assert.Equal("PURCH", Header("000111")("QueueCode"))
+        CloseForm(f)
+    End Sub
+#End Region
+
+#Region "List waiting"
+    <Fact>
+    Public Sub ListWaiting_FillsTheMainGridWithTheWaitingRequisitionsFound()
+        TestSupport.OnUi(Sub() Main.tsbRequisition.PerformClick())
+        Dim f As frmListWaiting = OpenDialog(Of frmListWaiting)(Sub() Main.mnuListWaiting.PerformClick())
+        TestSupport.OnUi(Sub()
+                             f.cboMyReqs.SelectedValue = "N"
+                             f.cboSite.SelectedValue = "0001"
+                             f.tsbSearch.PerformClick()
+                         End Sub)
+        WaitClosed(f)
+        Dim expected As List(Of String) = DataStore.FindAll("po_req_header", Function(h) h("PrRefYear") = "27" AndAlso h("Site") = "0001" AndAlso Waiting(h("PrNo")) IsNot Nothing).
+                                              Select(Function(h) h("PrNo")).OrderBy(Function(n) n).ToList
+        Dim shown As List(Of String) = TestSupport.OnUi(Function() modGlobal._LWSearchResults.Select(Function(r) r.ReqNumber.Trim).OrderBy(Function(n) n).ToList)
+        Assert.NotEmpty(expected)
+        Assert.Equal(expected, shown)
+        Assert.Equal(expected.Count, TestSupport.OnUi(Function() Main.grdReqResults.RowCount))
+    End Sub
+
+    <Fact>
+    Public Sub ListWaiting_WithAnUnknownVendor_SaysItIsInvalid()
+        Dim f As frmListWaiting = OpenDialog(Of frmListWaiting)(Sub() Main.mnuListWaiting.PerformClick())
+        TestSupport.BeginOnUi(Sub()
+                                  f.txtVenNum.Text = "999"
+                                  Invoke(f, "txtVenNum_Validating", f.txtVenNum, New System.ComponentModel.CancelEventArgs)
+                              End Sub)
+        Assert.Equal("The vendor entered is invalid.", AnswerMessageBox())
+        CloseForm(f)
+    End Sub
+#End Region
+
+#Region "Notes"
+    <Fact>
+    Public Sub RQNote_FromTheQueue_IsAddedAsANoteEndedByWhoWroteIt()
+        CheckQueueRow("000110")
+        Dim f As frmNotes = OpenDialog(Of frmNotes)(Sub()
+                                                        Main.QueueRowSelected(False)
+                                                        Main.cmnuNotes2.PerformClick()
+                                                    End Sub)
+        TestSupport.OnUi(Sub()
+                             f.txtNote.Text = "Lab order to arrive before the spring term."
+                             f.tsbSaveAndReturn.PerformClick()
+                         End Sub)
+        WaitClosed(f)
+        Dim lines As List(Of StoreRow) = DataStore.FindAll("d_notepad", "NtglType", "RQ", "NtglRefNo", "000110").OrderBy(Function(r) r.Int("NtglSeqNo")).ToList
+        Assert.Equal({"Lab order to arrive before the spring term.", ""}, lines.Select(Function(r) r("NtglText")))
+        Assert.All(lines, Sub(r) Assert.Equal("JBUYER", r("NtglAuditId")))
+    End Sub
+
+    <Fact>
+    Public Sub Notes_OpenedViewOnly_CannotBeSaved_AndEntryModesCan()
+        Dim viewOnly As frmNotes = OpenDialog(Of frmNotes)(Sub() Call New frmNotes(DATA_FORM_MODE.FORM_VIEW_ONLY, "PO", "000501", "27", "01").ShowDialog(Main))
+        Assert.False(TestSupport.OnUi(Function() viewOnly.tsbSave.Enabled OrElse viewOnly.txtNote.Enabled))
+        Assert.Equal("Vendor to deliver in two boxes per classroom.", TestSupport.OnUi(Function() CStr(viewOnly.grdNotes.GetCellValue(3, 0))))
+        CloseForm(viewOnly)
+        ' frmPOInspect opens them with ACTIVE_MODE (an add mode) for a user who may add notes.
+        Dim entry As frmNotes = OpenDialog(Of frmNotes)(Sub() Call New frmNotes(DATA_FORM_MODE.ACTIVE_MODE, "PM", "000501", "27", "01").ShowDialog(Main))
+        Assert.True(TestSupport.OnUi(Function() entry.tsbSave.Enabled AndAlso entry.txtNote.Enabled))
+        TestSupport.BeginOnUi(Sub() entry.tsbSave.PerformClick())
+        Assert.Equal("Comments can only be updated if they have an entry.", AnswerMessageBox())
+        CloseForm(entry)
+        Assert.Empty(DataStore.FindAll("d_notepad", "NtglType", "PM", "NtglRefNo", "000501"))
+    End Sub
+#End Region
+
+#Region "Attachments"
+    <Fact>
+    Public Sub QuickAttachments_UploadedFileDownloadsBackByteForByte_ThenDeletes()
+        Dim path As String = TestFile("quick.txt")
+        CheckQueueRow("000110")
+        Dim quick As frmViewFilesQuick = OpenDialog(Of frmViewFilesQuick)(Sub()
+                                                                              Main.QueueRowSelected(False)
+                                                                              Main.cmnuAttachments2.PerformClick()
+                                                                          End Sub)
+        TestSupport.BeginOnUi(Sub() quick.tsbImport.PerformClick())
+        Dim upload As frmUploadFileQuick = TestSupport.WaitForForm(Of frmUploadFileQuick)()
+        PickFile(upload.OpenFileDialog1, path)
+        TestSupport.WaitUntil(Function() upload.tsbSave.Enabled, "the file is read")
+        TestSupport.BeginOnUi(Sub() upload.tsbSave.PerformClick())
+        Dim added As String = AnswerMessageBox()
+        Dim docID As String = added.Substring(added.LastIndexOf(" ") + 1)
+        WaitClosed(upload)
+        Assert.Equal(File.ReadAllBytes(path), StoredBytes(docID))
+
+        Dim row As Integer = TestSupport.OnUi(Function() Enumerable.Range(0, quick.grdMain.RowCount).First(Function(i) CStr(quick.grdMain.GetCellValue(1, i)) = docID))
+        TestSupport.OnUi(Sub() quick.DisplaySelectedFile(row))
+        Assert.Equal(File.ReadAllBytes(path), Downloaded(docID & ".TXT"))
+
+        TestSupport.OnUi(Sub()
+                             quick.grdMain.GoToRow(row)
+                             quick.tsbDelete.PerformClick()
+                         End Sub)
+        Assert.Equal("Y", DataStore.Find("attachments", Function(r) r("DocID") = docID)("Deleted"))
+        Assert.DoesNotContain(docID, TestSupport.OnUi(Function() Enumerable.Range(0, quick.grdMain.RowCount).Select(Function(i) CStr(quick.grdMain.GetCellValue(1, i))).ToList))
+        CloseForm(quick)
+    End Sub
+
+    <Fact>
+    Public Sub ViewAttachments_SearchesDisplaysAndUploadsAURL()
+        Dim f As frmViewFiles = OpenDialog(Of frmViewFiles)(Sub() Main.mnuViewAttachments.PerformClick())
+        TestSupport.OnUi(Sub()
+                             f.cboDocType.SelectedValue = "REQ"
+                             f.txtKey.Text = "000102"
+                             f.tsbSearch.PerformClick()
+                         End Sub)
+        ' The deleted attachment of 000102 is not listed for a user who is not an attachment superuser.
+        Dim ids As List(Of String) = TestSupport.OnUi(Function() Enumerable.Range(0, f.grdMain.RowCount).Select(Function(i) CStr(f.grdMain.GetCellValue(0, i))).ToList)
+        Assert.Equal({"000000101"}, ids)
+        TestSupport.OnUi(Sub() f.tsbDisplayFile.PerformClick())
+        Assert.Equal(StoredBytes("101"), Downloaded("000000101.PDF"))
+
+        ' A URL for a requisition that does not exist is refused; for one that does it is stored.
+        Dim upload As frmUploadFile = OpenDialog(Of frmUploadFile)(Sub() f.tsbURL.PerformClick())
+        TestSupport.BeginOnUi(Sub()
+                                  upload.cboDocType.SelectedValue = "REQ"
+                                  upload.txtKey.Text = "000999"
+                                  upload.txtURL.Text = "https://www.example.com/quotes/999"
+                                  upload.txtDesc.Text = "Quote page"
+                                  upload.tsbSave.PerformClick()
+                              End Sub)
+        Assert.Equal("Requisition 000999 was not found in district 001, year 2027.", AnswerMessageBox())
+        TestSupport.BeginOnUi(Sub()
+                                  upload.txtKey.Text = "000105"
+                                  upload.tsbSave.PerformClick()
+                              End Sub)
+        Assert.StartsWith("Attachment was added. DOC ID: ", AnswerMessageBox())
+        WaitClosed(upload)
+        Dim url As StoreRow = DataStore.Find("attachments", Function(r) r("Key") = "000105" AndAlso r("FileType") = "URL")
+        Assert.Equal("https://www.example.com/quotes/999", Text.Encoding.ASCII.GetString(Convert.FromBase64String(url("Content"))))
+        CloseForm(f)
+    End Sub
+
+    <Fact>
+    Public Sub ChangeReference_RewritesAURLAttachment()
+        Dim f As frmUploadFileChange = OpenDialog(Of frmUploadFileChange)(Sub() Call New frmUploadFileChange("01", "000000104", "REQ", "Supplier catalog page").ShowDialog(Main))
+        Assert.Equal("https://www.example.com/catalog/classroom-supplies", TestSupport.OnUi(Function() f.txtURL.Text))
+        TestSupport.OnUi(Sub()
+                             f.txtURL.Text = "https://www.example.com/catalog/2027"
+                             f.tsbSave.PerformClick()
+                         End Sub)
+        WaitClosed(f)
+        Dim r As StoreRow = DataStore.Find("attachments", Function(x) x("DocID") = "000000104")
+        Assert.Equal("https://www.example.com/catalog/2027", Text.Encoding.ASCII.GetString(Convert.FromBase64String(r("Content"))))
+    End Sub
+
+    <Fact>
+    Public Sub TraditionalAttachments_ShowThePathAndCommentOfTheRequisition()
+        Dim f As frmAttachments = OpenDialog(Of frmAttachments)(Sub() Call New frmAttachments("01", "27", "000102", "000000").ShowDialog(Main))
+        Assert.Equal("\\fileserver\purchasing\2027\000102\signed_quote.pdf", TestSupport.OnUi(Function() f.txtReqPath.Text))
+        Assert.Equal("Signed quote from Evergreen Books (scanned)", TestSupport.OnUi(Function() f.txtReqComment.Lines(0)))
+        Assert.True(TestSupport.OnUi(Function() f.tsbOpenReq.Enabled))
+        Assert.False(TestSupport.OnUi(Function() f.tsbOpenPO.Enabled))
+        CloseForm(f)
+    End Sub
+#End Region
+
+End Class
