@@ -225,6 +225,8 @@ Partial Public Class frmChangeItem
         If Not CommitData() Then
             Return False
         End If
+        ' The item is committed now (as frmRQItem marks it), or ItemsReadyForUpdate refuses the added item.
+        CurrentCO.SetAddedItemNotCommited(ItemPointer) = "N"
 
         'make sure it doesnt in violation of addamount
         If Mode = TELTANOREnumerations.DATA_FORM_MODE.FM_ADD Then

@@ -505,29 +505,32 @@ Partial Public Class frmMain
             'Queue commands
             tsbRefresh.Enabled = booQueueMode
             mnuRefresh.Enabled = booQueueMode
-            tsbApprove.Enabled = booQueueMode AndAlso booHasRows AndAlso booQueueActions
-            mnuApprove.Enabled = tsbApprove.Enabled
-            cmnuApprove.Enabled = tsbApprove.Enabled
-            tsbApproveWithNote.Enabled = tsbApprove.Enabled
-            mnuApproveWithNote.Enabled = tsbApprove.Enabled
-            cmnuApproveWithNote.Enabled = tsbApprove.Enabled
-            tsbRefer.Enabled = tsbApprove.Enabled
-            mnuRefer.Enabled = tsbApprove.Enabled
-            cmnuRefer.Enabled = tsbApprove.Enabled
-            tsbReRoute.Enabled = tsbApprove.Enabled
-            mnuReRoute.Enabled = tsbApprove.Enabled
-            cmnuReRoute.Enabled = tsbApprove.Enabled
-            tsbAssnPO.Enabled = tsbApprove.Enabled
-            mnuAssnPO.Enabled = tsbApprove.Enabled
-            cmnuAssnPO.Enabled = tsbApprove.Enabled
-            tsbCancel.Enabled = tsbApprove.Enabled
-            mnuCancel.Enabled = tsbApprove.Enabled
-            cmnuCancel.Enabled = tsbApprove.Enabled
-            tsbShow.Enabled = booQueueMode AndAlso booHasRows
-            mnuShow.Enabled = tsbShow.Enabled
-            cmnuShow2.Enabled = tsbShow.Enabled
-            tsbRepairRoute.Enabled = booQueueMode AndAlso booQueueActions
-            mnuRepairRoute.Enabled = tsbRepairRoute.Enabled
+            Dim booApproveOn As Boolean = booQueueMode AndAlso booHasRows AndAlso booQueueActions
+            tsbApprove.Enabled = booApproveOn
+            mnuApprove.Enabled = booApproveOn
+            cmnuApprove.Enabled = booApproveOn
+            tsbApproveWithNote.Enabled = booApproveOn
+            mnuApproveWithNote.Enabled = booApproveOn
+            cmnuApproveWithNote.Enabled = booApproveOn
+            tsbRefer.Enabled = booApproveOn
+            mnuRefer.Enabled = booApproveOn
+            cmnuRefer.Enabled = booApproveOn
+            tsbReRoute.Enabled = booApproveOn
+            mnuReRoute.Enabled = booApproveOn
+            cmnuReRoute.Enabled = booApproveOn
+            tsbAssnPO.Enabled = booApproveOn
+            mnuAssnPO.Enabled = booApproveOn
+            cmnuAssnPO.Enabled = booApproveOn
+            tsbCancel.Enabled = booApproveOn
+            mnuCancel.Enabled = booApproveOn
+            cmnuCancel.Enabled = booApproveOn
+            Dim booShowOn As Boolean = booQueueMode AndAlso booHasRows
+            tsbShow.Enabled = booShowOn
+            mnuShow.Enabled = booShowOn
+            cmnuShow2.Enabled = booShowOn
+            Dim booRepairRouteOn As Boolean = booQueueMode AndAlso booQueueActions
+            tsbRepairRoute.Enabled = booRepairRouteOn
+            mnuRepairRoute.Enabled = booRepairRouteOn
             tsbSetAbsence.Enabled = booQueueMode
             mnuSetAbsence.Enabled = booQueueMode
             mnuSuperuser.Enabled = booQueueMode AndAlso booRoutingSuperuser
@@ -552,22 +555,27 @@ Partial Public Class frmMain
 
             'Notes and attachments of the requisition and purchase order screens
             tsbNotes.Enabled = (Not booQueueMode) AndAlso booHasRows
-            MnuPONote.Enabled = _USERSEC_GLNOTEPO.NoteMode <> UserSecurityManager.Note_Mode.Disabled
-            cmnuPONote.Enabled = MnuPONote.Enabled
-            MnuRQNote.Enabled = _USERSEC_GLNOTERQ.NoteMode <> UserSecurityManager.Note_Mode.Disabled
-            cmnuRQNote.Enabled = MnuRQNote.Enabled
-            cmnuNotes2.Enabled = MnuRQNote.Enabled
-            MnuPMNote.Enabled = _USERSEC_GLNOTEPM.NoteMode <> UserSecurityManager.Note_Mode.Disabled
-            cmnuPMNote.Enabled = MnuPMNote.Enabled
-            tsbAttachments.Enabled = (Not booQueueMode) AndAlso booHasRows AndAlso _USERSEC_ATTACH.AttachmentsEnabled
-            mnuAttachments.Enabled = tsbAttachments.Enabled
-            cmnuAttachments.Enabled = tsbAttachments.Enabled
+            Dim booPONoteOn As Boolean = _USERSEC_GLNOTEPO.NoteMode <> UserSecurityManager.Note_Mode.Disabled
+            MnuPONote.Enabled = booPONoteOn
+            cmnuPONote.Enabled = booPONoteOn
+            Dim booRQNoteOn As Boolean = _USERSEC_GLNOTERQ.NoteMode <> UserSecurityManager.Note_Mode.Disabled
+            MnuRQNote.Enabled = booRQNoteOn
+            cmnuRQNote.Enabled = booRQNoteOn
+            cmnuNotes2.Enabled = booRQNoteOn
+            Dim booPMNoteOn As Boolean = _USERSEC_GLNOTEPM.NoteMode <> UserSecurityManager.Note_Mode.Disabled
+            MnuPMNote.Enabled = booPMNoteOn
+            cmnuPMNote.Enabled = booPMNoteOn
+            Dim booAttachmentsOn As Boolean = (Not booQueueMode) AndAlso booHasRows AndAlso _USERSEC_ATTACH.AttachmentsEnabled
+            tsbAttachments.Enabled = booAttachmentsOn
+            mnuAttachments.Enabled = booAttachmentsOn
+            cmnuAttachments.Enabled = booAttachmentsOn
             cmnuAttachments2.Enabled = _USERSEC_ATTACH.AttachmentsEnabled
 
             'Requisition maintenance
-            tsbAdd.Enabled = booCanAddReq AndAlso _USERSEC_GUIPURCH.RequistionsEnabled
-            mnuAdd.Enabled = tsbAdd.Enabled
-            mnuCopyReq.Enabled = tsbAdd.Enabled
+            Dim booAddOn As Boolean = booCanAddReq AndAlso _USERSEC_GUIPURCH.RequistionsEnabled
+            tsbAdd.Enabled = booAddOn
+            mnuAdd.Enabled = booAddOn
+            mnuCopyReq.Enabled = booAddOn
             mnuAssignPOs.Enabled = booCanUpdateReq
 
             'Profiles
@@ -575,14 +583,18 @@ Partial Public Class frmMain
             mnuProfile3.Enabled = _USERSEC_GUIPURCH.Profile3Enabled
 
             'Grid navigation
-            tsbFirst.Enabled = FirstButtonEnabled()
-            mnuFirst.Enabled = tsbFirst.Enabled
-            tsbPrevious.Enabled = PreviousButtonEnabled()
-            mnuPrevious.Enabled = tsbPrevious.Enabled
-            tsbNext.Enabled = NextButtonEnabled()
-            mnuNext.Enabled = tsbNext.Enabled
-            tsbLast.Enabled = LastButtonEnabled()
-            mnuLast.Enabled = tsbLast.Enabled
+            Dim booFirstOn As Boolean = FirstButtonEnabled()
+            tsbFirst.Enabled = booFirstOn
+            mnuFirst.Enabled = booFirstOn
+            Dim booPreviousOn As Boolean = PreviousButtonEnabled()
+            tsbPrevious.Enabled = booPreviousOn
+            mnuPrevious.Enabled = booPreviousOn
+            Dim booNextOn As Boolean = NextButtonEnabled()
+            tsbNext.Enabled = booNextOn
+            mnuNext.Enabled = booNextOn
+            Dim booLastOn As Boolean = LastButtonEnabled()
+            tsbLast.Enabled = booLastOn
+            mnuLast.Enabled = booLastOn
         Catch ex As Exception
 
         End Try
@@ -1291,6 +1303,24 @@ Partial Public Class frmMain
         If Not booDateColumn Then Exit Sub
         e.SortResult = modGlobal.GridSortDates(e.CellValue1, e.CellValue2)
         e.Handled = True
+    End Sub
+
+    ''' <summary>
+    ''' A queue row's App Notes, RQ Notes and AT cells are drawn as links (LoadGrid): a click on one
+    ''' that reads "Yes" opens the route's approval notes, the requisition's notes or its attachments.
+    ''' </summary>
+    Private Sub grdQueueResults_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles grdQueueResults.CellClick
+        If e.RowIndex < 0 Then Exit Sub
+        If CStr(grdQueueResults.GetCellValue(e.ColumnIndex, e.RowIndex)).Trim <> "Yes" Then Exit Sub
+        Select Case e.ColumnIndex
+            Case CAppNotesPresent
+                Dim oFrmApprovalNotes As New frmApprovalNotes(CStr(grdQueueResults.GetCellValue(CRoutingSeqSuf, e.RowIndex)), CStr(grdQueueResults.GetCellValue(CReqNumber, e.RowIndex)))
+                oFrmApprovalNotes.ShowDialog(Me)
+            Case CRQNotePresent
+                cmnuNotes2_Click(sender, e)
+            Case CATPresent
+                cmnuAttachments2_Click(sender, e)
+        End Select
     End Sub
 
     ''' <summary>

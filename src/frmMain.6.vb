@@ -27,6 +27,8 @@ Partial Public Class frmMain
             End Try
             Try
                 Me.Enabled = False
+                ' The waiting list shows on the requisition screen, also when asked for from another.
+                MainMode = LayoutMode.Requisition
                 ClearGrid()
                 ' Reset before loading so a previous search's result flag does not carry over.
                 modGlobal._ResultsFound = False

@@ -18,9 +18,12 @@ Public Class ChangeOrderTests
     End Sub
 
 #Region "Helpers"
-    ''' <summary>Opens frmChangeOrder on the PO the way frmPOInspect does (its PurchaseOrder read with 04/07, its vendor) and returns it once loaded.</summary>
+    ' The ShowDialog of the open frmChangeOrder (ended by CloseForm).
+    Private _Shown As IAsyncResult
+
+    ''' <summary>Opens frmChangeOrder on the PO the way frmPOInspect does (its PurchaseOrder read with 05/03, its vendor) and returns it once loaded.</summary>
     Private Function OpenChangeOrder(ByVal poNo As String) As frmChangeOrder
-        TestSupport.BeginOnUi(Sub()
+        _Shown = TestSupport.BeginOnUi(Sub()
                                   Dim po As New PurchaseOrder
                                   po.PurchaseOrderRecord("01", "27", poNo)
                                   Dim v As New TELTANORSystem.Databases.GLDSYS.VENDOR("Initialize")
@@ -31,35 +34,288 @@ Public Class ChangeOrderTests
         TestSupport.WaitUntil(Function() form.txtPONumber.Text.Trim = poNo, "frmChangeOrder shows PO " & poNo)
         Return form
     End Function
-#End Region
+
+    ''' <summary>Clicks the menu item (on the UI thread, not waiting) and returns the dialog of the type it opens.</summary>
+    Private Function OpenDialog(Of TForm As Form)(ByVal item As ToolStripItem) As TForm
+        TestSupport.BeginOnUi(Sub() item.PerformClick())
+        Dim d As TForm = TestSupport.WaitForForm(Of TForm)()
+        TestSupport.WaitUntil(Function() d.Enabled, "the " & GetType(TForm).Name & " is loaded")
+        TestSupport.OnUi(Sub() TestSupport.PumpUntil(Function() False, 100))
+        Return d
+    End Function
+
+    ''' <summary>Starts the action on the UI thread and, when it shows a message box, answers it with the button; returns the message ("" when none came).</summary>
+    Private Function Answer(ByVal action As Action, ByVal button As String) As String
+        Return String.Join(" | ", Answers(action, button))
+    End Function
+
+    ''' <summary>Starts the action on the UI thread and answers the message boxes it shows, in turn, with the buttons (the last one for any further box) until it ends; returns their messages.</summary>
+    Private Function Answers(ByVal action As Action, ParamArray buttons() As String) As List(Of String)
+        Dim started As IAsyncResult = TestSupport.BeginOnUi(action)
+        Dim texts As New List(Of String)
+        TestSupport.WaitUntil(Function()
+                                  Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "MessageBoxForm" AndAlso x.Visible AndAlso Not x.IsDisposed)
+                                  If box IsNot Nothing Then
+                                      Dim text As String = CStr(box.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box))
+                                      Dim button As String = buttons(Math.Min(texts.Count, buttons.Length - 1))
+                                      texts.Add(text)
+                                      Dim b As Button = box.Controls.OfType(Of Button).FirstOrDefault(Function(x) x.Text = button)
+                                      If b Is Nothing Then
+                                          box.Controls.OfType(Of Button).Last.PerformClick()
+                                          Throw New Exception("The message box """ & text & """ has no button " & button)
+                                      End If
+                                      b.PerformClick()
+                                      Return False
+                                  End If
+                                  Return started.IsCompleted
+                              End Function, "the action ends (messages so far: " & String.Join(" | ", texts) & ")")
+        Return texts
+    End Function
+
+    ''' <summary>
+    ''' Clicks the dialog's save item and waits until the dialog closes. Under Mono closing validates
+    ''' every field, so the vendor field reloads its addresses and the dialog asks about unsaved
+    ''' changes once more after a save that succeeded: that question is answered No. Any other
+    ''' message fails the test.
+    ''' </summary>
+    Private Sub Save(ByVal dialog As Form, ByVal saveItem As ToolStripItem)
+        Dim msg As String = Answer(Sub() saveItem.PerformClick(), "No")
+        Assert.True(msg = "" OrElse msg.StartsWith("You have unsaved changes"), "saving shows: " & msg)
+        TestSupport.WaitUntil(Function() dialog.IsDisposed OrElse Not dialog.Visible, "the " & dialog.GetType.Name & " closes after saving")
+    End Sub
+
+    ''' <summary>Closes the form and the dialogs over it on the UI thread, answering unsaved-changes questions with No (clean-up: never fails).</summary>
+    Private Sub CloseForm(ByVal f As Form)
+        Try
+            For Each o As Form In TestSupport.OnUi(Function() Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot _Program.MainForm).Reverse.ToList)
+                If TestSupport.OnUi(Function() o.IsDisposed OrElse Not o.Visible) Then Continue For
+                If o.GetType.Name = "MessageBoxForm" Then
+                    TestSupport.OnUi(Sub() o.Controls.OfType(Of Button).Last.PerformClick())
+                    Continue For
+                End If
+                Answer(Sub() o.Close(), "No")
+                TestSupport.WaitUntil(Function() o.IsDisposed OrElse Not o.Visible, "the " & o.GetType.Name & " closes", 5000)
+                If o Is f Then Exit For
+            Next
+            If _Shown IsNot Nothing Then TestSupport.EndOnUi(_Shown)
+        Catch ex As Exception
+        End Try
+        _Shown = Nothing
+    End Sub
+
+    ''' <summary>Calls a private method of a form (an event handler the test raises as the form would).</summary>
+    Private Shared Function Invoke(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Dim m As MethodInfo = target.GetType.GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
+            First(Function(x) x.Name = name AndAlso x.GetParameters.Length = args.Length)
+        Return m.Invoke(target, args)
+    End Function
+
+    Private Shared Function ReqHeader(ByVal prNo As String) As StoreRow
+        Return DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", "27", "PrNo", prNo)
+    End Function
+
+    Private Shared Function Changes(ByVal poNo As String) As List(Of StoreRow)
+        Return DataStore.FindAll("po_change", "District", "01", "Year", "27", "PoNo", poNo).OrderBy(Function(x) x.Int("Seq")).ToList
+    End Function
+
+    Private Shared Function LogOf(ByVal poNo As String, ByVal seq As String) As List(Of StoreRow)
+        Return DataStore.FindAll("po_change_log", "District", "01", "Year", "27", "PoNo", poNo, "Seq", seq)
+    End Function
 
     Private Shared Sub Shot(ByVal name As String)
         Shell("import -window root /tmp/chgjobs-" & name & ".png", AppWinStyle.Hide, True)
     End Sub
+#End Region
 
     <Fact>
-    Public Sub Scratch()
+    Public Sub ItemChangeIsStoredWithTheNewPOAmount()
         DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
         Dim f As frmChangeOrder = OpenChangeOrder("000501")
-        For Each item As String In Environment.GetEnvironmentVariable("CHG_ITEMS").Split(","c)
-            Dim mi As ToolStripMenuItem = CType(CallByName(f, item, CallType.Get), ToolStripMenuItem)
-            TestSupport.BeginOnUi(Sub() mi.PerformClick())
-            Threading.Thread.Sleep(2500)
-            Shot(item)
+        Try
+            Dim d As frmChangeItem = OpenDialog(Of frmChangeItem)(f.mnuChangeItem)
+            TestSupport.WaitUntil(Function() d.txtQuantity.Text.Trim <> "", "the item dialog shows the item")
+            Shot("item")
+            TestSupport.OnUi(Sub() d.txtQuantity.Text = "1000")
+            Save(d, d.tsbSave)
+            Dim item As StoreRow = DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", "0001")
+            Assert.Equal(1000D, item.Dec("Quantity"))
+            Dim c As StoreRow = Changes("000501").Last
+            Assert.Equal("$CITEM", c("TypeCode"))
+            Dim log As StoreRow = LogOf("000501", c("Seq")).Single(Function(x) x("Type").Trim = "$QTY")
+            Assert.Equal("1200", log("FromValue"))
+            Assert.Equal("1000", log("ToValue"))
+            Assert.Equal(2350D, DataStore.Find("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501", "PodxAtLine", "0001").Dec("PodxAtAmt"))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AddedItemIsStoredAndRaisesThePOAmount()
+        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
+        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Try
+            Dim before As Decimal = DataStore.FindAll("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501").Sum(Function(x) x.Dec("PodxAtAmt"))
+            Dim d As frmChangeItem = OpenDialog(Of frmChangeItem)(f.mnuAddItem)
             TestSupport.OnUi(Sub()
-                                 For Each o As Form In Application.OpenForms.Cast(Of Form).ToList
-                                     If o IsNot f AndAlso o IsNot _Program.MainForm Then
-                                         Try
-                                             o.GetType.GetField("_IsDirty", BindingFlags.Instance Or BindingFlags.NonPublic)?.SetValue(o, False)
-                                         Catch
-                                         End Try
-                                         o.Close()
-                                     End If
-                                 Next
+                                 d.txtDesc.Text = "Laminated covers"
+                                 d.txtQuantity.Text = "100"
+                                 d.txtUnit.Text = "EA"
+                                 d.txtUnitCost.Text = "1.50"
                              End Sub)
-            Threading.Thread.Sleep(500)
+            Shot("additem")
+            Save(d, d.tsbSave)
+            Dim items As List(Of StoreRow) = DataStore.FindAll("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106")
+            Assert.Equal(2, items.Count)
+            Dim added As StoreRow = items.Single(Function(x) x.Int("LineNo") = 2)
+            Assert.Equal(100D, added.Dec("Quantity"))
+            Dim c As StoreRow = Changes("000501").Last
+            Assert.Equal("$AITEM", c("TypeCode"))
+            Assert.Contains(LogOf("000501", c("Seq")), Function(x) x("Type").Trim = "$IDESC" AndAlso x("ToValue") = "Laminated covers")
+            Assert.Equal(before + 150D, DataStore.FindAll("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501").Sum(Function(x) x.Dec("PodxAtAmt")))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ItemDescriptionChangeIsStoredAndLogged()
+        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
+        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Try
+            Dim d As frmChangeDescription = OpenDialog(Of frmChangeDescription)(f.mnuChangeDesc)
+            TestSupport.WaitUntil(Function() d.txtQuantity.Text.Trim <> "", "the description dialog shows the item")
+            TestSupport.OnUi(Sub() d.txtDesc.Text = "Student handbook, 48 pages, saddle stitched")
+            Save(d, d.tsbSave)
+            Dim desc As List(Of StoreRow) = DataStore.FindAll("po_req_desc", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", "0001")
+            Assert.Equal("Student handbook, 48 pages, saddle stitched", String.Join(" ", desc.OrderBy(Function(x) x.Int("Seq")).Select(Function(x) x("Desc").Trim)))
+            Dim c As StoreRow = Changes("000501").Last
+            Assert.Equal("$CDESC", c("TypeCode"))
+            Assert.Contains(LogOf("000501", c("Seq")), Function(x) x("Type").Trim = "$IDESC" AndAlso x("ToValue").StartsWith("Student handbook, 48 pages"))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    ''' <summary>Gives requisition 000106 (PO 000501) a second item (the store as a committed add would leave it), charged to the PO's line 1.</summary>
+    Private Shared Sub GiveSecondItem(ByVal qty As Decimal, ByVal price As Decimal, ByVal desc As String)
+        If DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", "0002") IsNot Nothing Then Exit Sub
+        Dim i As StoreRow = DataStore.NewRow("po_req_item")
+        For Each kv In {"RefDist=01", "RefYear=27", "PrNo=000106", "LineNo=0002", "ItemNo=0002", "Kind=Y", "UnitIssue=EA", "SubjTax=N", "AcctSplit=N", "SkNo=000000", "Asset=N", "DiscountFlag=N"}
+            i(kv.Split("="c)(0)) = kv.Split("="c)(1)
         Next
-        TestSupport.OnUi(Sub() f.Close())
+        i("Quantity") = qty.ToString(Globalization.CultureInfo.InvariantCulture)
+        i("Price") = price.ToString(Globalization.CultureInfo.InvariantCulture)
+        DataStore.Add("po_req_item", i)
+        Dim d As StoreRow = DataStore.NewRow("po_req_desc")
+        d("RefDist") = "01" : d("RefYear") = "27" : d("PrNo") = "000106" : d("LineNo") = "0002" : d("Seq") = "01" : d("Desc") = desc
+        DataStore.Add("po_req_desc", d)
+        DataStore.Update("po_detail", Function(x) x("PohxNo").Trim = "000501" AndAlso x("PohxYear").Trim = "27" AndAlso x.Int("PodxAtLine") = 1,
+                         Sub(x) x("PodxAtAmt") = (x.Dec("PodxAtAmt") + qty * price).ToString("0.00", Globalization.CultureInfo.InvariantCulture))
+    End Sub
+
+    Private Shared Function POAmount(ByVal poNo As String) As Decimal
+        Return DataStore.FindAll("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", poNo).Sum(Function(x) x.Dec("PodxAtAmt"))
+    End Function
+
+    <Fact>
+    Public Sub DeletedItemIsMarkedAndTakenOffThePO()
+        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
+        GiveSecondItem(50D, 2D, "Bookmarks")
+        Dim before As Decimal = POAmount("000501")
+        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Try
+            Dim d As frmChangeDelete = OpenDialog(Of frmChangeDelete)(f.mnuDeleteItem)
+            TestSupport.OnUi(Sub()
+                                 d.ItemPointer = 1
+                                 d.tsbDeleteItem.PerformClick()
+                             End Sub)
+            Dim msgs As List(Of String) = Answers(Sub() d.tsbSave.PerformClick(), "Yes", "No")
+            Assert.StartsWith("Are you sure you want to delete the following item(s)", msgs(0))
+            TestSupport.WaitUntil(Function() d.IsDisposed OrElse Not d.Visible, "the delete dialog closes after saving")
+            Assert.Equal("D", DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", "0002")("Status"))
+            Dim c As StoreRow = Changes("000501").Last
+            Assert.Equal("$DITEM", c("TypeCode"))
+            Assert.Contains(LogOf("000501", c("Seq")), Function(x) x("Type").Trim = "$IDESC" AndAlso x("FromValue") = "Bookmarks")
+            Assert.Equal(before - 100D, POAmount("000501"))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    Private Shared Function Encumbered(ByVal account As String) As Decimal
+        Return DataStore.Find("account", "District", "01", "Year", "27", "Account", account).Dec("Encumbered")
+    End Function
+
+    <Fact>
+    Public Sub AccountOfALineIsReplacedAndTheEncumbranceMoves()
+        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
+        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Try
+            Dim line As StoreRow = DataStore.Find("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501", "PodxAtLine", "0001")
+            Dim amount As Decimal = line.Dec("PodxAtAmt")
+            Dim oldAccount As String = line("PodxAtAcctclass").Trim
+            Dim oldEnc As Decimal = Encumbered(oldAccount), newEnc As Decimal = Encumbered("014100001100")
+            Dim d As frmChangeAccount = OpenDialog(Of frmChangeAccount)(f.mnuAccounts)
+            TestSupport.WaitUntil(Function() d.grdMain.RowCount = 1, "the account dialog lists the PO's line")
+            TestSupport.OnUi(Sub() d.grdMain.SetCellValue(5, 0, "01-4100-001-100"))
+            Shot("accounts")
+            Save(d, d.tsbSave)
+            Assert.Equal("014100001100", DataStore.Find("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501", "PodxAtLine", "0001")("PodxAtAcctclass"))
+            Assert.Equal(oldEnc - amount, Encumbered(oldAccount))
+            Assert.Equal(newEnc + amount, Encumbered("014100001100"))
+            Dim c As StoreRow = Changes("000501").Last
+            Assert.Equal("$ACCTS", c("TypeCode"))
+            Assert.Contains(LogOf("000501", c("Seq")), Function(x) x("FromValue") = oldAccount AndAlso x("ToValue") = "014100001100")
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ZDebug()
+        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Try
+            Dim co As ChangeOrder = CType(f.GetType.GetField("CurrentCO", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), ChangeOrder)
+            Dim h As frmChangeHeader = OpenDialog(Of frmChangeHeader)(f.mnuHeaderData)
+            TestSupport.WaitUntil(Function() h.txtReqNum.Text.Trim = "000106" AndAlso h.Enabled, "the header dialog shows the requisition")
+            Dim s As String = TestSupport.OnUi(Function() "active=" & If(h.ActiveControl Is Nothing, "-", h.ActiveControl.Name) & " dirty=" & CStr(h.GetType.GetField("_IsDirty", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(h)) & " POType=[" & co.POType & "] PONumber=[" & co.PONumber & "] items=" & h.cboPOType.Items.Count & " sel=[" & CStr(h.cboPOType.SelectedValue) & "] txt=[" & h.txtPOType.Text & "] vis=" & h.cboPOType.Visible & h.txtPOType.Visible & " rows=" & modGlobal._dtM_PO_Type.Rows.Count & " dict=" & modGlobal._POTypeDictionary.Count & " ud=[" & TELTANORClass.UserDiNo & "] " & String.Join(",", modGlobal._POTypeDictionary.Values.Select(Function(v) CType(v, TELTANORSystem.Databases.GLDSYS.M_PO_TYPE).PotDist & "/" & CType(v, TELTANORSystem.Databases.GLDSYS.M_PO_TYPE).PotType)))
+            IO.File.WriteAllText("/tmp/chgjobs-debug.txt", s)
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HeaderChangeIsStoredAndShowsInTheHistory()
+        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
+        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Try
+            TestSupport.OnUi(Sub() f.txtNote.Text = "Handbook title corrected")
+            Dim h As frmChangeHeader = OpenDialog(Of frmChangeHeader)(f.mnuHeaderData)
+            TestSupport.WaitUntil(Function() h.txtReqNum.Text.Trim = "000106" AndAlso h.Enabled, "the header dialog shows the requisition")
+            ' The PO's vendor (000499) is no longer used, so the change moves the PO to vendor 000101 too.
+            TestSupport.OnUi(Sub()
+                                 h.txtDescription.Text = "Student handbooks, two colors"
+                                 h.txtVendor.Text = "101"
+                                 Invoke(h, "txtVendor_Validated", h.txtVendor, EventArgs.Empty)
+                             End Sub)
+            Shot("header")
+            Save(h, h.tsbSave)
+            Dim po As StoreRow = DataStore.Find("po_header", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501")
+            Assert.Equal("Student handbooks, two colors", ReqHeader("000106")("BoardDesc"))
+            Assert.Equal("Student handbooks, two colors", po("PohxDesc"))
+            Assert.Equal("000101", po("PohxVeNo"))
+            Dim c As StoreRow = Changes("000501").Last
+            Assert.Equal("$HEADR", c("TypeCode"))
+            Assert.Equal("Handbook title corrected", c("Desc1"))
+            Dim log As StoreRow = LogOf("000501", c("Seq")).Single(Function(x) x("Type").Trim = "$DESC")
+            Assert.Equal("Printing of student handbooks", log("FromValue"))
+            TestSupport.WaitUntil(Function() f.grdData.RowCount = Changes("000501").Count, "the history grid shows the new change")
+            Shot("header-after")
+        Finally
+            CloseForm(f)
+        End Try
     End Sub
 
 End Class

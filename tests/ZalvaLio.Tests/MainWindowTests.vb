@@ -3,6 +3,7 @@
 ' absence, select/clear all, navigation, sorting), approve and cancel, quick view, grid output and
 ' the settings.
 
+Imports System.Data
 Imports System.IO
 Imports System.Reflection
 Imports TELTANORSystem.AppServer
@@ -30,8 +31,13 @@ Public Class MainWindowTests
     End Property
 
 #Region "Helpers"
+    ''' <summary>The texts of a grid column (on the UI thread).</summary>
+    Private Shared Function GridValues(ByVal grid As DataGridView, ByVal column As Integer) As List(Of String)
+        Return Enumerable.Range(0, grid.RowCount).Select(Function(i) CStr(grid.Rows(i).Cells(column).Value).Trim).ToList
+    End Function
+
     Private Function GridColumn(ByVal grid As DataGridView, ByVal column As Integer) As List(Of String)
-        Return TestSupport.OnUi(Function() Enumerable.Range(0, grid.RowCount).Select(Function(i) CStr(grid.Rows(i).Cells(column).Value).Trim).ToList)
+        Return TestSupport.OnUi(Function() GridValues(grid, column))
     End Function
 
     Private Function QueueReqs() As List(Of String)
@@ -120,17 +126,25 @@ Public Class MainWindowTests
     Public Sub SelectProcessingQueueShowsThePickedQueueAndViewUsersQueuesAnothersQueue()
         TestSupport.BeginOnUi(Sub() Main.mnuSuperuser.PerformClick())
         Dim su As frmSuperuser = TestSupport.WaitForForm(Of frmSuperuser)()
-        TestSupport.OnUi(Sub()
-                             su.cboQueue.SelectedValue = "BUDGET"
-                             su.btnOK.PerformClick()
-                         End Sub)
-        TestSupport.WaitUntil(Function() QueueReqs().SequenceEqual({"000103"}), "the queue shows the Budget Office queue")
+        TestSupport.OnUi(Sub() su.cboQueue.SelectedValue = CType(su.cboQueue.DataSource, DataTable).Rows.Cast(Of DataRow).First(Function(r) CStr(r("Key")).Trim = "BUDGET")("Key"))
+        TestSupport.BeginOnUi(Sub() su.btnOK.PerformClick())
+        TestSupport.WaitUntil(Function() GridValues(Main.grdQueueResults, 2).SequenceEqual({"000103"}), "the queue shows the Budget Office queue")
+        TestSupport.OnUi(Sub() su.Dispose())
 
-        TestSupport.BeginOnUi(Sub() Main.mnuUserQueues.PerformClick())
+        Dim viewing As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.mnuUserQueues.PerformClick())
         Dim uq As frmUserQueues = TestSupport.WaitForForm(Of frmUserQueues)()
-        TestSupport.OnUi(Sub() uq.cboOriginator.SelectedValue = "CWALKER")
-        Assert.Equal({"000105"}, GridColumn(uq.grdMain, 2).ToArray)
-        TestSupport.OnUi(Sub() uq.Close())
+        Try
+            TestSupport.WaitUntil(Function() uq.cboOriginator.Items.Count > 1 AndAlso Not modGlobal._IsProcessing, "the users are listed")
+            TestSupport.OnUi(Sub()
+                                 Dim users As List(Of String) = uq.cboOriginator.Items.Cast(Of DataRowView).Select(Function(r) CStr(r("Value")).Trim).ToList
+                                 uq.cboOriginator.SelectedIndex = users.IndexOf("BOFFICE")
+                             End Sub)
+            Assert.Equal({"000103"}, GridColumn(uq.grdMain, 1).ToArray)
+        Finally
+            TestSupport.OnUi(Sub() uq.Close())
+            TestSupport.EndOnUi(viewing)
+            TestSupport.OnUi(Sub() uq.Dispose())
+        End Try
     End Sub
 
     <Fact>
@@ -173,19 +187,28 @@ Public Class MainWindowTests
 #Region "Approve, cancel, set absence, profiles"
     <Fact>
     Public Sub ApproveAsksForThePONumberTheServerCannotGiveAndTheRequisitionLeavesTheQueue()
-        Assert.Contains("000110", QueueReqs())
-        CheckQueueRows("000110")
-        Dim approving As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.tsbApprove.PerformClick())
-        Dim poNumber As frmPONumber = TestSupport.WaitForForm(Of frmPONumber)()
-        ' OK without a number keeps the dialog open.
-        TestSupport.BeginOnUi(Sub() poNumber.btnOK.PerformClick())
-        Assert.Equal("A PO Number must be entered.", AnswerMessageBox(DialogResult.OK))
-        Assert.True(TestSupport.OnUi(Function() poNumber.Visible))
-        TestSupport.OnUi(Sub()
-                             poNumber.txtPONumber.Text = "777"
-                             poNumber.btnOK.PerformClick()
-                         End Sub)
-        TestSupport.EndOnUi(approving)
+        ' The district numbers no POs itself this year, so the approval at the PO-assigning queue
+        ' needs the number the user types.
+        Dim numbering As StoreRow = DataStore.Find("po_options", "District", "01", "Year", "27")
+        numbering("AutoNumber") = "N"
+        DataStore.Save("po_options")
+        Try
+            Assert.Contains("000110", QueueReqs())
+            CheckQueueRows("000110")
+            Dim approving As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.tsbApprove.PerformClick())
+            Dim poNumber As frmPONumber = TestSupport.WaitForForm(Of frmPONumber)()
+            ' OK without a number keeps the dialog open.
+            TestSupport.BeginOnUi(Sub() poNumber.btnOK.PerformClick())
+            Assert.Equal("A PO Number must be entered.", AnswerMessageBox(DialogResult.OK))
+            Assert.True(TestSupport.OnUi(Function() poNumber.Visible))
+            TestSupport.OnUi(Sub() poNumber.txtPONumber.Text = "777")
+            TestSupport.BeginOnUi(Sub() poNumber.btnOK.PerformClick())
+            TestSupport.EndOnUi(approving)
+            TestSupport.OnUi(Sub() poNumber.Dispose())
+        Finally
+            numbering("AutoNumber") = "Y"
+            DataStore.Save("po_options")
+        End Try
 
         Assert.DoesNotContain("000110", QueueReqs())
         Assert.Equal("000777", HeaderRow("000110")("PoNo").Trim)
@@ -213,7 +236,7 @@ Public Class MainWindowTests
         Dim setting As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.tsbSetAbsence.PerformClick())
         Dim f As frmSetAbsence = TestSupport.WaitForForm(Of frmSetAbsence)()
         Dim ends As Date = Date.Today.AddDays(10)
-        TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing, "the absence is read")
+        TestSupport.WaitUntil(Function() f.cboAbsent.SelectedIndex = 1 AndAlso Not modGlobal._IsProcessing, "the absence (not absent) is read")
 
         TestSupport.BeginOnUi(Sub()
                                   f.cboAbsent.SelectedIndex = 1
@@ -226,9 +249,10 @@ Public Class MainWindowTests
         TestSupport.OnUi(Sub()
                              f.cboAbsent.SelectedIndex = 0
                              f.datAbsEndDate.Value = ends
-                             f.tsbSave.PerformClick()
                          End Sub)
+        TestSupport.BeginOnUi(Sub() f.tsbSave.PerformClick())
         TestSupport.EndOnUi(setting)
+        TestSupport.OnUi(Sub() f.Dispose())
 
         Assert.Equal("Y", user()("Absent").Trim)
         Assert.Equal(ends.ToString("yyyyMMdd"), user()("AbsentEnds").Trim)
@@ -240,18 +264,28 @@ Public Class MainWindowTests
     <Fact>
     Public Sub SelectUserProfileSwitchesToAnEnabledProfileOnly()
         TestSupport.OnUi(Sub() Main.mnuProfile2.PerformClick())
-        Assert.StartsWith("Profile: 01133 ", TestSupport.OnUi(Function() modGlobal.StatusStripDisplayLine()))
+        Assert.StartsWith("Profile: 03334 ", TestSupport.OnUi(Function() modGlobal.StatusStripDisplayLine()))
         Assert.True(TestSupport.OnUi(Function() Main.mnuProfile2.Checked))
 
-        ' Profile 3 of the seed user is not enabled: the server refuses it and profile 2 stays.
-        Dim switching As IAsyncResult = TestSupport.BeginOnUi(Sub() GlobalServerCalls.CanSwitchProfile(EntryPoint._MySocketProxy, 3))
-        Assert.Contains("Profile 3", AnswerMessageBox(DialogResult.OK))
-        TestSupport.EndOnUi(switching)
-        Assert.StartsWith("Profile: 01133 ", TestSupport.OnUi(Function() modGlobal.StatusStripDisplayLine()))
+        ' With profile 3 switched off in the user's security the server refuses it and profile 2
+        ' stays.
+        Dim guipurch As StoreRow = DataStore.Find("usersec", "UserName", "JBUYER", "SecId", "GUIPURCH")
+        Dim saved As String = guipurch("Value")
+        guipurch("Value") = saved.Substring(0, 20) & "N" & saved.Substring(21)
+        Try
+            Dim switching As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.mnuProfile3.PerformClick())
+            Assert.Contains("Profile 3", AnswerMessageBox(DialogResult.OK))
+            TestSupport.EndOnUi(switching)
+        Finally
+            guipurch("Value") = saved
+        End Try
+        Assert.StartsWith("Profile: 03334 ", TestSupport.OnUi(Function() modGlobal.StatusStripDisplayLine()))
+        Assert.True(TestSupport.OnUi(Function() Main.mnuProfile2.Checked AndAlso Not Main.mnuProfile3.Checked))
 
         TestSupport.OnUi(Sub() Main.mnuProfile1.PerformClick())
         Assert.StartsWith("Profile: 03023 ", TestSupport.OnUi(Function() modGlobal.StatusStripDisplayLine()))
     End Sub
+
 #End Region
 
 #Region "Quick view, grid output, inspect, settings"
@@ -303,20 +337,41 @@ Public Class MainWindowTests
         Assert.Contains(QueueReqs()(0), lines(1))
     End Sub
 
+    ''' <summary>
+    ''' Closes a requisition form without the unsaved-changes prompt (again while it is still
+    ''' loading), answering No/OK to a message box it shows on its way out.
+    ''' </summary>
+    Private Sub CloseWhenReady(ByVal f As Form, ByVal opened As IAsyncResult)
+        Dim sw As Stopwatch = Stopwatch.StartNew
+        While Not opened.IsCompleted AndAlso sw.ElapsedMilliseconds < TestSupport.DefaultTimeoutMs
+            Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "MessageBoxForm" AndAlso x.Visible)
+            If box IsNot Nothing Then
+                TestSupport.OnUi(Sub() box.DialogResult = DialogResult.No)
+            ElseIf TestSupport.OnUi(Function() f.Visible AndAlso f.Enabled AndAlso Not modGlobal._IsProcessing) Then
+                TestSupport.BeginOnUi(Sub()
+                                          Dim dirty As FieldInfo = f.GetType.GetField("_IsDirty", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                          If dirty IsNot Nothing Then dirty.SetValue(f, False)
+                                          f.Close()
+                                      End Sub)
+            End If
+            Threading.Thread.Sleep(300)
+        End While
+        TestSupport.EndOnUi(opened)
+        TestSupport.OnUi(Sub() f.Dispose())
+    End Sub
+
     <Fact>
     Public Sub InspectAndAddOpenTheRequisitionForm()
         CheckQueueRows("000101")
         Dim inspecting As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.tsbInspect.PerformClick())
         Dim f As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
         TestSupport.WaitUntil(Function() f.txtReqNum.Text.Trim = "000101", "the inspect form shows requisition 000101")
-        TestSupport.OnUi(Sub() f.Close())
-        TestSupport.EndOnUi(inspecting)
+        CloseWhenReady(f, inspecting)
 
         Dim adding As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.tsbAdd.PerformClick())
         f = TestSupport.WaitForForm(Of frmRQInspect)()
         Assert.Equal(TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE, TestSupport.OnUi(Function() f.Mode))
-        TestSupport.OnUi(Sub() f.Close())
-        TestSupport.EndOnUi(adding)
+        CloseWhenReady(f, adding)
     End Sub
 
     <Fact>

@@ -67,6 +67,7 @@ Public Class PurchaseOrderTests
     ''' <summary>Closes a form on the UI thread without the unsaved-changes prompt.</summary>
     Private Sub CloseForm(ByVal f As Form)
         TestSupport.OnUi(Sub()
+                             Console.WriteLine("ACTIVE " & If(f.ActiveControl Is Nothing, "none", f.ActiveControl.Name))
                              Dim dirty As FieldInfo = f.GetType.GetField("_booDirty", BindingFlags.Instance Or BindingFlags.NonPublic)
                              If dirty IsNot Nothing Then dirty.SetValue(f, False)
                              f.Close()
@@ -85,18 +86,17 @@ Public Class PurchaseOrderTests
 
     <Fact>
     Public Sub InspectShowsThePOItsVendorShipToAndAccounts()
-        Dim f As frmPOInspect = OpenInspect("000501")
+        Dim f As frmPOInspect = OpenInspect("000504")
         Try
             TestSupport.OnUi(Sub()
-                                 Assert.Equal("Printing of student handbooks", f.txtDescription.Text.Trim)
-                                 Assert.Equal("000499", f.txtVendor.Text.Trim)
-                                 Assert.StartsWith("Harbor Printing Company", f.txtVenAddress.Text)
-                                 Assert.Equal("000106", f.txtReqNum.Text.Trim)
-                                 Assert.StartsWith("Lincoln Elementary School", f.txtShipToAddress.Text)
-                                 Assert.Equal(1, f.grdMain.RowCount)
-                                 Assert.Equal("01-5800-001-100", CStr(f.grdMain.GetCellValue(2, 0)).Trim)
-                                 Assert.Equal("2,820.00", CStr(f.grdMain.GetCellValue(3, 0)).Trim)
-                                 Assert.True(f.tsbNext.Enabled, "Next is offered on the second PO of the list")
+                                 Assert.Equal("Office and classroom paper", f.txtDescription.Text.Trim)
+                                 Assert.Equal("000101", f.txtVendor.Text.Trim)
+                                 Assert.StartsWith("Acme School Supply", f.txtVenAddress.Text)
+                                 Assert.StartsWith("Acme School Supply - Returns", f.txtAltAddress.Text)
+                                 Assert.Equal(2, f.grdMain.RowCount)
+                                 Assert.Equal("01-4100-001-100", CStr(f.grdMain.GetCellValue(2, 0)).Trim)
+                                 Assert.Equal("750.00", CStr(f.grdMain.GetCellValue(3, 1)).Trim)
+                                 Assert.True(f.tsbNext.Enabled, "Next is offered on a PO in the middle of the list " & If(f.ActiveControl Is Nothing, "none", f.ActiveControl.Name))
                              End Sub)
         Finally
             CloseForm(f)

@@ -16,6 +16,7 @@ Public Class RoutingTests
     Public Sub New(ByVal program As ProgramFixture)
         _Program = program
         ' Each test starts on the user's own queue, read again from the store.
+        WaitIdle()
         TestSupport.OnUi(Sub()
                              modGlobal.strSuperuserQueue = ""
                              Main.tsbQueueMgt.PerformClick()
@@ -40,10 +41,21 @@ Public Class RoutingTests
         Return CType(target.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(target), T)
     End Function
 
-    Private Function QueueReqs() As List(Of String)
-        Return TestSupport.OnUi(Function() Enumerable.Range(0, Main.grdQueueResults.RowCount).
-                                              Select(Function(i) CStr(Main.grdQueueResults.GetCellValue(2, i)).Trim).ToList)
+    ''' <summary>The requisitions of the queue grid (on the UI thread).</summary>
+    Private Function QueueRows() As List(Of String)
+        Return Enumerable.Range(0, Main.grdQueueResults.RowCount).Select(Function(i) CStr(Main.grdQueueResults.GetCellValue(2, i)).Trim).ToList
     End Function
+
+    ''' <summary>The requisitions of the queue grid once the main window is done with its command.</summary>
+    Private Function QueueReqs() As List(Of String)
+        WaitIdle()
+        Return TestSupport.OnUi(Function() QueueRows())
+    End Function
+
+    ''' <summary>Waits until the main window has ended its command (its wait cursor) and no request is out.</summary>
+    Private Sub WaitIdle()
+        TestSupport.WaitUntil(Function() Main.Cursor IsNot Cursors.WaitCursor AndAlso Not modGlobal._IsProcessing, "the main window is idle")
+    End Sub
 
     ''' <summary>Checks the queue row of the requisition (and clears the others).</summary>
     Private Sub CheckQueueRow(ByVal prNo As String)
@@ -66,10 +78,12 @@ Public Class RoutingTests
     End Sub
 
     ''' <summary>Starts the action on the UI thread (it opens a modal form) and returns the form once it is enabled.</summary>
-    Private Function OpenDialog(Of TForm As Form)(ByVal open As Action) As TForm
+    Private Function OpenDialog(Of TForm As Form)(ByVal open As Action, Optional ByVal ready As Func(Of TForm, Boolean) = Nothing) As TForm
         TestSupport.BeginOnUi(open)
         Dim f As TForm = TestSupport.WaitForForm(Of TForm)()
-        TestSupport.WaitUntil(Function() f.Enabled AndAlso Not modGlobal._IsProcessing, "the " & GetType(TForm).Name & " has read its data")
+        TestSupport.WaitUntil(Function() f.Enabled AndAlso Not modGlobal._IsProcessing AndAlso (ready Is Nothing OrElse ready(f)) AndAlso
+                                         Not Application.OpenForms.OfType(Of frmWait).Any(Function(w) w.Visible),
+                              "the " & GetType(TForm).Name & " has read its data")
         Return f
     End Function
 
@@ -179,7 +193,7 @@ Public Class RoutingTests
     Public Sub Approve_AtTheLastStep_ApprovesTheRequisitionWithTheDistrictsNextPO()
         CheckQueueRow("000102")
         TestSupport.OnUi(Sub() Main.tsbApprove.PerformClick())
-        TestSupport.WaitUntil(Function() Not QueueReqs().Contains("000102"), "000102 leaves the queue")
+        TestSupport.WaitUntil(Function() Not QueueRows().Contains("000102"), "000102 leaves the queue")
 
         Dim poNo As String = Header("000102")("PoNo")
         Assert.NotEqual("", poNo)
@@ -199,7 +213,7 @@ Public Class RoutingTests
                                  ask.txtPONumber.Text = "000777"
                                  ask.btnOK.PerformClick()
                              End Sub)
-            TestSupport.WaitUntil(Function() Not QueueReqs().Contains("000110"), "000110 leaves the queue")
+            TestSupport.WaitUntil(Function() Not QueueRows().Contains("000110"), "000110 leaves the queue")
             Assert.Equal("000777", Header("000110")("PoNo"))
         Finally
             DataStore.Update("po_options", Function(o) o("Year") = "27", Sub(o) o("AutoNumber") = "Y")
@@ -253,7 +267,7 @@ Public Class RoutingTests
 
         CheckQueueRow("000101")
         TestSupport.OnUi(Sub() Main.tsbApprove.PerformClick())
-        TestSupport.WaitUntil(Function() Not QueueReqs().Contains("000101"), "000101 leaves the BUDGET queue")
+        TestSupport.WaitUntil(Function() Not QueueRows().Contains("000101"), "000101 leaves the BUDGET queue")
         Assert.Equal("PURCH", Waiting("000101")("Queue"))
         Assert.Equal("Y", Waiting("000101")("ReferredBack"))
     End Sub
@@ -279,7 +293,9 @@ Public Class RoutingTests
         PutWaitingAt("000103", 1)
         TestSupport.OnUi(Sub() Invoke(Main, "RefreshQueue"))
         CheckQueueRow("000103")
-        Dim f As frmReRoute = OpenDialog(Of frmReRoute)(Sub() Main.mnuReRoute.PerformClick())
+        Dim f As frmReRoute = OpenDialog(Of frmReRoute)(Sub() Main.mnuReRoute.PerformClick(),
+                                                       Function(x) CType(x.grdRoute.Columns("Route"), DataGridViewComboBoxColumn).Items.Count > 0 AndAlso
+                                                                   CType(x.grdQueue.Columns("Queue"), DataGridViewComboBoxColumn).Items.Count > 0)
         TestSupport.OnUi(Sub()
                              f.rbtRoute.Checked = True
                              f.grdMain.Item("Action", 1).Value = "Replace"
@@ -315,7 +331,7 @@ Public Class RoutingTests
     <Fact>
     Public Sub Show_FromTheQueue_ListsTheRouteWithItsCommentsAndApprovers()
         CheckQueueRow("000110")
-        Dim f As frmShow = OpenDialog(Of frmShow)(Sub() Main.tsbShow.PerformClick())
+        Dim f As frmShow = OpenDialog(Of frmShow)(Sub() Main.tsbShow.PerformClick(), Function(x) x.lstData.Items.Count > 0)
         TestSupport.OnUi(Sub() f.chkApprove.Checked = True)
         Dim lines As List(Of String) = TestSupport.OnUi(Function() f.lstData.Items.Cast(Of Object).Select(Function(o) o.ToString.TrimEnd).ToList)
         Assert.Contains(lines, Function(l) l.StartsWith("01  02  01  PRINC2"))
@@ -329,14 +345,14 @@ Public Class RoutingTests
     Public Sub Show_FromARequisition_ShowsItsPOOrNoHistory()
         Dim approved As New Requisition
         TestSupport.OnUi(Sub() approved.RequisitionRecord("01", "27", "000106", "000000"))
-        Dim f As frmShow = OpenDialog(Of frmShow)(Sub() Call New frmShow("frmRQInspect", approved).ShowDialog(Main))
+        Dim f As frmShow = OpenDialog(Of frmShow)(Sub() Call New frmShow("frmRQInspect", approved).ShowDialog(Main), Function(x) x.lstData.Items.Count > 0)
         Assert.Equal("000501", TestSupport.OnUi(Function() f.lblPONumber.Text))
         Assert.Equal("JBUYER", TestSupport.OnUi(Function() f.lblAssignedBy.Text.Trim))
         CloseForm(f)
 
         Dim draft As New Requisition
         TestSupport.OnUi(Sub() draft.RequisitionRecord("01", "27", "000108", "000000"))
-        Dim g As frmShow = OpenDialog(Of frmShow)(Sub() Call New frmShow("frmRQInspect", draft).ShowDialog(Main))
+        Dim g As frmShow = OpenDialog(Of frmShow)(Sub() Call New frmShow("frmRQInspect", draft).ShowDialog(Main), Function(x) x.lstData.Items.Count > 0)
         Assert.Equal("No history available", TestSupport.OnUi(Function() g.lstData.Items(0).ToString))
         CloseForm(g)
     End Sub
@@ -348,7 +364,7 @@ Public Class RoutingTests
                                                  Main.QueueRowSelected(False)
                                                  Return Main.QueueSelectedSeqSuf
                                              End Function)
-        Dim f As frmApprovalNotes = OpenDialog(Of frmApprovalNotes)(Sub() Call New frmApprovalNotes(key, "000110").ShowDialog(Main))
+        Dim f As frmApprovalNotes = OpenDialog(Of frmApprovalNotes)(Sub() Call New frmApprovalNotes(key, "000110").ShowDialog(Main), Function(x) x.grdData.RowCount > 0)
         Dim rows As List(Of String) = TestSupport.OnUi(Function() Enumerable.Range(0, f.grdData.RowCount).
                                                               Select(Function(i) CStr(f.grdData.GetCellValue(0, i)).Trim & "|" & CStr(f.grdData.GetCellValue(1, i)).Trim & "|" & CStr(f.grdData.GetCellValue(2, i))).ToList)
         Assert.Equal({"MGARCIA|PRINC2|Quantities confirmed with the science teacher", "|PURCH|Please confirm the lab quantities"}, rows)
@@ -425,7 +441,7 @@ Public Class RoutingTests
 
     <Fact>
     Public Sub Notes_OpenedViewOnly_CannotBeSaved_AndEntryModesCan()
-        Dim viewOnly As frmNotes = OpenDialog(Of frmNotes)(Sub() Call New frmNotes(DATA_FORM_MODE.FORM_VIEW_ONLY, "PO", "000501", "27", "01").ShowDialog(Main))
+        Dim viewOnly As frmNotes = OpenDialog(Of frmNotes)(Sub() Call New frmNotes(DATA_FORM_MODE.FORM_VIEW_ONLY, "PO", "000501", "27", "01").ShowDialog(Main), Function(x) x.grdNotes.RowCount > 0)
         Assert.False(TestSupport.OnUi(Function() viewOnly.tsbSave.Enabled OrElse viewOnly.txtNote.Enabled))
         Assert.Equal("Vendor to deliver in two boxes per classroom.", TestSupport.OnUi(Function() CStr(viewOnly.grdNotes.GetCellValue(3, 0))))
         CloseForm(viewOnly)
@@ -508,7 +524,7 @@ Public Class RoutingTests
 
     <Fact>
     Public Sub ChangeReference_RewritesAURLAttachment()
-        Dim f As frmUploadFileChange = OpenDialog(Of frmUploadFileChange)(Sub() Call New frmUploadFileChange("01", "000000104", "REQ", "Supplier catalog page").ShowDialog(Main))
+        Dim f As frmUploadFileChange = OpenDialog(Of frmUploadFileChange)(Sub() Call New frmUploadFileChange("01", "000000104", "REQ", "Supplier catalog page").ShowDialog(Main), Function(x) x.txtURL.Text <> "")
         Assert.Equal("https://www.example.com/catalog/classroom-supplies", TestSupport.OnUi(Function() f.txtURL.Text))
         TestSupport.OnUi(Sub()
                              f.txtURL.Text = "https://www.example.com/catalog/2027"
@@ -521,7 +537,7 @@ Public Class RoutingTests
 
     <Fact>
     Public Sub TraditionalAttachments_ShowThePathAndCommentOfTheRequisition()
-        Dim f As frmAttachments = OpenDialog(Of frmAttachments)(Sub() Call New frmAttachments("01", "27", "000102", "000000").ShowDialog(Main))
+        Dim f As frmAttachments = OpenDialog(Of frmAttachments)(Sub() Call New frmAttachments("01", "27", "000102", "000000").ShowDialog(Main), Function(x) x.txtReqPath.Text <> "")
         Assert.Equal("\\fileserver\purchasing\2027\000102\signed_quote.pdf", TestSupport.OnUi(Function() f.txtReqPath.Text))
         Assert.Equal("Signed quote from Evergreen Books (scanned)", TestSupport.OnUi(Function() f.txtReqComment.Lines(0)))
         Assert.True(TestSupport.OnUi(Function() f.tsbOpenReq.Enabled))

@@ -149,7 +149,7 @@ Public Module TestSupport
     End Sub
 
     ''' <summary>
-    ''' Hides and disposes the main form on the UI thread (never Close: that ends the process), which
+    ''' Hides and disposes the open dialogs and the main form on the UI thread (never Close: that ends the process), which
     ''' ends the program's message loop (Application.Run in EntryPoint.main returns).
     ''' </summary>
     Public Sub StopProgram()
@@ -157,6 +157,11 @@ Public Module TestSupport
         Dim form As frmMain = EntryPoint._mainForm
         If form IsNot Nothing AndAlso Not form.IsDisposed Then
             OnUi(Sub()
+                     ' A dialog a test left open would keep its modal loop (and the program) running.
+                     For Each other As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot form).Reverse.ToList
+                         other.Hide()
+                         other.Dispose()
+                     Next
                      form.Hide()
                      form.Dispose()
                  End Sub)

@@ -656,8 +656,7 @@ Namespace TELTANORSystem.AppServer
             Dim logs As New List(Of LogEntry)
             For Each f In HeaderFields
                 Dim a As String = f.Item3(oldH), b As String = f.Item3(newH)
-                If ReqHandlers.IsZero(a) AndAlso ReqHandlers.IsZero(b) Then Continue For
-                If a <> b Then logs.Add(New LogEntry(f.Item1, f.Item2, a, b))
+                If Not Same(a, b) Then logs.Add(New LogEntry(f.Item1, f.Item2, a, b))
             Next
             If stage.Has("GLPL") Then
                 Dim ar As StoreRow = DataStore.Find("po_req_addtl", Function(x) rk.Matches(x, "RefDist", "GlplRefYear", "GlplNo"))
@@ -676,25 +675,34 @@ Namespace TELTANORSystem.AppServer
                                                      Select(Function(m) m.Kind.Trim & ":" & m.MsgId.Trim))
                 If oldM <> newM Then logs.Add(New LogEntry("$MSGS ", "Messages", oldM, newM))
             End If
+            ' A PO's description, vendor and type are the PO header's (POH), a remote requisition's its own (MD).
+            Dim newVendor As String = If(Same(oldH.RemoteVeNo, newH.RemoteVeNo), "", newH.RemoteVeNo.Trim)
+            Dim newType As String = If(Same(oldH.PoType, newH.PoType), "", newH.PoType.Trim)
             If stage.Has("POH") Then
                 Dim newP As PO_HEADER = New PO_HEADER("Initialize").FromString(stage.All("POH")(0), stage.DataType)
-                If newP.PohxDesc.Trim <> po("PohxDesc").Trim Then logs.Add(New LogEntry("$PODSC", "PO Description", po("PohxDesc").Trim, newP.PohxDesc.Trim))
+                For Each f In {Tuple.Create("$PODSC", "PO Description", po("PohxDesc").Trim, newP.PohxDesc.Trim),
+                               Tuple.Create("$VENDR", "PO Vendor", po("PohxVeNo").Trim, newP.PohxVeNo.Trim),
+                               Tuple.Create("$VADDR", "PO Vendor Address", po("PohxVeAddrNo").Trim, newP.PohxVeAddrNo.Trim),
+                               Tuple.Create("$POTYP", "PO Order Type", po("PohxType").Trim, newP.PohxType.Trim)}
+                    If Not Same(f.Item3, f.Item4) Then logs.Add(New LogEntry(f.Item1, f.Item2, f.Item3, f.Item4))
+                Next
+                If Not Same(po("PohxVeNo"), newP.PohxVeNo) Then newVendor = newP.PohxVeNo.Trim
+                If Not Same(po("PohxType"), newP.PohxType) Then newType = newP.PohxType.Trim
             End If
 
-            If oldH.RemoteVeNo.Trim <> newH.RemoteVeNo.Trim AndAlso Not ReqHandlers.IsZero(newH.RemoteVeNo) Then
-                Dim v As StoreRow = ReqHandlers.VendorRow(k.District, newH.RemoteVeNo)
+            If Not ReqHandlers.IsZero(newVendor) Then
+                Dim v As StoreRow = ReqHandlers.VendorRow(k.District, newVendor)
                 If v Is Nothing Then
-                    Answer(reply, "Error: Vendor " & newH.RemoteVeNo.Trim & " not found")
+                    Answer(reply, "Error: Vendor " & newVendor & " not found")
                     Return
                 End If
                 If v("Deleted").Trim.ToUpper = "Y" Then
-                    Answer(reply, "Error: Vendor " & newH.RemoteVeNo.Trim & " is no longer used")
+                    Answer(reply, "Error: Vendor " & newVendor & " is no longer used")
                     Return
                 End If
             End If
-            If oldH.PoType.Trim <> newH.PoType.Trim AndAlso newH.PoType.Trim <> "" AndAlso
-               DataStore.Find("m_po_type", Function(x) Same(x("PotDist"), k.District) AndAlso Same(x("PotType"), newH.PoType)) Is Nothing Then
-                Answer(reply, "Error: PO type " & newH.PoType.Trim & " not found")
+            If newType <> "" AndAlso DataStore.Find("m_po_type", Function(x) Same(x("PotDist"), k.District) AndAlso Same(x("PotType"), newType)) Is Nothing Then
+                Answer(reply, "Error: PO type " & newType & " not found")
                 Return
             End If
             If logs.Count = 0 Then
@@ -706,16 +714,20 @@ Namespace TELTANORSystem.AppServer
                 Return
             End If
 
+            Dim oldPODesc As String = po("PohxDesc").Trim
             StoreChange(k, rk, stage, logs)
-            ' The PO's header follows the requisition's description and vendor (as WritePO made it).
+            ' The PO's header follows a changed requisition description (as WritePO made it from it),
+            ' and without a POH the requisition's vendor and type too.
             po = PORow(k)
             If po IsNot Nothing Then
-                If Not stage.Has("POH") Then po("PohxDesc") = newH.BoardDesc.Trim
-                If Not ReqHandlers.IsZero(newH.RemoteVeNo) Then
-                    po("PohxVeNo") = Fixed.Zero(newH.RemoteVeNo, 6)
-                    po("PohxVeAddrNo") = If(newH.RemoteVeAddrNo.Trim = "", "00", Fixed.Zero(newH.RemoteVeAddrNo, 2))
+                If Not Same(oldH.BoardDesc, newH.BoardDesc) AndAlso po("PohxDesc").Trim = oldPODesc Then po("PohxDesc") = newH.BoardDesc.Trim
+                If Not stage.Has("POH") Then
+                    If Not ReqHandlers.IsZero(newH.RemoteVeNo) Then
+                        po("PohxVeNo") = Fixed.Zero(newH.RemoteVeNo, 6)
+                        po("PohxVeAddrNo") = If(newH.RemoteVeAddrNo.Trim = "", "00", Fixed.Zero(newH.RemoteVeAddrNo, 2))
+                    End If
+                    If newH.PoType.Trim <> "" Then po("PohxType") = newH.PoType.Trim
                 End If
-                If newH.PoType.Trim <> "" Then po("PohxType") = newH.PoType.Trim
                 DataStore.Save("po_header")
             End If
             RecordChange(k, stage, "$HEADR", "Header Change", req.UserName, logs)

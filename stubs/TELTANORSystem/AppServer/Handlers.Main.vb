@@ -243,8 +243,8 @@ Namespace TELTANORSystem.AppServer
             Dim hasRQNote As Boolean = DataStore.Find("d_notepad", Function(x) Same(x("NtglDist"), district) AndAlso Same(x("NtglYear"), year) AndAlso
                                                           x("NtglType").Trim.ToUpper = "RQ" AndAlso Same(x("NtglRefNo"), prNo)) IsNot Nothing
             Dim hasAttachment As Boolean = DataStore.Find("attachments", Function(x) Same(x("District"), district) AndAlso Same(x("Year"), year) AndAlso
-                                                              x("ReqNo").Trim <> "" AndAlso Same(x("ReqNo"), prNo)) IsNot Nothing
-            Dim hasAccounts As Boolean = DataStore.Find("d_req_enc", Function(x) Same(x("RqeDist"), district) AndAlso Same(x("RqeYear"), year) AndAlso Same(x("RqeNo"), prNo)) IsNot Nothing
+                                                              x("ReqNo").Trim <> "" AndAlso Same(x("ReqNo"), prNo) AndAlso x("Deleted").Trim.ToUpper <> "Y") IsNot Nothing
+            Dim hasAccounts As Boolean = ReqHandlers.HasAccounts(New ReqHandlers.ReqKey(district, year, prNo))
 
             Dim sb As New Text.StringBuilder(QueueRecordSize)
             sb.Append(Fixed.Zero(prNo, 6))
