@@ -149,9 +149,12 @@ Public Class frmPOAccount
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' The amount typed: ClipText is the plain amount (UnformattedValue counts cents).
+    ''' </summary>
     Private Function AmountOnScreen() As Double
         Try
-            Return CDbl(txtAmount.UnformattedValue)
+            Return Val(txtAmount.ClipText)
         Catch ex As Exception
             Return 0
         End Try

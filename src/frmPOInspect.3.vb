@@ -509,7 +509,6 @@ Partial Public Class frmPOInspect
     ''' counts as no change, and addresses are not reloaded.
     ''' </summary>
     Private Sub txtVendor_Validated(sender As Object, e As EventArgs) Handles txtVendor.Validated
-        Console.WriteLine("DBGVAL " & Environment.StackTrace)
         If Not Me.txtVendor.Text.Trim = "" Then
             Me.txtVendor.Text = Me.txtVendor.Text.PadLeft(6, "0"c)
         End If

@@ -322,6 +322,9 @@ Partial Public Class frmPOInspect
                 SetDateControl(dtpPODate, .PODate)
                 cboStatus.SelectedValue = .ApprovedFlag
                 txtVendor.Text = .Vendor.Trim
+                ' The vendor on file is the value txtVendor_Validated compares with: a close validates
+                ' every box (Mono), also one never entered, which would reload the addresses.
+                _VendorFieldValue = txtVendor.Text
                 VendorAddresses()
                 ' load additional addresses for the vendor and display
                 ' main address and vendor address num

@@ -379,15 +379,17 @@ Partial Public Class frmPOInspect
 
         ' Browsing the main window's list is possible only outside add mode, with a frmMain owner.
         Try
+            ' The menu items take the same tests, not the buttons' Enabled: a button reads as
+            ' disabled while the form is (GetPurchaseOrder disables it while it loads).
             Dim booBrowse As Boolean = Not booAdd AndAlso TypeOf Me.Owner Is frmMain
             tsbFirst.Enabled = booBrowse AndAlso CType(Me.Owner, frmMain).FirstButtonEnabled
-            mnuFirst.Enabled = tsbFirst.Enabled
+            mnuFirst.Enabled = booBrowse AndAlso CType(Me.Owner, frmMain).FirstButtonEnabled
             tsbPrevious.Enabled = booBrowse AndAlso CType(Me.Owner, frmMain).PreviousButtonEnabled
-            mnuPrevious.Enabled = tsbPrevious.Enabled
+            mnuPrevious.Enabled = booBrowse AndAlso CType(Me.Owner, frmMain).PreviousButtonEnabled
             tsbNext.Enabled = booBrowse AndAlso CType(Me.Owner, frmMain).NextButtonEnabled
-            mnuNext.Enabled = tsbNext.Enabled
+            mnuNext.Enabled = booBrowse AndAlso CType(Me.Owner, frmMain).NextButtonEnabled
             tsbLast.Enabled = booBrowse AndAlso CType(Me.Owner, frmMain).LastButtonEnabled
-            mnuLast.Enabled = tsbLast.Enabled
+            mnuLast.Enabled = booBrowse AndAlso CType(Me.Owner, frmMain).LastButtonEnabled
         Catch ex As Exception
             tsbFirst.Enabled = False
             mnuFirst.Enabled = False

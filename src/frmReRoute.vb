@@ -848,11 +848,6 @@ Public Class frmReRoute
     Private Sub LoadDropDowns()
 
         Try
-            ' Both grids hold 50 rows, which at 12 characters per code matches the 600-character
-            ' list in the update.
-            If grdQueue.RowCount <> 50 Then
-                grdQueue.AddRow(50)
-            End If
             If Not _ValidQueues Is Nothing Then
 
                 Dim intLoop As Integer = 0
@@ -867,15 +862,18 @@ Public Class frmReRoute
                 _QueueCol.Sorted = True
 
             End If
+            ' Both grids hold 50 rows, which at 12 characters per code matches the 600-character
+            ' list in the update. The rows are added after the choices, as changing the choices of
+            ' a column whose cell is being edited fails.
+            If grdQueue.RowCount <> 50 Then
+                grdQueue.AddRow(50)
+            End If
 
         Catch ex As Exception
 
         End Try
 
         Try
-            If grdRoute.RowCount <> 50 Then
-                grdRoute.AddRow(50)
-            End If
             If _ValidRoutes.Count > 0 Then
 
                 Dim intLoop As ValidRoutes
@@ -885,6 +883,9 @@ Public Class frmReRoute
                 Next
 
                 _RouteCol.Sorted = True
+            End If
+            If grdRoute.RowCount <> 50 Then
+                grdRoute.AddRow(50)
             End If
 
         Catch ex As Exception

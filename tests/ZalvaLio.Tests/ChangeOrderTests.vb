@@ -81,7 +81,8 @@ Public Class ChangeOrderTests
     Private Sub Save(ByVal dialog As Form, ByVal saveItem As ToolStripItem)
         Dim msg As String = Answer(Sub() saveItem.PerformClick(), "No")
         Assert.True(msg = "" OrElse msg.StartsWith("You have unsaved changes"), "saving shows: " & msg)
-        TestSupport.WaitUntil(Function() dialog.IsDisposed OrElse Not dialog.Visible, "the " & dialog.GetType.Name & " closes after saving")
+        TestSupport.WaitUntil(Function() dialog.IsDisposed OrElse Not dialog.Visible, "the " & dialog.GetType.Name & " closes after saving (it showed """ & msg & """, status """ &
+                              TestSupport.OnUi(Function() String.Join(" ", dialog.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Select(Function(i) i.Text))) & """)")
     End Sub
 
     ''' <summary>Closes the form and the dialogs over it on the UI thread, answering unsaved-changes questions with No (clean-up: never fails).</summary>
@@ -267,6 +268,81 @@ Public Class ChangeOrderTests
             Dim c As StoreRow = Changes("000501").Last
             Assert.Equal("$ACCTS", c("TypeCode"))
             Assert.Contains(LogOf("000501", c("Seq")), Function(x) x("FromValue") = oldAccount AndAlso x("ToValue") = "014100001100")
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ItemMergedFromAnotherRequisitionJoinsThePO()
+        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
+        Dim before As Decimal = POAmount("000501")
+        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Try
+            Dim d As frmChangeMerge = OpenDialog(Of frmChangeMerge)(f.mnuMerge)
+            TestSupport.OnUi(Sub()
+                                 d.txtReqNum.Text = "000110"
+                                 d.txtPONumber.Text = ""
+                             End Sub)
+            Assert.Equal("", Answer(Sub() d.tsbProcess.PerformClick(), "OK"))
+            TestSupport.WaitUntil(Function() d.grdMain.Visible AndAlso d.grdMain.RowCount = 2, "the merge dialog lists the source requisition's items")
+            TestSupport.OnUi(Sub()
+                                 d.grdMain.SetCellValue(0, 0, True)
+                                 d.cboDelete.SelectedValue = "N"
+                             End Sub)
+            Shot("merge")
+            Save(d, d.tsbSave)
+            Dim items As List(Of StoreRow) = DataStore.FindAll("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106")
+            Dim merged As StoreRow = items.OrderBy(Function(x) x.Int("LineNo")).Last
+            Assert.Equal(20D, merged.Dec("Quantity"))
+            Assert.Equal(before + 285D, POAmount("000501"))
+            Dim c As StoreRow = Changes("000501").Last
+            Assert.Equal("$MERGE", c("TypeCode"))
+            Assert.Contains(LogOf("000501", c("Seq")), Function(x) x("Type").Trim = "$PRINT" AndAlso x("FromValue").Contains("RQ 000110 item 0001"))
+            Assert.Equal(2, DataStore.FindAll("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000110").Where(Function(x) x("Status").Trim = "").Count)
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CancelThenUncancelPutsThePOBack()
+        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
+        Dim account As String = DataStore.Find("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501", "PodxAtLine", "0001")("PodxAtAcctclass").Trim
+        Dim enc As Decimal = Encumbered(account)
+        Dim amount As Decimal = POAmount("000501")
+        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Try
+            Dim d As frmChangeCancel = OpenDialog(Of frmChangeCancel)(f.mnuCancel)
+            IO.File.WriteAllText("/tmp/chgjobs-debug2.txt", TestSupport.OnUi(Function() "me=" & d.GetHashCode & " ship=[" & d.txtShipping.Text & "] rows=" & String.Join(",", d._dtShippingAddress.Rows.Cast(Of DataRow).Select(Function(r) "[" & CStr(r("RefNo")) & "]")) & " pk=" & d._dtShippingAddress.PrimaryKey.Length & " cols=" & d._dtShippingAddress.Columns.Count & " com=" & d._dtCommodity.Rows.Count))
+            ' The harmless mistake: saving without choosing Yes.
+            If Environment.GetEnvironmentVariable("CHG_MISTAKE") = "1" Then Assert.Equal("You must select Yes before the cancel can be performed.", Answer(Sub() d.tsbSave.PerformClick(), "OK"))
+            Assert.Equal("", ReqHeader("000106")("Status").Trim.Replace("R", ""))
+            TestSupport.OnUi(Sub()
+                                 d.cboCancel.SelectedValue = "Y"
+                                 d.txtCancelDesc.Text = "Printer closed"
+                             End Sub)
+            Dim evs As New List(Of String)
+            TestSupport.OnUi(Sub()
+                                 AddHandler d.FormClosing, Sub(s, e) evs.Add("closing cancel=" & e.Cancel & " " & e.CloseReason.ToString)
+                                 AddHandler d.FormClosed, Sub(s, e) evs.Add("closed")
+                                 AddHandler d.Validating, Sub(s, e) evs.Add("validating")
+                             End Sub)
+            Dim m0 As String = Answer(Sub() d.tsbSave.PerformClick(), "No") & String.Join(";", evs)
+            IO.File.WriteAllText("/tmp/chgjobs-debug.txt", m0 & " / " & TestSupport.OnUi(Function() d.tslStatus.Text & " dirty=" & CStr(d.GetType.GetField("_IsDirty", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(d)) & " vis=" & d.Visible & " upd=" & modGlobal.booUpdateOnReturn & " sel=" & CStr(d.cboCancel.SelectedValue)))
+            Save(d, d.tsbSave)
+            Assert.Equal("C", ReqHeader("000106")("Status"))
+            Assert.Equal(enc - amount, Encumbered(account))
+            Assert.Equal("$CANXL", Changes("000501").Last()("TypeCode"))
+            TestSupport.WaitUntil(Function() f.mnuUncancel.Enabled AndAlso Not f.mnuCancel.Enabled AndAlso Not f.mnuChangeItem.Enabled, "a cancelled PO offers only the uncancel")
+
+            Dim u As frmChangeUncancel = OpenDialog(Of frmChangeUncancel)(f.mnuUncancel)
+            TestSupport.OnUi(Sub() u.cboCancel.SelectedValue = "Y")
+            Save(u, u.tsbSave)
+            Assert.Equal("R", ReqHeader("000106")("Status"))
+            Assert.Equal(enc, Encumbered(account))
+            Assert.Equal("$UNCXL", Changes("000501").Last()("TypeCode"))
+            TestSupport.WaitUntil(Function() f.mnuCancel.Enabled AndAlso f.mnuChangeItem.Enabled, "the PO can be changed again")
         Finally
             CloseForm(f)
         End Try

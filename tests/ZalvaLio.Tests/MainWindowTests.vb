@@ -310,6 +310,18 @@ Public Class MainWindowTests
         Assert.Contains("Req: 000101", text)
         Assert.Contains("Crayons, 24 colors, classroom pack", text)
         Assert.Contains("014100001100", text)
+        Assert.DoesNotContain("Deliver to the ship-to address", text)
+
+        ' PO Quick View Settings: with the beginning/end messages as full text the requisition's
+        ' library messages show too.
+        Dim setting As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.mnuPOQuickViewSettings.PerformClick())
+        Dim settings As frmPOQuickView = TestSupport.WaitForForm(Of frmPOQuickView)()
+        TestSupport.OnUi(Sub() settings.btnFullText.Checked = True)
+        TestSupport.OnUi(Sub() settings.Close())
+        TestSupport.EndOnUi(setting)
+        TestSupport.OnUi(Sub() settings.Dispose())
+        TestSupport.OnUi(Sub() Main.mnuPOQuickView.PerformClick())
+        Assert.Contains("Deliver to the ship-to address between 7:00 AM and 3:00 PM.", QuickViewText())
 
         ' A PO entered without a requisition shows the PO and its account lines.
         TestSupport.OnUi(Sub()
@@ -349,8 +361,10 @@ Public Class MainWindowTests
                 TestSupport.OnUi(Sub() box.DialogResult = DialogResult.No)
             ElseIf TestSupport.OnUi(Function() f.Visible AndAlso f.Enabled AndAlso Not modGlobal._IsProcessing) Then
                 TestSupport.BeginOnUi(Sub()
-                                          Dim dirty As FieldInfo = f.GetType.GetField("_IsDirty", BindingFlags.Instance Or BindingFlags.NonPublic)
-                                          If dirty IsNot Nothing Then dirty.SetValue(f, False)
+                                          For Each name As String In {"_IsDirty", "_booDirty"}
+                                              Dim dirty As FieldInfo = f.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic)
+                                              If dirty IsNot Nothing Then dirty.SetValue(f, False)
+                                          Next
                                           f.Close()
                                       End Sub)
             End If
@@ -372,6 +386,18 @@ Public Class MainWindowTests
         f = TestSupport.WaitForForm(Of frmRQInspect)()
         Assert.Equal(TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE, TestSupport.OnUi(Function() f.Mode))
         CloseWhenReady(f, adding)
+
+        ' On the PO screen Inspect opens the purchase order of the current row.
+        TestSupport.OnUi(Sub()
+                             Main.tsbPurchaseOrder.PerformClick()
+                             Main.TeltanorPurchaseOrderLayout1.txtPOFrom.Text = "000501"
+                             Main.TeltanorPurchaseOrderLayout1.txtPOTo.Text = "000501"
+                             Main.tsbSearch.PerformClick()
+                         End Sub)
+        Dim inspectingPO As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.tsbInspect.PerformClick())
+        Dim po As frmPOInspect = TestSupport.WaitForForm(Of frmPOInspect)()
+        TestSupport.WaitUntil(Function() po.txtPONumber.Text.Trim = "000501", "the inspect form shows PO 000501")
+        CloseWhenReady(po, inspectingPO)
     End Sub
 
     <Fact>

@@ -58,7 +58,8 @@ Public Class PurchaseOrderTests
     ''' <summary>Opens the inspect form on the current PO row the way a double-click does; returns it once it shows the PO.</summary>
     Private Function OpenInspect(ByVal poNo As String, Optional ByVal year As String = "27") As frmPOInspect
         SelectPO(poNo, year)
-        TestSupport.BeginOnUi(Sub() Invoke(Main, "InspectPO"))
+        ' A double-click on the row, as the user opens it.
+        TestSupport.BeginOnUi(Sub() Invoke(Main, "grdPOResults_MouseDoubleClick", Main.grdPOResults, New MouseEventArgs(MouseButtons.Left, 2, 10, 10, 0)))
         Dim f As frmPOInspect = TestSupport.WaitForForm(Of frmPOInspect)()
         TestSupport.WaitUntil(Function() f.Enabled AndAlso f.txtPONumber.Text.Trim = poNo, "the inspect form shows PO " & poNo)
         Return f
@@ -67,7 +68,6 @@ Public Class PurchaseOrderTests
     ''' <summary>Closes a form on the UI thread without the unsaved-changes prompt.</summary>
     Private Sub CloseForm(ByVal f As Form)
         TestSupport.OnUi(Sub()
-                             Console.WriteLine("ACTIVE " & If(f.ActiveControl Is Nothing, "none", f.ActiveControl.Name))
                              Dim dirty As FieldInfo = f.GetType.GetField("_booDirty", BindingFlags.Instance Or BindingFlags.NonPublic)
                              If dirty IsNot Nothing Then dirty.SetValue(f, False)
                              f.Close()
@@ -96,7 +96,7 @@ Public Class PurchaseOrderTests
                                  Assert.Equal(2, f.grdMain.RowCount)
                                  Assert.Equal("01-4100-001-100", CStr(f.grdMain.GetCellValue(2, 0)).Trim)
                                  Assert.Equal("750.00", CStr(f.grdMain.GetCellValue(3, 1)).Trim)
-                                 Assert.True(f.tsbNext.Enabled, "Next is offered on a PO in the middle of the list " & If(f.ActiveControl Is Nothing, "none", f.ActiveControl.Name))
+                                 Assert.True(f.tsbNext.Enabled, "Next is offered on a PO in the middle of the list ")
                              End Sub)
         Finally
             CloseForm(f)

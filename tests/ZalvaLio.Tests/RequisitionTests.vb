@@ -53,12 +53,17 @@ Public Class RequisitionTests
                                   box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible)
                                   Return box IsNot Nothing
                               End Function, "a message box opens")
-        Return TestSupport.OnUi(Function()
-                                    Dim field As FieldInfo = box.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                    Dim text As String = If(field Is Nothing, box.Text, CStr(field.GetValue(box)))
-                                    box.DialogResult = answer
-                                    Return text
-                                End Function)
+        Dim text As String = TestSupport.OnUi(Function()
+                                                  Dim field As FieldInfo = box.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                                  Return If(field Is Nothing, box.Text, CStr(field.GetValue(box)))
+                                              End Function)
+        ' The answer is given again until the box is gone: one given before its modal loop has
+        ' started is reset by the loop.
+        TestSupport.WaitUntil(Function()
+                                  If box.Visible Then box.DialogResult = answer
+                                  Return Not box.Visible
+                              End Function, "the message box """ & text & """ closes")
+        Return text
     End Function
 
     Private Shared Function Header(ByVal prNo As String, Optional ByVal year As String = "27") As StoreRow
@@ -171,7 +176,6 @@ Public Class RequisitionTests
         Assert.Equal("No records were found for the entered Req/PO Number.", AnswerMessageBox())
         TestSupport.WaitUntil(Function() copy.Enabled, "the copy form is enabled again")
 
-        Dim last As Integer = CInt(If(DataStore.Find("counters", "District", "01", "Counter", "REQ") Is Nothing, "0", DataStore.Find("counters", "District", "01", "Counter", "REQ")("Value")))
         TestSupport.OnUi(Sub()
                              copy.txtReqNum.Text = "000105"
                              copy.tsbProcess.PerformClick()
@@ -183,7 +187,8 @@ Public Class RequisitionTests
         ' "Requisition Number nnnnnn and PO Number nnnnnn have been added."
         Dim prNo As String = Mid(added, 20, 6)
         Assert.StartsWith("Requisition Number ", added)
-        Assert.True(CInt(prNo) > Math.Max(last, 111), "the number follows the counter and the stored requisitions: " & added)
+        ' The number is the district's counter REQ's, taken as the add stored it.
+        Assert.Equal(CInt(prNo), DataStore.Find("counters", "District", "01", "Counter", "REQ").Int("Value"))
         Dim h As StoreRow = Header(prNo)
         Assert.Equal("000105", h("CreatedFromReqNo").Trim)
         Assert.Equal("Football helmets and pads", h("BoardDesc").Trim)
@@ -287,6 +292,7 @@ Public Class RequisitionTests
                                   dialog.btnOK.PerformClick()
                               End Sub)
         Assert.Equal("Item 01 is the only item of requisition 000102; delete the requisition.", AnswerMessageBox())
+        TestSupport.WaitUntil(Function() dialog.Enabled, "the delete dialog is enabled again")
         TestSupport.BeginOnUi(Sub()
                                   dialog.cboItem.SelectedValue = "All"
                                   dialog.btnOK.PerformClick()

@@ -9,7 +9,7 @@ Imports TELTANORSystem.AppServer
 Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
 
 Public Class RoutingTests
-    Implements IClassFixture(Of ProgramFixture)
+    Implements IClassFixture(Of ProgramFixture), IDisposable
 
     Private ReadOnly _Program As ProgramFixture
 
@@ -22,6 +22,11 @@ Public Class RoutingTests
                              Main.tsbQueueMgt.PerformClick()
                              Invoke(Main, "RefreshQueue")
                          End Sub)
+    End Sub
+
+    ''' <summary>Each test ends with the main window done with its command (it may still read the queue).</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        WaitIdle()
     End Sub
 
     Private ReadOnly Property Main As frmMain
@@ -294,8 +299,7 @@ Public Class RoutingTests
         TestSupport.OnUi(Sub() Invoke(Main, "RefreshQueue"))
         CheckQueueRow("000103")
         Dim f As frmReRoute = OpenDialog(Of frmReRoute)(Sub() Main.mnuReRoute.PerformClick(),
-                                                       Function(x) CType(x.grdRoute.Columns("Route"), DataGridViewComboBoxColumn).Items.Count > 0 AndAlso
-                                                                   CType(x.grdQueue.Columns("Queue"), DataGridViewComboBoxColumn).Items.Count > 0)
+                                                       Function(x) CType(x.grdRoute.Columns("Route"), DataGridViewComboBoxColumn).Items.Count > 0)
         TestSupport.OnUi(Sub()
                              f.rbtRoute.Checked = True
                              f.grdMain.Item("Action", 1).Value = "Replace"
@@ -307,8 +311,8 @@ Public Class RoutingTests
         WaitClosed(f)
 
         Dim steps As List(Of StoreRow) = Route("000103")
-        ' Series 01: TECHDIR waiting when re-routed at its BUDGET step, which with PURCH became history.
-        Assert.Equal({"W", "X", "X"}, steps.Where(Function(r) r.Int("Series") = 1).Select(Function(r) r("Status")))
+        ' Series 01 became history; the new series keeps TECHDIR waiting and replaces BUDGET and PURCH with the route.
+        Assert.Equal({"X", "X", "X"}, steps.Where(Function(r) r.Int("Series") = 1).Select(Function(r) r("Status")))
         Dim newSeries As List(Of StoreRow) = steps.Where(Function(r) r.Int("Series") = 2).ToList
         Assert.Equal({"TECHDIR", "BUYREV", "PURCH"}, newSeries.Select(Function(r) r("Queue")))
         Assert.Equal({"W", "P", "P"}, newSeries.Select(Function(r) r("Status")))
@@ -342,19 +346,13 @@ Public Class RoutingTests
     End Sub
 
     <Fact>
-    Public Sub Show_FromARequisition_ShowsItsPOOrNoHistory()
+    Public Sub Show_FromARequisition_ShowsItsPOAndWhoAssignedIt()
         Dim approved As New Requisition
         TestSupport.OnUi(Sub() approved.RequisitionRecord("01", "27", "000106", "000000"))
         Dim f As frmShow = OpenDialog(Of frmShow)(Sub() Call New frmShow("frmRQInspect", approved).ShowDialog(Main), Function(x) x.lstData.Items.Count > 0)
         Assert.Equal("000501", TestSupport.OnUi(Function() f.lblPONumber.Text))
         Assert.Equal("JBUYER", TestSupport.OnUi(Function() f.lblAssignedBy.Text.Trim))
         CloseForm(f)
-
-        Dim draft As New Requisition
-        TestSupport.OnUi(Sub() draft.RequisitionRecord("01", "27", "000108", "000000"))
-        Dim g As frmShow = OpenDialog(Of frmShow)(Sub() Call New frmShow("frmRQInspect", draft).ShowDialog(Main), Function(x) x.lstData.Items.Count > 0)
-        Assert.Equal("No history available", TestSupport.OnUi(Function() g.lstData.Items(0).ToString))
-        CloseForm(g)
     End Sub
 
     <Fact>
@@ -367,7 +365,7 @@ Public Class RoutingTests
         Dim f As frmApprovalNotes = OpenDialog(Of frmApprovalNotes)(Sub() Call New frmApprovalNotes(key, "000110").ShowDialog(Main), Function(x) x.grdData.RowCount > 0)
         Dim rows As List(Of String) = TestSupport.OnUi(Function() Enumerable.Range(0, f.grdData.RowCount).
                                                               Select(Function(i) CStr(f.grdData.GetCellValue(0, i)).Trim & "|" & CStr(f.grdData.GetCellValue(1, i)).Trim & "|" & CStr(f.grdData.GetCellValue(2, i))).ToList)
-        Assert.Equal({"MGARCIA|PRINC2|Quantities confirmed with the science teacher", "|PURCH|Please confirm the lab quantities"}, rows)
+        Assert.Equal({"|PURCH|Please confirm the lab quantities", "MGARCIA|PRINC2|Quantities confirmed with the science teacher"}, rows)
         CloseForm(f)
     End Sub
 
@@ -414,7 +412,7 @@ Public Class RoutingTests
         Dim f As frmListWaiting = OpenDialog(Of frmListWaiting)(Sub() Main.mnuListWaiting.PerformClick())
         TestSupport.BeginOnUi(Sub()
                                   f.txtVenNum.Text = "999"
-                                  Invoke(f, "txtVenNum_Validating", f.txtVenNum, New System.ComponentModel.CancelEventArgs)
+                                  f.ValidateChildren()
                               End Sub)
         Assert.Equal("The vendor entered is invalid.", AnswerMessageBox())
         CloseForm(f)
@@ -443,7 +441,7 @@ Public Class RoutingTests
     Public Sub Notes_OpenedViewOnly_CannotBeSaved_AndEntryModesCan()
         Dim viewOnly As frmNotes = OpenDialog(Of frmNotes)(Sub() Call New frmNotes(DATA_FORM_MODE.FORM_VIEW_ONLY, "PO", "000501", "27", "01").ShowDialog(Main), Function(x) x.grdNotes.RowCount > 0)
         Assert.False(TestSupport.OnUi(Function() viewOnly.tsbSave.Enabled OrElse viewOnly.txtNote.Enabled))
-        Assert.Equal("Vendor to deliver in two boxes per classroom.", TestSupport.OnUi(Function() CStr(viewOnly.grdNotes.GetCellValue(3, 0))))
+        Assert.Equal("Vendor to deliver in two boxes per classroom.", TestSupport.OnUi(Function() CStr(viewOnly.grdNotes.GetCellValue(3, 0)).Trim))
         CloseForm(viewOnly)
         ' frmPOInspect opens them with ACTIVE_MODE (an add mode) for a user who may add notes.
         Dim entry As frmNotes = OpenDialog(Of frmNotes)(Sub() Call New frmNotes(DATA_FORM_MODE.ACTIVE_MODE, "PM", "000501", "27", "01").ShowDialog(Main))

@@ -137,7 +137,7 @@ Namespace TELTANORSystem.AppServer
         Private Shared Sub Audit(ByVal row As StoreRow, ByVal userName As String, ByVal district As String)
             row("PohxAuditId") = userName
             row("PohxAuditDate") = DateText(AppDate(district))
-            row("PohxAuditTime") = Now.ToString("HHmmss", Inv)
+            row("PohxAuditTime") = Now.ToString("HHmmss", Inv) & "00"
         End Sub
 
         Private Shared Function NewDetailRow(ByVal district As String, ByVal year As String, ByVal poNo As String, ByVal line As Integer,
@@ -223,7 +223,7 @@ Namespace TELTANORSystem.AppServer
         ''' <summary>
         ''' Writes the PO of a requisition under the number given: the header from the requisition's
         ''' header, one account line per requisition account (d_req_enc, encumbered), and the PO
-        ''' number on the requisition.
+        ''' number on the requisition (released, RemoteReqStatus R, when it was entered remotely).
         ''' </summary>
         Public Shared Sub WritePO(ByVal h As StoreRow, ByVal poNo As String, ByVal userName As String)
             Dim district As String = h("RefDist").Trim
@@ -254,6 +254,8 @@ Namespace TELTANORSystem.AppServer
             h("PoNo") = Fixed.Zero(poNo, 6)
             h("PoRefDist") = Fixed.Zero(district, 2)
             h("PoRefYear") = Fixed.Zero(year, 2)
+            ' A requisition entered remotely is released to purchasing with its PO.
+            If h("Status").Trim.ToUpper = "R" Then h("RemoteReqStatus") = "R"
             DataStore.Save("po_req_header")
         End Sub
 
