@@ -15,7 +15,6 @@ Partial Public Class frmChangeCancel
         Dim intNumRecs As Integer = MH.strNum_Recs
         Dim i As Integer
 
-        IO.File.AppendAllText("/tmp/chgjobs-trace.txt", "C8 " & MH.strCmd & "/" & MH.strOption & " " & MH.strStatus & " me=" & Me.GetHashCode & " cols=" & _dtShippingAddress.Columns.Count & " rows=" & _dtShippingAddress.Rows.Count & vbLf)
         Select Case MH.strCmd
             Case "04"       'Get Count
                 Select Case MH.strOption

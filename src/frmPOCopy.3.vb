@@ -263,6 +263,9 @@ Partial Public Class frmPOCopy
             cboBuyer.SelectedValue = purchaseReq.Buyer
             txtBuyer.Text = purchaseReq.Buyer
             txtVendor.Text = purchaseReq.Vendor
+            ' The vendor on file is the value txtVendor_Validated compares with: a close validates
+            ' every box (Mono), also one never entered, which would reload the addresses.
+            _VendorFieldValue = txtVendor.Text
 
             ' VendorAddresses reads the vendor record, so it must run before _Vendor.ShipPct is
             ' used below.

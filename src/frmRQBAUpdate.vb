@@ -184,8 +184,8 @@ ByVal e As System.EventArgs) Handles cboBoardAction.SelectedIndexChanged
         End If
 
         MsgBox("Board Action Update Successful.", MsgBoxStyle.OkOnly, "Requisition Entry")
-        Close()
         Enabled = True
+        Close()
 
     End Sub
 

@@ -227,8 +227,8 @@ Public Class frmRQBudgetUpdate
         End If
 
         ' The dialog closes only after a successful save.
-        Me.Close()
         Me.Enabled = True
+        Me.Close()
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click

@@ -103,8 +103,8 @@ Public Class frmRQDelete
         MsgBox("Delete Requisition Successful.", , "Requisition Entry")
         ' This flag tells the program that a deletion happened.
         booRequisitionDeleted = True
-        Me.Close()
         Me.Enabled = True
+        Me.Close()
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click

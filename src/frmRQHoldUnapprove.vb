@@ -198,8 +198,8 @@ Public Class frmRQHoldUnapprove
                 Me.Enabled = True
             Else
                 MsgBox("Hold/Unapprove Successful.",, "Requisition Entry")
-                Me.Close()
                 Me.Enabled = True
+                Me.Close()
             End If
         End With
 

@@ -390,6 +390,8 @@ Partial Public Class frmRQInspect
                 ' The deleted flag is set before Close, so it is already true while the form
                 ' closes.
                 booRequisitionDeleted = True
+                ' A disabled form does not close under Mono, so it is enabled first.
+                Me.Enabled = True
                 Me.Close()
             End If
         Else

@@ -31,6 +31,7 @@ Public Class ChangeOrderTests
                                   f.ShowDialog(_Program.MainForm)
                               End Sub)
         Dim form As frmChangeOrder = TestSupport.WaitForForm(Of frmChangeOrder)()
+        WaitLoaded(form)
         TestSupport.WaitUntil(Function() form.txtPONumber.Text.Trim = poNo, "frmChangeOrder shows PO " & poNo)
         Return form
     End Function
@@ -39,10 +40,20 @@ Public Class ChangeOrderTests
     Private Function OpenDialog(Of TForm As Form)(ByVal item As ToolStripItem) As TForm
         TestSupport.BeginOnUi(Sub() item.PerformClick())
         Dim d As TForm = TestSupport.WaitForForm(Of TForm)()
-        TestSupport.WaitUntil(Function() d.Enabled, "the " & GetType(TForm).Name & " is loaded")
-        TestSupport.OnUi(Sub() TestSupport.PumpUntil(Function() False, 100))
+        WaitLoaded(d)
         Return d
     End Function
+
+    ' Waits until the form's Load and Shown have run (Mono's Form.shown_raised) and the form is
+    ' enabled again (the forms disable themselves while they fill their fields): the form is open
+    ' once its server calls, made in nested message loops, are all done.
+    Private Sub WaitLoaded(ByVal f As Form)
+        Dim shown As FieldInfo = GetType(Form).GetField("shown_raised", BindingFlags.Instance Or BindingFlags.NonPublic)
+        TestSupport.WaitUntil(Function() (shown Is Nothing OrElse CBool(shown.GetValue(f))) AndAlso f.Enabled AndAlso Not modGlobal._IsProcessing,
+                              "the " & f.GetType.Name & " is loaded")
+        TestSupport.OnUi(Sub() TestSupport.PumpUntil(Function() False, 100))
+        TestSupport.WaitUntil(Function() f.Enabled AndAlso Not modGlobal._IsProcessing, "the " & f.GetType.Name & " is loaded")
+    End Sub
 
     ''' <summary>Starts the action on the UI thread and, when it shows a message box, answers it with the button; returns the message ("" when none came).</summary>
     Private Function Answer(ByVal action As Action, ByVal button As String) As String
@@ -314,22 +325,14 @@ Public Class ChangeOrderTests
         Dim f As frmChangeOrder = OpenChangeOrder("000501")
         Try
             Dim d As frmChangeCancel = OpenDialog(Of frmChangeCancel)(f.mnuCancel)
-            IO.File.WriteAllText("/tmp/chgjobs-debug2.txt", TestSupport.OnUi(Function() "me=" & d.GetHashCode & " ship=[" & d.txtShipping.Text & "] rows=" & String.Join(",", d._dtShippingAddress.Rows.Cast(Of DataRow).Select(Function(r) "[" & CStr(r("RefNo")) & "]")) & " pk=" & d._dtShippingAddress.PrimaryKey.Length & " cols=" & d._dtShippingAddress.Columns.Count & " com=" & d._dtCommodity.Rows.Count))
+            TestSupport.WaitUntil(Function() d.txtReqNum.Text.Trim = "000106" AndAlso d.Enabled, "the cancel dialog shows the requisition")
             ' The harmless mistake: saving without choosing Yes.
-            If Environment.GetEnvironmentVariable("CHG_MISTAKE") = "1" Then Assert.Equal("You must select Yes before the cancel can be performed.", Answer(Sub() d.tsbSave.PerformClick(), "OK"))
+            Assert.Equal("You must select Yes before the cancel can be performed.", Answer(Sub() d.tsbSave.PerformClick(), "OK"))
             Assert.Equal("", ReqHeader("000106")("Status").Trim.Replace("R", ""))
             TestSupport.OnUi(Sub()
                                  d.cboCancel.SelectedValue = "Y"
                                  d.txtCancelDesc.Text = "Printer closed"
                              End Sub)
-            Dim evs As New List(Of String)
-            TestSupport.OnUi(Sub()
-                                 AddHandler d.FormClosing, Sub(s, e) evs.Add("closing cancel=" & e.Cancel & " " & e.CloseReason.ToString)
-                                 AddHandler d.FormClosed, Sub(s, e) evs.Add("closed")
-                                 AddHandler d.Validating, Sub(s, e) evs.Add("validating")
-                             End Sub)
-            Dim m0 As String = Answer(Sub() d.tsbSave.PerformClick(), "No") & String.Join(";", evs)
-            IO.File.WriteAllText("/tmp/chgjobs-debug.txt", m0 & " / " & TestSupport.OnUi(Function() d.tslStatus.Text & " dirty=" & CStr(d.GetType.GetField("_IsDirty", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(d)) & " vis=" & d.Visible & " upd=" & modGlobal.booUpdateOnReturn & " sel=" & CStr(d.cboCancel.SelectedValue)))
             Save(d, d.tsbSave)
             Assert.Equal("C", ReqHeader("000106")("Status"))
             Assert.Equal(enc - amount, Encumbered(account))
@@ -337,6 +340,7 @@ Public Class ChangeOrderTests
             TestSupport.WaitUntil(Function() f.mnuUncancel.Enabled AndAlso Not f.mnuCancel.Enabled AndAlso Not f.mnuChangeItem.Enabled, "a cancelled PO offers only the uncancel")
 
             Dim u As frmChangeUncancel = OpenDialog(Of frmChangeUncancel)(f.mnuUncancel)
+            TestSupport.WaitUntil(Function() u.txtReqNum.Text.Trim = "000106" AndAlso u.Enabled, "the uncancel dialog shows the requisition")
             TestSupport.OnUi(Sub() u.cboCancel.SelectedValue = "Y")
             Save(u, u.tsbSave)
             Assert.Equal("R", ReqHeader("000106")("Status"))
@@ -349,14 +353,103 @@ Public Class ChangeOrderTests
     End Sub
 
     <Fact>
+    Public Sub ChangeDetailListsTheHistoryWithItsLog()
+        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Try
+            Dim d As frmChangeDetail = OpenDialog(Of frmChangeDetail)(f.tsbDetail)
+            TestSupport.WaitUntil(Function() d.lstData.Items.Count > 0, "the detail lists the changes")
+            Dim lines As List(Of String) = TestSupport.OnUi(Function() d.lstData.Items.Cast(Of Object).Select(Function(x) CStr(x)).ToList)
+            Assert.Contains(lines, Function(x) x.StartsWith("01    08/15/2026 08/20/2026 001 JBUYER   Header Change") AndAlso x.Contains("Delivery moved up at the"))
+            Assert.Contains(lines, Function(x) x.Contains("Chg: Delivery Date") AndAlso x.Contains("From: 09/15/2026"))
+            Assert.Contains(lines, Function(x) x.Contains("To: 09/01/2026"))
+            Assert.Equal("000501", TestSupport.OnUi(Function() d.lblPONo.Text.Trim))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ChangeHistoryOfAPOListsItsChanges()
+        Dim shown As IAsyncResult = TestSupport.BeginOnUi(Sub()
+                                                              Dim h As New frmChangeHistory("001", "2027", "000501", "000106")
+                                                              h.ShowDialog(_Program.MainForm)
+                                                          End Sub)
+        Dim d As frmChangeHistory = TestSupport.WaitForForm(Of frmChangeHistory)()
+        Try
+            TestSupport.WaitUntil(Function() d.grdData.RowCount = Changes("000501").Count, "the history lists every change of the PO")
+            Assert.Equal("Header Change", TestSupport.OnUi(Function() CStr(d.grdData.GetCellValue(5, 0)).Trim))
+        Finally
+            CloseForm(d)
+            TestSupport.EndOnUi(shown)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ResetPrintDateClearsThePrintedChangesThenFindsNone()
+        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
+        DataStore.Update("po_change", Function(x) x("PoNo").Trim = "000501" AndAlso x.Int("Seq") = 1, Sub(x) x("DatePrinted") = "20260820")
+        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Try
+            TestSupport.BeginOnUi(Sub() f.mnuResetPrintDate.PerformClick())
+            Dim r As frmChangeResetPrint = TestSupport.WaitForForm(Of frmChangeResetPrint)()
+            TestSupport.WaitUntil(Function() r.grdData.RowCount = 1, "the printed change order is listed")
+            TestSupport.OnUi(Sub() r.tsbReset.PerformClick())
+            TestSupport.WaitUntil(Function() r.IsDisposed OrElse Not r.Visible, "the reset form closes")
+            Assert.Equal("", DataStore.Find("po_change", "District", "01", "Year", "27", "PoNo", "000501", "Seq", "01")("DatePrinted"))
+            TestSupport.WaitUntil(Function() CStr(f.grdData.GetCellValue(2, 0)).Trim = "", "the history shows the change as not printed")
+            ' Nothing is printed now: the form says so and closes.
+            Dim msg As String = Answer(Sub() f.mnuResetPrintDate.PerformClick(), "OK")
+            Assert.StartsWith("Error: No previously printed PO Change Orders found to reset for", msg)
+            TestSupport.WaitUntil(Function() Not Application.OpenForms.OfType(Of frmChangeResetPrint).Any(Function(x) x.Visible), "the reset form closes")
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FormsToVendorInChangeOrderModeFindTheChangeOrderForms()
+        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Try
+            Dim d As frmPDFSearch = OpenDialog(Of frmPDFSearch)(f.mnuPOCOPDFSearch)
+            Assert.Equal("A PO number must be entered.", Answer(Sub() d.tsbSearch.PerformClick(), "OK"))
+            TestSupport.OnUi(Sub() d.txtPONumber.Text = "501")
+            Assert.Equal("", Answer(Sub() d.tsbSearch.PerformClick(), "OK"))
+            Dim forms As List(Of StoreRow) = DataStore.FindAll("po_forms", "District", "01", "Year", "27", "PONo", "000501", "RecType", "C")
+            TestSupport.WaitUntil(Function() d.grdMain.RowCount = forms.Count, "the change order forms of the PO are listed")
+            Assert.Equal(forms(0)("Description"), TestSupport.OnUi(Function() CStr(d.grdMain.GetCellValue(2, 0)).Trim))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AttachmentDescriptionIsChanged()
+        Dim shown As IAsyncResult = TestSupport.BeginOnUi(Sub()
+                                                              Dim u As New frmUploadChgDesc("000000102", "Printer's proof of the handbook")
+                                                              u.ShowDialog(_Program.MainForm)
+                                                          End Sub)
+        Dim d As frmUploadChgDesc = TestSupport.WaitForForm(Of frmUploadChgDesc)()
+        Try
+            TestSupport.WaitUntil(Function() d.txtDesc.Text = "Printer's proof of the handbook", "the form shows the description")
+            TestSupport.OnUi(Sub() d.txtDesc.Text = "   ")
+            Assert.Equal("A description must be entered.", Answer(Sub() d.tsbSave.PerformClick(), "OK"))
+            TestSupport.OnUi(Sub() d.txtDesc.Text = "Second proof, approved")
+            Assert.Equal("", Answer(Sub() d.tsbSave.PerformClick(), "OK"))
+            TestSupport.WaitUntil(Function() d.IsDisposed OrElse Not d.Visible, "the form closes after saving")
+            Assert.Equal("Second proof, approved", DataStore.Find("attachments", "DocID", "000000102")("Description"))
+        Finally
+            CloseForm(d)
+            TestSupport.EndOnUi(shown)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ZDebug()
         Dim f As frmChangeOrder = OpenChangeOrder("000501")
         Try
-            Dim co As ChangeOrder = CType(f.GetType.GetField("CurrentCO", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), ChangeOrder)
-            Dim h As frmChangeHeader = OpenDialog(Of frmChangeHeader)(f.mnuHeaderData)
-            TestSupport.WaitUntil(Function() h.txtReqNum.Text.Trim = "000106" AndAlso h.Enabled, "the header dialog shows the requisition")
-            Dim s As String = TestSupport.OnUi(Function() "active=" & If(h.ActiveControl Is Nothing, "-", h.ActiveControl.Name) & " dirty=" & CStr(h.GetType.GetField("_IsDirty", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(h)) & " POType=[" & co.POType & "] PONumber=[" & co.PONumber & "] items=" & h.cboPOType.Items.Count & " sel=[" & CStr(h.cboPOType.SelectedValue) & "] txt=[" & h.txtPOType.Text & "] vis=" & h.cboPOType.Visible & h.txtPOType.Visible & " rows=" & modGlobal._dtM_PO_Type.Rows.Count & " dict=" & modGlobal._POTypeDictionary.Count & " ud=[" & TELTANORClass.UserDiNo & "] " & String.Join(",", modGlobal._POTypeDictionary.Values.Select(Function(v) CType(v, TELTANORSystem.Databases.GLDSYS.M_PO_TYPE).PotDist & "/" & CType(v, TELTANORSystem.Databases.GLDSYS.M_PO_TYPE).PotType)))
-            IO.File.WriteAllText("/tmp/chgjobs-debug.txt", s)
+            Dim t As Type = GetType(Form)
+            Dim txt As String = TestSupport.OnUi(Function() String.Join(vbLf, t.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Select(Function(x) x.Name & "=" & CStr(If(x.GetValue(f), "").ToString))))
+            IO.File.WriteAllText("/tmp/chgjobs-debug.txt", txt)
         Finally
             CloseForm(f)
         End Try

@@ -1,10 +1,12 @@
 ' The purchase-order jobs, started as a user starts them: the main window's PO screen and its inspect
 ' form (frmPOInspect: inspect, change, extend, accounts, delete, override, PDFs, synchronization), the
-' assignment of POs (frmAssignPONote, frmAssignMultiPO) and the list of approved POs.
+' assignment of POs (frmAssignPONote, frmAssignMultiPO), the list of approved POs and the forms to
+' vendor; then the rules of the PO server handlers (Handlers.PO.vb) they rest on.
 
 Imports System.Reflection
 Imports TELTANORSystem.AppServer
 Imports TELTANORSystem.TELTANORNetBase
+Imports TELTANORSystem.Databases.GLDSYS
 Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
 
 Public Class PurchaseOrderTests
@@ -36,7 +38,30 @@ Public Class PurchaseOrderTests
         Return m.Invoke(target, args)
     End Function
 
-    ''' <summary>On the UI thread: the PO screen of the main window listing the POs of the range, with the row of the PO current.</summary>
+    ''' <summary>Waits for the program's message box, answers it and returns its text.</summary>
+    Private Function AnswerMessageBox(Optional ByVal answer As DialogResult = DialogResult.OK) As String
+        Dim box As Form = Nothing
+        TestSupport.WaitUntil(Function()
+                                  box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible)
+                                  Return box IsNot Nothing
+                              End Function, "a message box opens")
+        Dim text As String = TestSupport.OnUi(Function()
+                                                  Dim fi As FieldInfo = box.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                                  Return If(fi Is Nothing, box.Text, CStr(fi.GetValue(box)))
+                                              End Function)
+        TestSupport.WaitUntil(Function()
+                                  If box.Visible Then box.DialogResult = answer
+                                  Return Not box.Visible
+                              End Function, "the message box """ & text & """ closes")
+        Return text
+    End Function
+
+    ''' <summary>Waits until no request is out and the form (if given) is enabled again.</summary>
+    Private Sub WaitIdle(Optional ByVal f As Form = Nothing)
+        TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso Main.Cursor IsNot Cursors.WaitCursor AndAlso (f Is Nothing OrElse f.Enabled), "the program is idle")
+    End Sub
+
+    ''' <summary>The PO screen of the main window listing every PO, with the row of the PO current.</summary>
     Private Sub SelectPO(ByVal poNo As String, Optional ByVal year As String = "27")
         TestSupport.OnUi(Sub()
                              Main.tsbPurchaseOrder.PerformClick()
@@ -55,24 +80,34 @@ Public Class PurchaseOrderTests
         Assert.True(found, "PO " & poNo & "/" & year & " is listed on the PO screen")
     End Sub
 
-    ''' <summary>Opens the inspect form on the current PO row the way a double-click does; returns it once it shows the PO.</summary>
+    ''' <summary>Opens the inspect form on the PO the way a double-click on its row does; returns it once it shows the PO.</summary>
     Private Function OpenInspect(ByVal poNo As String, Optional ByVal year As String = "27") As frmPOInspect
         SelectPO(poNo, year)
-        ' A double-click on the row, as the user opens it.
         TestSupport.BeginOnUi(Sub() Invoke(Main, "grdPOResults_MouseDoubleClick", Main.grdPOResults, New MouseEventArgs(MouseButtons.Left, 2, 10, 10, 0)))
         Dim f As frmPOInspect = TestSupport.WaitForForm(Of frmPOInspect)()
-        TestSupport.WaitUntil(Function() f.Enabled AndAlso f.txtPONumber.Text.Trim = poNo, "the inspect form shows PO " & poNo)
+        TestSupport.WaitUntil(Function() f.Enabled AndAlso f.txtPONumber.Text.Trim = poNo AndAlso Not modGlobal._IsProcessing, "the inspect form shows PO " & poNo)
         Return f
     End Function
 
-    ''' <summary>Closes a form on the UI thread without the unsaved-changes prompt.</summary>
+    ''' <summary>
+    ''' Closes the form and whatever the test left open above it (dialogs, message boxes), topmost
+    ''' first, answering No to an unsaved-changes prompt. A failure here does not hide the test's own.
+    ''' </summary>
     Private Sub CloseForm(ByVal f As Form)
-        TestSupport.OnUi(Sub()
-                             Dim dirty As FieldInfo = f.GetType.GetField("_booDirty", BindingFlags.Instance Or BindingFlags.NonPublic)
-                             If dirty IsNot Nothing Then dirty.SetValue(f, False)
-                             f.Close()
-                         End Sub)
-        TestSupport.WaitUntil(Function() Not f.Visible, "the " & f.GetType.Name & " closes")
+        Try
+            TestSupport.WaitUntil(Function()
+                                      Dim open As List(Of Form) = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso Not TypeOf x Is frmMain).ToList
+                                      If Not open.Contains(f) Then Return True
+                                      Dim top As Form = open.Last
+                                      If top.GetType.Name = "MessageBoxForm" Then
+                                          top.DialogResult = DialogResult.No
+                                      Else
+                                          top.BeginInvoke(New Action(Sub() top.Close()))
+                                      End If
+                                      Return False
+                                  End Function, "the " & f.GetType.Name & " closes")
+        Catch ex As TimeoutException
+        End Try
     End Sub
 
     Private Shared Function POHeader(ByVal poNo As String, Optional ByVal year As String = "27") As StoreRow
@@ -82,25 +117,375 @@ Public Class PurchaseOrderTests
     Private Shared Function POLines(ByVal poNo As String, Optional ByVal year As String = "27") As List(Of StoreRow)
         Return DataStore.FindAll("po_detail", "PohxDist", "01", "PohxYear", year, "PohxNo", poNo)
     End Function
+
+    Private Shared Function Encumbered(ByVal account As String) As Decimal
+        Return DataStore.Find("account", "District", "01", "Year", "27", "Account", account).Dec("Encumbered")
+    End Function
+
+    ''' <summary>Checks the queue row of the requisition (and clears the others) and makes it current.</summary>
+    Private Sub CheckQueueRow(ByVal prNo As String)
+        WaitIdle()
+        TestSupport.OnUi(Sub()
+                             Main.tsbQueueMgt.PerformClick()
+                             Dim grid = Main.grdQueueResults
+                             For i As Integer = 0 To grid.RowCount - 1
+                                 grid.SetCellValue(0, i, CStr(grid.GetCellValue(2, i)).Trim = prNo)
+                                 If CStr(grid.GetCellValue(2, i)).Trim = prNo Then grid.GoToRow(i)
+                             Next
+                             grid.EndEdit()
+                         End Sub)
+        Assert.Equal(prNo, TestSupport.OnUi(Function() Main.QueueSelectedReq.Trim))
+    End Sub
+
+    ''' <summary>A PO the tests may change or delete: added through PurchaseOrder (04/09 "A") with its number.</summary>
+    Private Function AddPO(ByVal poNo As String, ByVal account As String, ByVal amount As Double) As PurchaseOrder
+        Return TestSupport.OnUi(Function()
+                                    Dim po As New PurchaseOrder()
+                                    po.Description = "Test order " & poNo
+                                    po.PODate = #9/1/2026#
+                                    po.ApprovedFlag = "Y"
+                                    po.Vendor = "000101"
+                                    po.VendorAddrNumber = "00"
+                                    po.Type = "01"
+                                    Dim line As New PO_DETAIL("Initialize")
+                                    line.PodxAtAcctclass = account
+                                    line.PodxAtAmt = CDec(amount)
+                                    po.AddPurchaseOrder("01", "27", poNo, False, New PO_DETAIL() {line})
+                                    Return po
+                                End Function)
+    End Function
 #End Region
 
+#Region "Jobs"
     <Fact>
-    Public Sub InspectShowsThePOItsVendorShipToAndAccounts()
-        Dim f As frmPOInspect = OpenInspect("000504")
+    Public Sub InspectShowsThePOItsRequisitionShipToAndAccountsAndMovesToTheNext()
+        Dim f As frmPOInspect = OpenInspect("000501")
         Try
             TestSupport.OnUi(Sub()
-                                 Assert.Equal("Office and classroom paper", f.txtDescription.Text.Trim)
-                                 Assert.Equal("000101", f.txtVendor.Text.Trim)
-                                 Assert.StartsWith("Acme School Supply", f.txtVenAddress.Text)
-                                 Assert.StartsWith("Acme School Supply - Returns", f.txtAltAddress.Text)
-                                 Assert.Equal(2, f.grdMain.RowCount)
-                                 Assert.Equal("01-4100-001-100", CStr(f.grdMain.GetCellValue(2, 0)).Trim)
-                                 Assert.Equal("750.00", CStr(f.grdMain.GetCellValue(3, 1)).Trim)
-                                 Assert.True(f.tsbNext.Enabled, "Next is offered on a PO in the middle of the list ")
+                                 Assert.Equal("Printing of student handbooks", f.txtDescription.Text.Trim)
+                                 Assert.Equal("000499", f.txtVendor.Text.Trim)
+                                 Assert.StartsWith("Harbor Printing Company", f.txtVenAddress.Text)
+                                 Assert.Equal("000106", f.txtReqNum.Text.Trim)
+                                 Assert.StartsWith("Lincoln Elementary School", f.txtShipToAddress.Text)
+                                 Assert.Equal(1, f.grdMain.RowCount)
+                                 Assert.Equal("01-5800-001-100", CStr(f.grdMain.GetCellValue(2, 0)).Trim)
+                                 Assert.Equal("2,820.00", CStr(f.grdMain.GetCellValue(3, 0)).Trim)
+                                 ' The PO and change-order forms of the PO (08/01 P and C) are offered.
+                                 Assert.Equal(2, f.tsmPDFMenu.DropDownItems.Count)
+                                 Assert.True(f.mnuNext.Enabled, "Next is offered on a PO in the middle of the list")
+                                 f.mnuNext.PerformClick()
+                             End Sub)
+            WaitIdle(f)
+            ' The next row is the prior year's 000502, whose requisition ships to another site.
+            TestSupport.OnUi(Sub()
+                                 Assert.Equal("000502", f.txtPONumber.Text.Trim)
+                                 Assert.Equal("000112", f.txtReqNum.Text.Trim)
+                                 Assert.StartsWith("Washington Elementary School", f.txtShipToAddress.Text)
+                                 Assert.StartsWith("Cardinal Science Labs - East", f.txtAltAddress.Text)
                              End Sub)
         Finally
             CloseForm(f)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ChangeSavesThePOHeaderAndAnEmptyVendorIsRefused()
+        Dim f As frmPOInspect = OpenInspect("000480", "26")
+        Try
+            TestSupport.OnUi(Sub()
+                                 f.tsbChange.PerformClick()
+                                 Assert.True(f.tsbSave.Enabled, "Save is offered in change mode")
+                                 f.txtVendor.Text = ""
+                             End Sub)
+            TestSupport.BeginOnUi(Sub() f.tsbSave.PerformClick())
+            Assert.Equal("A vendor must be entered.", AnswerMessageBox())
+            WaitIdle(f)
+            TestSupport.OnUi(Sub()
+                                 f.txtVendor.Text = "000204"
+                                 f.txtDescription.Text = "Custodial supplies - spring B"
+                                 f.tsbSave.PerformClick()
+                             End Sub)
+            WaitIdle(f)
+            Dim row As StoreRow = POHeader("000480", "26")
+            Assert.Equal("Custodial supplies - spring B", row("PohxDesc"))
+            Assert.Equal("JBUYER", row("PohxAuditId"))
+            Assert.Equal("Custodial supplies - spring B", TestSupport.OnUi(Function() f.txtDescription.Text.Trim))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExtendAddsChangesAndDeletesAccountLines()
+        Dim f As frmPOInspect = OpenInspect("000504")
+        Try
+            Dim before As Decimal = Encumbered("015600009300")
+            TestSupport.OnUi(Sub() f.tsbExtend.PerformClick())
+
+            ' Add Account: an inactive account is refused, a valid one is stored and encumbered.
+            TestSupport.BeginOnUi(Sub() f.tsbAddAccount.PerformClick())
+            Dim dlg As frmPOAccount = TestSupport.WaitForForm(Of frmPOAccount)()
+            TestSupport.OnUi(Sub()
+                                 dlg.acctAccount.ClipText = "014210002100"
+                                 dlg.txtAmount.Text = "300"
+                             End Sub)
+            TestSupport.BeginOnUi(Sub() dlg.btnOK.PerformClick())
+            Assert.Contains("is inactive", AnswerMessageBox())
+            TestSupport.OnUi(Sub() dlg.acctAccount.ClipText = "015600009300")
+            TestSupport.BeginOnUi(Sub() dlg.btnOK.PerformClick())
+            TestSupport.WaitUntil(Function() Not dlg.Visible, "the account dialog closes")
+            WaitIdle(f)
+            Dim added As StoreRow = POLines("000504").Single(Function(x) x("PodxAtAcctclass") = "015600009300")
+            Assert.Equal(300D, added.Dec("PodxAtAmt"))
+            Assert.Equal(before + 300D, Encumbered("015600009300"))
+            Assert.Equal(3, TestSupport.OnUi(Function() f.grdMain.RowCount))
+            Assert.Equal("2,300.00", TestSupport.OnUi(Function() Main.PurchaseOrderUpdateAmount.Replace("¤", "").Replace("$", "").Trim))
+
+            ' Change Account on the first line: the amount is stored.
+            TestSupport.OnUi(Sub() f.grdMain.GoToRow(0))
+            TestSupport.BeginOnUi(Sub() f.tsbChangeAccount.PerformClick())
+            dlg = TestSupport.WaitForForm(Of frmPOAccount)()
+            TestSupport.OnUi(Sub() dlg.txtAmount.Text = "1100")
+            TestSupport.BeginOnUi(Sub() dlg.btnOK.PerformClick())
+            TestSupport.WaitUntil(Function() Not dlg.Visible, "the account dialog closes")
+            WaitIdle(f)
+            Assert.Equal(1100D, POLines("000504").Single(Function(x) x("PodxAtLine") = "0001").Dec("PodxAtAmt"))
+
+            ' Delete Row (change mode) on the second line, confirmed.
+            TestSupport.OnUi(Sub()
+                                 f.tsbInspect.PerformClick()
+                                 f.tsbChange.PerformClick()
+                                 f.grdMain.GoToRow(1)
+                             End Sub)
+            TestSupport.BeginOnUi(Sub() f.tsbDeleteRow.PerformClick())
+            Assert.Equal("Are you sure you want to delete the selected account?", AnswerMessageBox())
+            WaitIdle(f)
+            Assert.Equal(New String() {"0001", "0003"}, POLines("000504").Select(Function(x) x("PodxAtLine")).OrderBy(Function(x) x).ToArray)
+            Assert.Equal(2, TestSupport.OnUi(Function() f.grdMain.RowCount))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeletePORemovesItsLinesItsEncumbranceAndItsRow()
+        Dim before As Decimal = Encumbered("014300009300")
+        Assert.True(AddPO("000610", "014300009300", 410.0).AddSuccessful)
+        Assert.Equal(before + 410D, Encumbered("014300009300"))
+        Dim f As frmPOInspect = OpenInspect("000610")
+        Try
+            Dim rows As Integer = TestSupport.OnUi(Function() Main.grdPOResults.RowCount)
+            TestSupport.OnUi(Sub() f.tsbChange.PerformClick())
+            TestSupport.BeginOnUi(Sub() f.tsbDeletePO.PerformClick())
+            Assert.Equal("Are you sure you want to delete this Purchase Order?", AnswerMessageBox())
+            WaitIdle(f)
+            Assert.Null(POHeader("000610"))
+            Assert.Empty(POLines("000610"))
+            Assert.Equal(before, Encumbered("014300009300"))
+            Assert.Equal(rows - 1, TestSupport.OnUi(Function() Main.grdPOResults.RowCount))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OverridePasswordTakesTheDistrictPasswordOnly()
+        Dim f As frmPOInspect = OpenInspect("000503")
+        Try
+            TestSupport.OnUi(Sub() f.tsbChange.PerformClick())
+            For Each typed As String In New String() {"ovrd2027", "OVRD2027"}
+                TestSupport.BeginOnUi(Sub() Invoke(f, "mnuOverridePassword_Click", f.mnuOverridePassword, EventArgs.Empty))
+                Dim dlg As frmOverridePassword = TestSupport.WaitForForm(Of frmOverridePassword)()
+                TestSupport.OnUi(Sub()
+                                     dlg.txtPassword.Text = typed
+                                     dlg.btnOK.PerformClick()
+                                 End Sub)
+                ' The password is compared exactly: the lower-case one is refused.
+                If typed = "ovrd2027" Then Assert.Equal("Incorrect override password", AnswerMessageBox())
+                TestSupport.WaitUntil(Function() Not dlg.Visible, "the password dialog closes")
+            Next
+            Assert.True(TestSupport.OnUi(Function() Field(Of Boolean)(f, "_booOverrideMode")), "override mode is on")
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SynchronizeLinksThePOToACopyOfThePriorYearsRequisitionAndRemoveUndoesIt()
+        Dim f As frmPOInspect = OpenInspect("000502")
+        Try
+            Assert.True(TestSupport.OnUi(Function() f.mnuPOCopy.Enabled), "PO/Req Xyr Synchronize is offered for a PO without requisition")
+            TestSupport.BeginOnUi(Sub() f.mnuPOCopy.PerformClick())
+            Dim copy As frmPOCopy = TestSupport.WaitForForm(Of frmPOCopy)()
+            TestSupport.WaitUntil(Function() copy.Enabled AndAlso copy.grdMain.RowCount = 1, "the synchronize form shows the requisition")
+            TestSupport.OnUi(Sub()
+                                 Assert.Equal("000112", copy.txtReqNum.Text.Trim)
+                                 Assert.Equal("960.00", CStr(copy.grdMain.GetCellValue(2, 0)).Trim)
+                                 ' The ship-to browse buttons step through the district's addresses.
+                                 Assert.True(copy.tsNextShip.Enabled)
+                                 copy.tsNextShip.PerformClick()
+                                 copy.tsbSave.PerformClick()
+                             End Sub)
+            TestSupport.WaitUntil(Function() Not copy.Visible, "the synchronize form closes after the save")
+            WaitIdle(f)
+            Assert.Equal("000112", POHeader("000502")("PohxReqNo"))
+            Dim copied As StoreRow = DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", "27", "PrNo", "000112")
+            Assert.Equal("000502", copied("PoNo"))
+            Assert.Equal("000112", copied("CreatedFromReqNo"))
+            Assert.Equal("000112", TestSupport.OnUi(Function() f.txtReqNum.Text.Trim))
+
+            Assert.True(TestSupport.OnUi(Function() f.mnuPOUnCopy.Enabled), "Remove Synchronization is offered now")
+            TestSupport.BeginOnUi(Sub() f.mnuPOUnCopy.PerformClick())
+            copy = TestSupport.WaitForForm(Of frmPOCopy)()
+            TestSupport.WaitUntil(Function() copy.Enabled AndAlso copy.grdMain.RowCount = 1, "the remove form shows the requisition")
+            TestSupport.OnUi(Sub() copy.tsbSave.PerformClick())
+            TestSupport.WaitUntil(Function() Not copy.Visible, "the remove form closes after the save")
+            WaitIdle(f)
+            Assert.Equal("000000", POHeader("000502")("PohxReqNo"))
+            Assert.Null(DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", "27", "PrNo", "000112"))
+            Assert.Empty(DataStore.FindAll("d_req_enc", "RqeDist", "01", "RqeYear", "27", "RqeNo", "000112"))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MassSynchronizationSynchronizesTheTickedPOs()
+        Dim f As frmPOInspect = OpenInspect("000501")
+        Try
+            TestSupport.BeginOnUi(Sub() f.mnuMassSynch.PerformClick())
+            Dim mass As frmPOMassSync = TestSupport.WaitForForm(Of frmPOMassSync)()
+            TestSupport.OnUi(Sub() mass.tsbSearch.PerformClick())
+            Dim listed As List(Of String) = TestSupport.OnUi(Function() Enumerable.Range(0, mass.grdMain.RowCount).Select(Function(i) CStr(mass.grdMain.GetCellValue(3, i))).ToList)
+            Assert.Contains("000505", listed)
+            TestSupport.OnUi(Sub()
+                                 For i As Integer = 0 To mass.grdMain.RowCount - 1
+                                     mass.grdMain.SetCellValue(0, i, CStr(mass.grdMain.GetCellValue(3, i)) = "000505")
+                                 Next
+                                 mass.tsbMassSync.PerformClick()
+                             End Sub)
+            WaitIdle(mass)
+            Assert.Equal("000113", POHeader("000505")("PohxReqNo"))
+            Assert.DoesNotContain("000505", TestSupport.OnUi(Function() Enumerable.Range(0, mass.grdMain.RowCount).Select(Function(i) CStr(mass.grdMain.GetCellValue(3, i))).ToList))
+            CloseForm(mass)
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AssignPOFromTheQueueGivesTheDistrictsNextNumberAndApprovesTheStep()
+        CheckQueueRow("000101")
+        TestSupport.BeginOnUi(Sub() Main.mnuAssnPO.PerformClick())
+        Dim f As frmAssignPONote = TestSupport.WaitForForm(Of frmAssignPONote)()
+        TestSupport.OnUi(Sub()
+                             f.txtComments.Text = "Quote accepted, order placed."
+                             f.tsbSave.PerformClick()
+                         End Sub)
+        TestSupport.WaitUntil(Function() Not f.Visible, "the assign form closes after the last checked row")
+        WaitIdle()
+        Dim poNo As String = DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", "27", "PrNo", "000101")("PoNo")
+        Assert.NotEqual("", poNo.Trim)
+        Assert.Equal("000101", POHeader(poNo)("PohxReqNo"))
+        Assert.Equal(968.75D, POLines(poNo).Sum(Function(x) x.Dec("PodxAtAmt")))
+        Dim stepRow As StoreRow = DataStore.Find("route", "District", "01", "Year", "27", "PrNo", "000101", "Queue", "PURCH")
+        Assert.Equal("A", stepRow("Status"))
+        Assert.Equal("Quote accepted, order placed.", stepRow("Comment"))
+        Assert.Contains(modGlobal._ApprovedPOs, Function(a) a.PONum = poNo AndAlso a.ReqNum = "000101")
+    End Sub
+
+    <Fact>
+    Public Sub ShowApprovedPOsListsAPONumberTypedWhereTheDistrictDoesNotNumber()
+        Dim options As StoreRow = DataStore.Find("po_options", "District", "01", "Year", "27")
+        options("AutoNumber") = "N"
+        Try
+            CheckQueueRow("000110")
+            TestSupport.BeginOnUi(Sub() Main.mnuAssnPO.PerformClick())
+            Dim f As frmAssignPONote = TestSupport.WaitForForm(Of frmAssignPONote)()
+            TestSupport.BeginOnUi(Sub() f.tsbSave.PerformClick())
+            ' The district does not number its POs: the number is asked for; one in use is refused.
+            Dim ask As frmPONumber = TestSupport.WaitForForm(Of frmPONumber)()
+            TestSupport.OnUi(Sub()
+                                 ask.txtPONumber.Text = "501"
+                                 ask.btnOK.PerformClick()
+                             End Sub)
+            Assert.Equal("Error: Manually selected PO Number is already in use", AnswerMessageBox())
+            WaitIdle()
+            TestSupport.BeginOnUi(Sub() f.tsbSave.PerformClick())
+            ask = TestSupport.WaitForForm(Of frmPONumber)()
+            TestSupport.OnUi(Sub()
+                                 ask.txtPONumber.Text = "777"
+                                 ask.btnOK.PerformClick()
+                             End Sub)
+            TestSupport.WaitUntil(Function() Not f.Visible, "the assign form closes")
+            WaitIdle()
+            Assert.Equal("000110", POHeader("000777")("PohxReqNo"))
+
+            TestSupport.BeginOnUi(Sub() Main.mnuApprovedPOs.PerformClick())
+            Dim list As frmApprovedPOs = TestSupport.WaitForForm(Of frmApprovedPOs)()
+            Dim shown As List(Of String) = TestSupport.OnUi(Function() Enumerable.Range(0, list.grdData.RowCount).
+                                                                Select(Function(i) CStr(list.grdData.GetCellValue(0, i)).Trim & "/" & CStr(list.grdData.GetCellValue(1, i)).Trim).ToList)
+            Assert.Contains("000777/000110", shown)
+            CloseForm(list)
+        Finally
+            options("AutoNumber") = "Y"
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AssignPOsToSeveralRequisitionsListsThoseWaitingForAPOAndNumbersTheTickedOnes()
+        WaitIdle()
+        TestSupport.BeginOnUi(Sub() Main.mnuAssignPOs.PerformClick())
+        Dim f As frmAssignMultiPO = TestSupport.WaitForForm(Of frmAssignMultiPO)()
+        Try
+            TestSupport.OnUi(Sub() f.tsbSearch.PerformClick())
+            Dim reqs As List(Of String) = TestSupport.OnUi(Function() Enumerable.Range(0, f.grdMain.RowCount).Select(Function(i) CStr(f.grdMain.GetCellValue(1, i)).Trim).ToList)
+            Assert.Contains("000102", reqs)
+            Assert.DoesNotContain("000104", reqs)
+            TestSupport.OnUi(Sub()
+                                 For i As Integer = 0 To f.grdMain.RowCount - 1
+                                     f.grdMain.SetCellValue(0, i, CStr(f.grdMain.GetCellValue(1, i)).Trim = "000102")
+                                 Next
+                                 f.tsbAssignPO.PerformClick()
+                             End Sub)
+            WaitIdle(f)
+            Dim poNo As String = DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", "27", "PrNo", "000102")("PoNo").Trim
+            Assert.NotEqual("", poNo)
+            Assert.Equal(poNo, TestSupport.OnUi(Function() CStr(f.grdMain.GetCellValue(8, reqs.IndexOf("000102"))).Trim))
+            Assert.Equal("000102", POHeader(poNo)("PohxReqNo"))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FormsToVendorFindsThePOsFormsAndOpensOne()
+        WaitIdle()
+        TestSupport.BeginOnUi(Sub() Main.mnuPOPDFSearch.PerformClick())
+        Dim f As frmPDFSearch = TestSupport.WaitForForm(Of frmPDFSearch)()
+        Try
+            TestSupport.OnUi(Sub()
+                                 f.txtPONumber.Text = "501"
+                                 f.tsbSearch.PerformClick()
+                             End Sub)
+            Assert.Equal(1, TestSupport.OnUi(Function() f.grdMain.RowCount))
+            TestSupport.BeginOnUi(Sub() Invoke(f, "OpenSelectedPDF"))
+            TestSupport.WaitUntil(Function() Application.OpenForms.Cast(Of Form).Any(Function(x) x.GetType.Name = "PDFViewerForm" AndAlso x.Visible), "the form opens in the viewer")
+            Dim written As String = IO.Path.Combine(TELTANORGlobal.TELTANORPathDataIXSARIXUser, "temp", "000000201.PDF")
+            Dim expected() As Byte = Convert.FromBase64String(DataStore.Find("po_forms", "DocID", "000000201")("Content"))
+            Dim bytes() As Byte = IO.File.ReadAllBytes(written)
+            ' The file ends as the stored one (the writer may put an encoding mark first).
+            Assert.Equal(expected, bytes.Skip(bytes.Length - expected.Length).ToArray)
+            Assert.Equal("1", DataStore.Find("po_forms", "DocID", "000000201")("TimesViewed"))
+            TestSupport.OnUi(Sub()
+                                 For Each v As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "PDFViewerForm").ToList
+                                     v.Close()
+                                 Next
+                             End Sub)
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+#End Region
 
 End Class

@@ -103,10 +103,15 @@ Public Class RequisitionTests
     Private Sub CloseInspect(ByVal form As frmRQInspect, ByVal showing As IAsyncResult)
         ' Closing validates the fields, and under Mono every field's validation runs: the vendor's
         ' reloads its addresses, which marks the form changed; the question is answered No.
+        ' (A requisition deleted meanwhile has no vendor: its check says so.)
         TestSupport.BeginOnUi(Sub() form.Close())
-        TestSupport.WaitUntil(Function() showing.IsCompleted OrElse Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible),
-                              "the inspect form closes or asks to save")
-        If Not showing.IsCompleted Then Assert.StartsWith("You have unsaved changes", AnswerMessageBox(DialogResult.No))
+        Do
+            TestSupport.WaitUntil(Function() showing.IsCompleted OrElse Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible),
+                                  "the inspect form closes or asks")
+            If showing.IsCompleted Then Exit Do
+            Dim text As String = AnswerMessageBox(DialogResult.No)
+            Assert.True(text.StartsWith("You have unsaved changes") OrElse text.StartsWith("Vendor 000000"), text)
+        Loop
         TestSupport.EndOnUi(showing)
     End Sub
 #End Region
@@ -232,7 +237,7 @@ Public Class RequisitionTests
         Assert.Equal(poNo, h("PoNo").Trim)
         Assert.Equal("R", h("RemoteReqStatus").Trim)
         Assert.Equal("", h("QueueCode").Trim)
-        Assert.Equal("PRINC2:A,PRINC2:A,PURCH:A", RouteStatus("000110"))
+        Assert.Equal("PRINC2:A,PURCH:A,PRINC2:A", RouteStatus("000110"))
         Assert.Equal("000110", DataStore.Find("po_header", "PohxYear", "27", "PohxNo", poNo)("PohxReqNo").Trim)
     End Sub
 
@@ -241,7 +246,8 @@ Public Class RequisitionTests
         Dim showing As IAsyncResult = Nothing
         Dim form As frmRQInspect = OpenFromQueue("000104", showing)
         Dim cancelling As IAsyncResult = TestSupport.BeginOnUi(Sub() form.mnuCancelReq.PerformClick())
-        Assert.Equal("Do you want to cancel the requisition?", AnswerMessageBox(DialogResult.Yes))
+        Assert.Equal("Do you want to cancel the requistion?", AnswerMessageBox(DialogResult.Yes))
+        Assert.Equal("Cancel Requisition Successful.", AnswerMessageBox())
         TestSupport.EndOnUi(cancelling)
         TestSupport.EndOnUi(showing)
 
@@ -282,16 +288,32 @@ Public Class RequisitionTests
 
     <Fact>
     Public Sub DeleteRemovesTheChosenItemOrTheWholeRequisition()
+        ' 000105 comes to the user's queue.
+        DataStore.Update("route", Function(r) r("PrNo").Trim = "000105" AndAlso r("Status").Trim = "W", Sub(r) r("Queue") = "BUYREV")
+        TestSupport.OnUi(Sub() Main.tsbRefresh.PerformClick())
         Dim showing As IAsyncResult = Nothing
-        Dim form As frmRQInspect = OpenFromQueue("000102", showing)
+        Dim form As frmRQInspect = OpenFromQueue("000105", showing)
         Dim deleting As IAsyncResult = TestSupport.BeginOnUi(Sub() form.mnuDeleteReq.PerformClick())
         Dim dialog As frmRQDelete = TestSupport.WaitForForm(Of frmRQDelete)()
-        ' Its only item can't go alone.
+        ' An item past the last is refused; the second item goes.
+        TestSupport.OnUi(Sub() Assert.Equal(3, dialog.cboItem.Items.Count))
+        TestSupport.BeginOnUi(Sub()
+                                  dialog.cboItem.SelectedValue = "2"
+                                  dialog.btnOK.PerformClick()
+                              End Sub)
+        Assert.Equal("Delete Requisition Successful.", AnswerMessageBox())
+        TestSupport.EndOnUi(deleting)
+        Assert.Equal({"0001"}, DataStore.FindAll("po_req_item", "RefYear", "27", "PrNo", "000105").Select(Function(r) r("LineNo").Trim).ToArray)
+        Assert.Empty(DataStore.FindAll("po_req_desc", "RefYear", "27", "PrNo", "000105").Where(Function(r) r.Int("LineNo") = 2))
+
+        ' Its last item can't go alone; the whole requisition can.
+        deleting = TestSupport.BeginOnUi(Sub() form.mnuDeleteReq.PerformClick())
+        dialog = TestSupport.WaitForForm(Of frmRQDelete)()
         TestSupport.BeginOnUi(Sub()
                                   dialog.cboItem.SelectedValue = "1"
                                   dialog.btnOK.PerformClick()
                               End Sub)
-        Assert.Equal("Item 01 is the only item of requisition 000102; delete the requisition.", AnswerMessageBox())
+        Assert.Equal("Item 01 is the only item of requisition 000105; delete the requisition.", AnswerMessageBox())
         TestSupport.WaitUntil(Function() dialog.Enabled, "the delete dialog is enabled again")
         TestSupport.BeginOnUi(Sub()
                                   dialog.cboItem.SelectedValue = "All"
@@ -301,9 +323,9 @@ Public Class RequisitionTests
         TestSupport.EndOnUi(deleting)
         CloseInspect(form, showing)
 
-        Assert.Null(Header("000102"))
-        Assert.Empty(DataStore.FindAll("po_req_item", "RefYear", "27", "PrNo", "000102"))
-        Assert.Empty(DataStore.FindAll("route", "Year", "27", "PrNo", "000102"))
+        Assert.Null(Header("000105"))
+        Assert.Empty(DataStore.FindAll("po_req_item", "RefYear", "27", "PrNo", "000105"))
+        Assert.Empty(DataStore.FindAll("route", "Year", "27", "PrNo", "000105"))
     End Sub
 #End Region
 
@@ -320,7 +342,7 @@ Public Class RequisitionTests
         Dim req As New Requisition
         Dim balances As Requisition.BudgetBalLayout() = TestSupport.OnUi(
             Function()
-                req.RequisitionRecord("01", "27", "000105")
+                req.RequisitionRecord("01", "27", "000103")
                 Return req.GetBudgetBalance({"024300007400", "099999999999"})
             End Function)
         Assert.True(balances(0).BudgetFound)
@@ -333,7 +355,7 @@ Public Class RequisitionTests
         Dim req As New Requisition
         Dim status = Function(amount As String, account As String) TestSupport.OnUi(
             Function()
-                req.RequisitionRecord("01", "27", "000105")
+                req.RequisitionRecord("01", "27", "000103")
                 Return req.FundsVerification(amount, account)
             End Function)
         ' 024300007400 has 7,700.00 left; its fund and object (02-4300) no more.

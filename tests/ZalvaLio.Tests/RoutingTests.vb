@@ -26,6 +26,17 @@ Public Class RoutingTests
 
     ''' <summary>Each test ends with the main window done with its command (it may still read the queue).</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' A test that failed half way may have left its dialogs (or a message box) open.
+        For attempt As Integer = 1 To 5
+            Dim open As List(Of Form) = TestSupport.OnUi(Function() Application.OpenForms.Cast(Of Form).
+                                                                 Where(Function(x) x IsNot Main AndAlso x.Visible AndAlso Not TypeOf x Is frmWait).Reverse.ToList)
+            If open.Count = 0 Then Exit For
+            TestSupport.BeginOnUi(Sub()
+                                      Dim top As Form = open(0)
+                                      If top.GetType.Name = "MessageBoxForm" Then top.DialogResult = DialogResult.Cancel Else top.Close()
+                                  End Sub)
+            TestSupport.OnUi(Sub() TestSupport.PumpUntil(Function() Not open(0).Visible, 2000))
+        Next
         WaitIdle()
     End Sub
 
@@ -151,11 +162,11 @@ Public Class RoutingTests
 
     ''' <summary>Answers the file dialog a form opened (Mono's FileDialog) with the file.</summary>
     Private Sub PickFile(ByVal dialog As FileDialog, ByVal path As String)
-        TestSupport.WaitUntil(Function() CType(dialog.GetType.GetField("form", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog), Form).Visible,
-                              "the file dialog opens")
+        Dim member = Function(name As String) GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
+        TestSupport.WaitUntil(Function() CType(member("form"), Form).Visible, "the file dialog opens")
         TestSupport.OnUi(Sub()
-                             Field(Of ComboBox)(dialog, "fileNameComboBox").Text = path
-                             Field(Of Button)(dialog, "openSaveButton").PerformClick()
+                             CType(member("fileNameComboBox"), ComboBox).Text = path
+                             CType(member("openSaveButton"), Button).PerformClick()
                          End Sub)
     End Sub
 
@@ -164,6 +175,11 @@ Public Class RoutingTests
         Dim folder As String = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.TELTANORPathDataQCCUser
         Dim candidates() As String = {Path.Combine(folder, "temp", fileName), folder & "\temp\" & fileName}
         Return File.ReadAllBytes(candidates.First(Function(c) File.Exists(c)))
+    End Function
+
+    ''' <summary>The rows of frmViewFiles' grid: document and deleted flag.</summary>
+    Private Function ViewFilesRows(ByVal f As frmViewFiles) As List(Of String)
+        Return TestSupport.OnUi(Function() Enumerable.Range(0, f.grdMain.RowCount).Select(Function(i) CStr(f.grdMain.GetCellValue(0, i)) & "|" & CStr(f.grdMain.GetCellValue(11, i))).ToList)
     End Function
 
     Private Shared Function StoredBytes(ByVal docID As String) As Byte()
@@ -222,6 +238,13 @@ Public Class RoutingTests
             Assert.Equal("000777", Header("000110")("PoNo"))
         Finally
             DataStore.Update("po_options", Function(o) o("Year") = "27", Sub(o) o("AutoNumber") = "Y")
+            ' 000110 waits at PURCH again for the other tests.
+            DataStore.Update("route", Function(r) r("PrNo") = "000110" AndAlso r("Year") = "27" AndAlso r.Int("Seq") = 2 AndAlso r.Int("Suffix") = 0, Sub(r) r("Status") = "W")
+            DataStore.Update("po_req_header", Function(h) h("PrNo") = "000110" AndAlso h("PrRefYear") = "27",
+                             Sub(h)
+                                 h("PoNo") = ""
+                                 h("QueueCode") = "PURCH"
+                             End Sub)
         End Try
     End Sub
 
@@ -373,10 +396,11 @@ Public Class RoutingTests
     Public Sub RepairRoute_VerifiesThenSetsTheLostRouteWaiting()
         Dim f As frmRepairRoute = OpenDialog(Of frmRepairRoute)(Sub() Main.mnuRepairRoute.PerformClick())
         TestSupport.BeginOnUi(Sub()
-                                  f.txtReqNumber.Text = "102"
+                                  f.txtReqNumber.Text = "105"
                                   f.tsbSave.PerformClick()
                               End Sub)
-        Assert.Contains("is not lost: it waits in queue", AnswerMessageBox())
+        Assert.Equal("The route of requisition 000105 is not lost: it waits in queue ATHDIR.", AnswerMessageBox())
+        TestSupport.WaitUntil(Function() f.Cursor IsNot Cursors.WaitCursor, "the verify ends")
 
         TestSupport.OnUi(Sub()
                              f.txtReqNumber.Text = "111"
@@ -408,13 +432,17 @@ Public Class RoutingTests
     End Sub
 
     <Fact>
-    Public Sub ListWaiting_WithAnUnknownVendor_SaysItIsInvalid()
+    Public Sub ListWaiting_FindingNothing_SaysSoAndStaysOpen()
         Dim f As frmListWaiting = OpenDialog(Of frmListWaiting)(Sub() Main.mnuListWaiting.PerformClick())
+        ' JBUYER's own requisitions are all at other sites than 0001.
         TestSupport.BeginOnUi(Sub()
-                                  f.txtVenNum.Text = "999"
-                                  f.ValidateChildren()
+                                  f.cboMyReqs.SelectedValue = "Y"
+                                  f.cboSite.SelectedValue = "0001"
+                                  f.tsbSearch.PerformClick()
                               End Sub)
-        Assert.Equal("The vendor entered is invalid.", AnswerMessageBox())
+        Assert.Equal("No records were found.", AnswerMessageBox())
+        TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing, "the search ends")
+        Assert.True(TestSupport.OnUi(Function() f.Visible))
         CloseForm(f)
     End Sub
 #End Region
@@ -455,7 +483,7 @@ Public Class RoutingTests
 
 #Region "Attachments"
     <Fact>
-    Public Sub QuickAttachments_UploadedFileDownloadsBackByteForByte_ThenDeletes()
+    Public Sub QuickAttachments_UploadedFileDownloadsBackByteForByte_ThenIsDeleted()
         Dim path As String = TestFile("quick.txt")
         CheckQueueRow("000110")
         Dim quick As frmViewFilesQuick = OpenDialog(Of frmViewFilesQuick)(Sub()
@@ -481,23 +509,27 @@ Public Class RoutingTests
                              quick.tsbDelete.PerformClick()
                          End Sub)
         Assert.Equal("Y", DataStore.Find("attachments", Function(r) r("DocID") = docID)("Deleted"))
-        Assert.DoesNotContain(docID, TestSupport.OnUi(Function() Enumerable.Range(0, quick.grdMain.RowCount).Select(Function(i) CStr(quick.grdMain.GetCellValue(1, i))).ToList))
+        ' The superuser still sees it, marked deleted.
+        Assert.Contains(docID & "|Y", TestSupport.OnUi(Function() Enumerable.Range(0, quick.grdMain.RowCount).Select(Function(i) CStr(quick.grdMain.GetCellValue(1, i)) & "|" & CStr(quick.grdMain.GetCellValue(12, i))).ToList))
         CloseForm(quick)
     End Sub
 
     <Fact>
-    Public Sub ViewAttachments_SearchesDisplaysAndUploadsAURL()
-        Dim f As frmViewFiles = OpenDialog(Of frmViewFiles)(Sub() Main.mnuViewAttachments.PerformClick())
+    Public Sub ViewAttachments_SearchesDisplaysTheFileAsStored_AndUploadsAURL()
+        Dim f As frmViewFiles = OpenDialog(Of frmViewFiles)(Sub() Main.mnuViewAttachments.PerformClick(), Function(x) x.cboFileType.DataSource IsNot Nothing)
         TestSupport.OnUi(Sub()
                              f.cboDocType.SelectedValue = "REQ"
                              f.txtKey.Text = "000102"
                              f.tsbSearch.PerformClick()
                          End Sub)
-        ' The deleted attachment of 000102 is not listed for a user who is not an attachment superuser.
-        Dim ids As List(Of String) = TestSupport.OnUi(Function() Enumerable.Range(0, f.grdMain.RowCount).Select(Function(i) CStr(f.grdMain.GetCellValue(0, i))).ToList)
-        Assert.Equal({"000000101"}, ids)
-        TestSupport.OnUi(Sub() f.tsbDisplayFile.PerformClick())
+        ' JBUYER is an attachment superuser: the deleted attachment of 000102 is listed too.
+        Assert.Equal({"000000101|N", "000000103|Y"}, ViewFilesRows(f))
+        TestSupport.OnUi(Sub()
+                             f.grdMain.GoToRow(0)
+                             f.tsbDisplayFile.PerformClick()
+                         End Sub)
         Assert.Equal(StoredBytes("101"), Downloaded("000000101.PDF"))
+        TestSupport.OnUi(Sub() f.pdfReader.Viewer.Close())
 
         ' A URL for a requisition that does not exist is refused; for one that does it is stored.
         Dim upload As frmUploadFile = OpenDialog(Of frmUploadFile)(Sub() f.tsbURL.PerformClick())
@@ -517,6 +549,36 @@ Public Class RoutingTests
         WaitClosed(upload)
         Dim url As StoreRow = DataStore.Find("attachments", Function(r) r("Key") = "000105" AndAlso r("FileType") = "URL")
         Assert.Equal("https://www.example.com/quotes/999", Text.Encoding.ASCII.GetString(Convert.FromBase64String(url("Content"))))
+        CloseForm(f)
+    End Sub
+
+    <Fact>
+    Public Sub ViewAttachments_UndeletesThenDeletesAndDeletesForGood()
+        Dim f As frmViewFiles = OpenDialog(Of frmViewFiles)(Sub() Main.mnuViewAttachments.PerformClick(), Function(x) x.cboFileType.DataSource IsNot Nothing)
+        Dim search As Action = Sub()
+                                   TestSupport.OnUi(Sub()
+                                                        f.cboDocType.SelectedValue = "REQ"
+                                                        f.txtKey.Text = "000102"
+                                                        f.tsbSearch.PerformClick()
+                                                        f.grdMain.GoToRow(1)
+                                                    End Sub)
+                               End Sub
+        search()
+        Assert.Equal("000000103|Y", ViewFilesRows(f)(1))
+        TestSupport.OnUi(Sub() f.tsbUnDelete.PerformClick())
+        Assert.Equal("N", DataStore.Find("attachments", Function(r) r("DocID") = "000000103")("Deleted"))
+
+        search()
+        Assert.Equal("000000103|N", ViewFilesRows(f)(1))
+        TestSupport.OnUi(Sub() f.tsbDelete.PerformClick())
+        Assert.Equal("Y", DataStore.Find("attachments", Function(r) r("DocID") = "000000103")("Deleted"))
+
+        ' A deleted attachment is deleted for good once the superuser confirms it.
+        search()
+        TestSupport.BeginOnUi(Sub() f.tsbDelete.PerformClick())
+        Assert.Equal("Are you sure you want to permanently delete this attachment?", AnswerMessageBox(DialogResult.Yes))
+        TestSupport.WaitUntil(Function() f.grdMain.RowCount = 1, "the row leaves the grid")
+        Assert.Null(DataStore.Find("attachments", Function(r) r("DocID") = "000000103"))
         CloseForm(f)
     End Sub
 

@@ -485,7 +485,7 @@ Namespace TELTANORSystem.AppServer
         ''' without requisition may be synchronized with the prior year's requisition that had the
         ''' same PO number. Validate: 02 "Y", account count (2), that requisition (6), from 71 one
         ''' 70-character buffer per PO account line; 04 with the reason when it may not. Update:
-        ''' copies the prior year's requisition (header, items, accounts) into the PO's year, under
+        ''' copies the prior year's requisition (header and RequisitionTables) into the PO's year, under
         ''' its own number when free (else the next one), and links the PO to it; 02 with the new
         ''' requisition number.
         ''' </summary>
@@ -538,8 +538,9 @@ Namespace TELTANORSystem.AppServer
             copy("QueueCode") = ""
             copy("DateAdded") = DateText(AppDate(district))
             DataStore.Add("po_req_header", copy)
-            CopyRows("po_req_item", "RefDist", "RefYear", "PrNo", district, sourceYear, source("PrNo"), year, newNo)
-            CopyRows("d_req_enc", "RqeDist", "RqeYear", "RqeNo", district, sourceYear, source("PrNo"), year, newNo)
+            For Each t As String() In RequisitionTables
+                CopyRows(t(0), t(1), t(2), t(3), district, sourceYear, source("PrNo"), year, newNo)
+            Next
             po("PohxReqNo") = newNo
             Audit(po, req.UserName, district)
             DataStore.Save("po_header")
@@ -548,6 +549,15 @@ Namespace TELTANORSystem.AppServer
 
         ''' <summary>The counter (DataStore.NextNumber) requisition numbers come from.</summary>
         Public Const RequisitionCounter As String = "REQ"
+
+        ''' <summary>The tables (req's) that hold a requisition beside its header: table, district, year and number columns.</summary>
+        Private Shared ReadOnly RequisitionTables As String()() = {
+            New String() {"po_req_item", "RefDist", "RefYear", "PrNo"},
+            New String() {"po_req_desc", "RefDist", "RefYear", "PrNo"},
+            New String() {"po_req_msg", "RefDist", "RefYear", "PrNo"},
+            New String() {"po_req_acct", "RefDist", "RefYear", "PrNo"},
+            New String() {"po_req_addtl", "RefDist", "GlplRefYear", "GlplNo"},
+            New String() {"d_req_enc", "RqeDist", "RqeYear", "RqeNo"}}
 
         ''' <summary>Copies the rows of one requisition in a table to another year and number.</summary>
         Private Shared Sub CopyRows(ByVal table As String, ByVal distCol As String, ByVal yearCol As String, ByVal noCol As String, ByVal district As String,
@@ -567,7 +577,7 @@ Namespace TELTANORSystem.AppServer
         ''' 04/22: remove the synchronization. Criteria: district (3), fiscal year (4), PO (6), Y =
         ''' update / N = validate. Only a PO whose requisition was made by 04/21 (CreatedFromReqNo)
         ''' qualifies. Validate: 02 as for 04/21; 04 with the reason. Update: deletes that
-        ''' requisition copy (header, items, accounts) and unlinks the PO.
+        ''' requisition copy (header and RequisitionTables) and unlinks the PO.
         ''' </summary>
         <ServerCommand("GLPXCM", "04", "22")>
         Public Shared Sub UnCopyPO(ByVal req As ServerRequest, ByVal reply As ServerReply)
@@ -592,8 +602,9 @@ Namespace TELTANORSystem.AppServer
                 Return
             End If
             DataStore.Delete("po_req_header", Function(x) x Is copy)
-            DataStore.Delete("po_req_item", Function(x) Same(x("RefDist"), district) AndAlso Same(x("RefYear"), year) AndAlso Same(x("PrNo"), prNo))
-            DataStore.Delete("d_req_enc", Function(x) Same(x("RqeDist"), district) AndAlso Same(x("RqeYear"), year) AndAlso Same(x("RqeNo"), prNo))
+            For Each t As String() In RequisitionTables
+                DataStore.Delete(t(0), Function(x) Same(x(t(1)), district) AndAlso Same(x(t(2)), year) AndAlso Same(x(t(3)), prNo))
+            Next
             po("PohxReqNo") = "000000"
             Audit(po, req.UserName, district)
             DataStore.Save("po_header")
@@ -602,10 +613,10 @@ Namespace TELTANORSystem.AppServer
 
         ''' <summary>
         ''' 04/23: the POs a mass synchronization can do. Criteria: district (3), to year (4), from
-        ''' year (4). Reply: 129-character records, one per PO of the to year without requisition
-        ''' whose number a from-year requisition carries: district (3), to year (4), PO (6), that
-        ''' requisition (6), PO date (10), description (30), vendor (6), vendor name (30), site (4),
-        ''' site name (30).
+        ''' year (4), the from year before the to year. Reply: 129-character records, one per PO of
+        ''' the to year without requisition whose number a from-year requisition carries: district
+        ''' (3), to year (4), PO (6), that requisition (6), PO date (10), description (30), vendor
+        ''' (6), vendor name (30), site (4), site name (30).
         ''' </summary>
         <ServerCommand("GLPXCM", "04", "23")>
         Public Shared Sub MassSyncSearch(ByVal req As ServerRequest, ByVal reply As ServerReply)
@@ -615,6 +626,10 @@ Namespace TELTANORSystem.AppServer
             Dim fromYear As String = MainHandlers.Year2(req.Crit(8, 4))
             If toYear4 = "" OrElse req.Crit(8, 4) = "" Then
                 reply.SendError("Error: A from and a to fiscal year must be chosen")
+                Return
+            End If
+            If CInt(fromYear) >= CInt(toYear) Then
+                reply.SendError("Error: The From Year must be before the To Year")
                 Return
             End If
             Dim records As New List(Of String)
@@ -769,7 +784,8 @@ Namespace TELTANORSystem.AppServer
         ''' <summary>
         ''' 08/02 on GLPXCM: one form's file. Criteria: district (3), document (9), fiscal year (4),
         ''' key (9), record type (1). Reply: 02 messages of 512-character records, the first the
-        ''' header (file type (4), file size (13)), then the file's bytes one character each; 03.
+        ''' header (file type (4), file size (13)), then the file's bytes one character each, the last
+        ''' piece in a message of its own record size; 03.
         ''' The view is counted (times viewed, last view date, time and user).
         ''' </summary>
         <ServerCommand("GLPXCM", "08", "02")>
@@ -795,15 +811,20 @@ Namespace TELTANORSystem.AppServer
             Dim records As New List(Of String)
             records.Add(Fixed.Left(f("FileType").Trim, 4) & Fixed.Right(bytes.Length.ToString, 13))
             Dim text As String = System.Text.Encoding.GetEncoding(28591).GetString(bytes)
-            For i As Integer = 0 To text.Length - 1 Step PDFRecordSize
-                records.Add(text.Substring(i, Math.Min(PDFRecordSize, text.Length - i)))
+            Dim full As Integer = text.Length - text.Length Mod PDFRecordSize
+            For i As Integer = 0 To full - 1 Step PDFRecordSize
+                records.Add(text.Substring(i, PDFRecordSize))
             Next
             f("TimesViewed") = (f.Int("TimesViewed") + 1).ToString
             f("UserID") = req.UserName
             f("LastViewDate") = DateText(AppDate(district))
             f("LastViewTime") = Now.ToString("HH:mm", Inv)
             DataStore.Save("po_forms")
-            reply.SendRecords(records, PDFRecordSize)
+            reply.Start(PDFRecordSize)
+            reply.Data(records, PDFRecordSize)
+            ' The last piece goes alone, as a record of its own length, so the file ends where it ends.
+            If full < text.Length Then reply.Message("02", text.Substring(full), text.Length - full, 1)
+            reply.Done(PDFRecordSize)
         End Sub
 #End Region
 

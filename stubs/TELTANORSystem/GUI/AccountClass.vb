@@ -509,10 +509,15 @@ Namespace TELTANORSystem.GUI.Controls
     Public Class TELTANORAccountClassEditingControl
         Inherits TELTANORAccountClass
         Implements IDataGridViewEditingControl
+        Implements IEndUserEdit
 
         Private _Grid As DataGridView
         Private _RowIndex As Integer
         Private _Changed As Boolean
+        ' Set once the grid has shown the control for the user's edit (PrepareEditingControlForEdit, which
+        ' comes after the cell's InitializeEditingControl) and cleared by the cell before it loads its value:
+        ' only the user's typing marks the cell dirty (under Mono the control is never Focused while typed in).
+        Friend UserEditing As Boolean
 
         Public Property EditingControlDataGridView As DataGridView Implements IDataGridViewEditingControl.EditingControlDataGridView
             Get
@@ -528,7 +533,11 @@ Namespace TELTANORSystem.GUI.Controls
                 Return GetEditingControlFormattedValue(DataGridViewDataErrorContexts.Formatting)
             End Get
             Set(value As Object)
+                ' The grid's own setting of the text is no edit of the user's.
+                Dim editing As Boolean = UserEditing
+                UserEditing = False
                 Text = If(value Is Nothing, "", value.ToString)
+                UserEditing = editing
             End Set
         End Property
 
@@ -588,11 +597,23 @@ Namespace TELTANORSystem.GUI.Controls
 
         Public Sub PrepareEditingControlForEdit(ByVal selectAll As Boolean) Implements IDataGridViewEditingControl.PrepareEditingControlForEdit
             If selectAll Then Me.SelectAll()
+            UserEditing = True
+        End Sub
+
+        ''' <summary>
+        ''' The grid ended the edit. Under Mono the control never has the focus, so it gets no Validating and
+        ''' Validated of its own when the edit ends: they are raised here (the cell's value is committed by then).
+        ''' </summary>
+        Friend Sub EndUserEdit() Implements IEndUserEdit.EndUserEdit
+            UserEditing = False
+            If ContainsFocus Then Return
+            OnValidating(New System.ComponentModel.CancelEventArgs)
+            OnValidated(EventArgs.Empty)
         End Sub
 
         Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
             MyBase.OnTextChanged(e)
-            If _Grid IsNot Nothing AndAlso Focused Then
+            If _Grid IsNot Nothing AndAlso UserEditing Then
                 _Changed = True
                 _Grid.NotifyCurrentCellDirty(True)
             End If
@@ -613,6 +634,8 @@ Namespace TELTANORSystem.GUI.Controls
             MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
             Dim ctl As TELTANORAccountClassEditingControl = TryCast(DataGridView.EditingControl, TELTANORAccountClassEditingControl)
             If ctl Is Nothing Then Return
+            ctl.UserEditing = False
+            ctl.Visible = True
             Dim g As TELTANORGridNET = TryCast(DataGridView, TELTANORGridNET)
             If g IsNot Nothing Then
                 Dim keepMode As Boolean = ctl.PseudoMode

@@ -18,6 +18,7 @@ Namespace TELTANORSystem.GUI.Controls
         Private _Style As TELTANORDatePickerStyle = TELTANORDatePickerStyle.Normal
         Private _DateTimeFormat As TELTANORDateTimeFormat = TELTANORDateTimeFormat.MMDDYYYY
         Private _Setting As Boolean
+        Private _Typed As String = ""
 
         Public Sub New()
             MyBase.New()
@@ -66,6 +67,7 @@ Namespace TELTANORSystem.GUI.Controls
         ''' <summary>Shows no date until one is set or picked.</summary>
         Public Sub ClearDate()
             _Cleared = True
+            _Typed = ""
             Format = DateTimePickerFormat.Custom
             CustomFormat = " "
             OnTextChanged(EventArgs.Empty)
@@ -96,6 +98,35 @@ Namespace TELTANORSystem.GUI.Controls
                 ApplyFormat()
             End If
             MyBase.OnKeyDown(e)
+        End Sub
+
+        ''' <summary>
+        ''' A whole date typed in (MMddyyyy, or M/d/yyyy with its slashes) is set: under Mono the picker only
+        ''' edits the selected part of the date (and none while it shows no date).
+        ''' </summary>
+        Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
+            MyBase.OnKeyPress(e)
+            If Not Editable OrElse Not (Char.IsDigit(e.KeyChar) OrElse e.KeyChar = "/"c) Then
+                _Typed = ""
+                Return
+            End If
+            _Typed = (_Typed & e.KeyChar)
+            If _Typed.Length > 10 Then _Typed = _Typed.Substring(_Typed.Length - 10)
+            Dim typed As Date
+            For Each candidate As String In {_Typed, _Typed.Substring(Math.Max(0, _Typed.Length - 8))}
+                If System.Text.RegularExpressions.Regex.IsMatch(candidate, "^(\d{8}|\d{1,2}/\d{1,2}/\d{4})$") AndAlso
+                   Date.TryParseExact(candidate, {"MMddyyyy", "M/d/yyyy"}, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, typed) Then
+                    _Typed = ""
+                    Value = typed
+                    e.Handled = True
+                    Return
+                End If
+            Next
+        End Sub
+
+        Protected Overrides Sub OnEnter(ByVal e As EventArgs)
+            _Typed = ""
+            MyBase.OnEnter(e)
         End Sub
 
         Protected Overrides Sub OnDropDown(ByVal eventargs As EventArgs)

@@ -61,6 +61,7 @@ Namespace TELTANORSystem.GUI.Controls
         Private _HeaderBold As Boolean
         Private _RowHeight As Integer = 22
         Private _WordWrap As Boolean
+        Private _EditDirty As Boolean
 
         Public Sub New()
             MyBase.New()
@@ -373,6 +374,80 @@ Namespace TELTANORSystem.GUI.Controls
                 If(order = SortOrder.Descending, System.ComponentModel.ListSortDirection.Descending, System.ComponentModel.ListSortDirection.Ascending)
             Sort(Columns(col), dir)
         End Sub
+
+        ''' <summary>
+        ''' Sorts the rows by the column (a header click comes here too). Mono's own sort never raises
+        ''' SortCompare, so unbound rows are sorted with a RowComparer that raises it for each pair.
+        ''' </summary>
+        Public Overrides Sub Sort(ByVal dataGridViewColumn As DataGridViewColumn, ByVal direction As System.ComponentModel.ListSortDirection)
+            If dataGridViewColumn Is Nothing OrElse dataGridViewColumn.DataGridView IsNot Me OrElse DataSource IsNot Nothing OrElse VirtualMode Then
+                MyBase.Sort(dataGridViewColumn, direction)
+                Return
+            End If
+            Dim keepRow As DataGridViewRow = CurrentRow
+            Dim keepCol As Integer = If(CurrentCell Is Nothing, -1, CurrentCell.ColumnIndex)
+            Dim order As SortOrder = If(direction = System.ComponentModel.ListSortDirection.Descending, SortOrder.Descending, SortOrder.Ascending)
+            MyBase.Sort(New RowComparer(Me, dataGridViewColumn, order))
+            ' Sort(IComparer) leaves no sorted column and has no setter for it: set the grid's own fields,
+            ' so SortedColumn/SortOrder, the glyph and the next header click (which reverses) read right.
+            Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            Dim sortedField As Reflection.FieldInfo = GetType(DataGridView).GetField("sortedColumn", flags)
+            Dim orderField As Reflection.FieldInfo = GetType(DataGridView).GetField("sortOrder", flags)
+            If sortedField IsNot Nothing Then sortedField.SetValue(Me, dataGridViewColumn)
+            If orderField IsNot Nothing Then orderField.SetValue(Me, order)
+            dataGridViewColumn.HeaderCell.SortGlyphDirection = order
+            ' The current row stays current, as after the grid's own sort.
+            If keepRow IsNot Nothing AndAlso keepCol >= 0 AndAlso CurrentCell Is Nothing AndAlso keepRow.Index >= 0 AndAlso keepRow.Visible Then CurrentCell = keepRow.Cells(keepCol)
+        End Sub
+
+        ''' <summary>
+        ''' Compares two rows by one column: SortCompare's SortResult when a handler sets Handled, else the
+        ''' plain comparison (numbers as numbers when the whole column holds numbers, values of one comparable
+        ''' type by their order, else the shown text). Equal rows keep their order; the new row stays last.
+        ''' </summary>
+        Private Class RowComparer
+            Implements IComparer
+
+            Private ReadOnly _Grid As TELTANORGridNET
+            Private ReadOnly _Column As DataGridViewColumn
+            Private ReadOnly _Sign As Integer
+            Private ReadOnly _Numeric As Boolean = True
+
+            Public Sub New(ByVal grid As TELTANORGridNET, ByVal column As DataGridViewColumn, ByVal order As SortOrder)
+                _Grid = grid
+                _Column = column
+                _Sign = If(order = SortOrder.Descending, -1, 1)
+                Dim d As Double
+                For Each r As DataGridViewRow In grid.Rows
+                    If r.IsNewRow Then Continue For
+                    Dim v As Object = r.Cells(column.Index).Value
+                    If v IsNot Nothing AndAlso Not Double.TryParse(v.ToString, d) Then
+                        _Numeric = False
+                        Exit For
+                    End If
+                Next
+            End Sub
+
+            Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
+                Dim a As DataGridViewRow = DirectCast(x, DataGridViewRow)
+                Dim b As DataGridViewRow = DirectCast(y, DataGridViewRow)
+                If a.IsNewRow OrElse b.IsNewRow Then Return If(a.IsNewRow, 1, 0) - If(b.IsNewRow, 1, 0)
+                Dim v1 As Object = a.Cells(_Column.Index).Value
+                Dim v2 As Object = b.Cells(_Column.Index).Value
+                Dim e As New DataGridViewSortCompareEventArgs(_Column, v1, v2, a.Index, b.Index)
+                _Grid.OnSortCompare(e)
+                Dim result As Integer = If(e.Handled, e.SortResult, PlainCompare(a, b, v1, v2))
+                If result = 0 Then Return a.Index.CompareTo(b.Index)
+                Return result * _Sign
+            End Function
+
+            Private Function PlainCompare(ByVal a As DataGridViewRow, ByVal b As DataGridViewRow, ByVal v1 As Object, ByVal v2 As Object) As Integer
+                If v1 Is Nothing OrElse v2 Is Nothing Then Return If(v1 Is Nothing, 0, 1) - If(v2 Is Nothing, 0, 1)
+                If _Numeric Then Return Double.Parse(v1.ToString).CompareTo(Double.Parse(v2.ToString))
+                If v1.GetType Is v2.GetType AndAlso TypeOf v1 Is IComparable AndAlso Not TypeOf v1 Is String Then Return DirectCast(v1, IComparable).CompareTo(v2)
+                Return String.Compare(Convert.ToString(a.Cells(_Column.Index).FormattedValue), Convert.ToString(b.Cells(_Column.Index).FormattedValue), StringComparison.CurrentCulture)
+            End Function
+        End Class
 #End Region
 
 #Region "Output"
@@ -422,6 +497,23 @@ Namespace TELTANORSystem.GUI.Controls
         Protected Overrides Sub OnCurrentCellDirtyStateChanged(ByVal e As EventArgs)
             MyBase.OnCurrentCellDirtyStateChanged(e)
             If IsCurrentCellDirty Then RaiseEvent Dirty("Cell " & GetCurrentColumn() & " of row " & GetCurrentRow() & " changed")
+        End Sub
+
+        ''' <summary>
+        ''' Under Mono the grid only repaints the cell here: it never sets IsCurrentCellDirty nor raises
+        ''' CurrentCellDirtyStateChanged, so the grid raises Dirty itself the first time an edit makes the cell dirty.
+        ''' </summary>
+        Public Overrides Sub NotifyCurrentCellDirty(ByVal dirty As Boolean)
+            Dim wasDirty As Boolean = IsCurrentCellDirty OrElse _EditDirty
+            MyBase.NotifyCurrentCellDirty(dirty)
+            If IsCurrentCellDirty = dirty Then Return
+            _EditDirty = dirty
+            If dirty AndAlso Not wasDirty Then RaiseEvent Dirty("Cell " & GetCurrentColumn() & " of row " & GetCurrentRow() & " changed")
+        End Sub
+
+        Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
+            _EditDirty = False
+            MyBase.OnCellEndEdit(e)
         End Sub
 
         Protected Overrides Sub OnUserDeletedRow(ByVal e As DataGridViewRowEventArgs)

@@ -310,10 +310,15 @@ Namespace TELTANORSystem.GUI.Controls
     Public Class TELTANORMoneyTextBoxEditingControl
         Inherits TELTANORMoneyTextBoxControl
         Implements IDataGridViewEditingControl
+        Implements IEndUserEdit
 
         Private _Grid As DataGridView
         Private _RowIndex As Integer
         Private _Changed As Boolean
+        ' Set once the grid has shown the control for the user's edit (PrepareEditingControlForEdit, which
+        ' comes after the cell's InitializeEditingControl) and cleared by the cell before it loads its value:
+        ' only the user's typing marks the cell dirty (under Mono the control is never Focused while typed in).
+        Friend UserEditing As Boolean
 
         Public Property EditingControlDataGridView As DataGridView Implements IDataGridViewEditingControl.EditingControlDataGridView
             Get
@@ -329,7 +334,11 @@ Namespace TELTANORSystem.GUI.Controls
                 Return GetEditingControlFormattedValue(DataGridViewDataErrorContexts.Formatting)
             End Get
             Set(value As Object)
+                ' The grid's own setting of the text is no edit of the user's.
+                Dim editing As Boolean = UserEditing
+                UserEditing = False
                 Text = If(value Is Nothing, "", value.ToString)
+                UserEditing = editing
             End Set
         End Property
 
@@ -384,16 +393,33 @@ Namespace TELTANORSystem.GUI.Controls
 
         Public Sub PrepareEditingControlForEdit(ByVal selectAll As Boolean) Implements IDataGridViewEditingControl.PrepareEditingControlForEdit
             If selectAll Then Me.SelectAll()
+            UserEditing = True
+        End Sub
+
+        ''' <summary>
+        ''' The grid ended the edit. Under Mono the control never has the focus, so it gets no Validating and
+        ''' Validated of its own when the edit ends: they are raised here (the cell's value is committed by then).
+        ''' </summary>
+        Friend Sub EndUserEdit() Implements IEndUserEdit.EndUserEdit
+            UserEditing = False
+            If ContainsFocus Then Return
+            OnValidating(New System.ComponentModel.CancelEventArgs)
+            OnValidated(EventArgs.Empty)
         End Sub
 
         Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
             MyBase.OnTextChanged(e)
-            If _Grid IsNot Nothing AndAlso Focused Then
+            If _Grid IsNot Nothing AndAlso UserEditing Then
                 _Changed = True
                 _Grid.NotifyCurrentCellDirty(True)
             End If
         End Sub
     End Class
+
+    ''' <summary>The framework's editing controls, told by their cell when the grid ends the edit.</summary>
+    Friend Interface IEndUserEdit
+        Sub EndUserEdit()
+    End Interface
 
     ''' <summary>
     ''' A text-showing cell edited with the framework's own editing control. It derives from DataGridViewCell
@@ -413,6 +439,19 @@ Namespace TELTANORSystem.GUI.Controls
                 Return GetType(String)
             End Get
         End Property
+
+        ''' <summary>
+        ''' Under Mono the base leaves the framework's editing control shown over the cell after the edit (the text
+        ''' box cell's own detach takes it away): the control ends its edit and is hidden (BeginEdit shows it again).
+        ''' </summary>
+        Public Overrides Sub DetachEditingControl()
+            Dim ctl As Control = If(DataGridView Is Nothing, Nothing, DataGridView.EditingControl)
+            MyBase.DetachEditingControl()
+            If ctl Is Nothing Then Return
+            Dim edit As IEndUserEdit = TryCast(ctl, IEndUserEdit)
+            If edit IsNot Nothing Then edit.EndUserEdit()
+            ctl.Visible = False
+        End Sub
 
         Public Overrides Function KeyEntersEditMode(ByVal e As KeyEventArgs) As Boolean
             If e.KeyCode = Keys.F2 Then Return True
@@ -502,6 +541,8 @@ Namespace TELTANORSystem.GUI.Controls
             MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
             Dim ctl As TELTANORMoneyTextBoxEditingControl = TryCast(DataGridView.EditingControl, TELTANORMoneyTextBoxEditingControl)
             If ctl Is Nothing Then Return
+            ctl.UserEditing = False
+            ctl.Visible = True
             ctl.CopySettingsFrom(Settings)
             Dim v As Object = GetValue(rowIndex)
             ctl.Text = If(v Is Nothing OrElse TypeOf v Is DBNull, "", v.ToString)

@@ -77,9 +77,11 @@ Namespace TELTANORSystem
             Try
                 Dim bytes As Byte() = File.ReadAllBytes(full)
                 Dim text As String = Encoding.GetEncoding(28591).GetString(bytes)
-                If text.StartsWith("%PDF-") Then
-                    Dim eol As Integer = text.IndexOfAny(New Char() {ControlChars.Cr, ControlChars.Lf})
-                    sb.AppendLine("Format:  PDF " & text.Substring(5, If(eol > 5, eol - 5, Math.Min(3, text.Length - 5))).Trim)
+                ' As PDF readers do, the header may follow leading junk (a byte-order mark...) within the first 1024 bytes.
+                Dim start As Integer = text.IndexOf("%PDF-", 0, Math.Min(text.Length, 1024 + 4), StringComparison.Ordinal)
+                If start >= 0 AndAlso start < 1024 Then
+                    Dim eol As Integer = text.IndexOfAny(New Char() {ControlChars.Cr, ControlChars.Lf}, start)
+                    sb.AppendLine("Format:  PDF " & text.Substring(start + 5, If(eol > start + 5, eol - start - 5, Math.Min(3, text.Length - start - 5))).Trim)
                     Dim pages As Integer = Regex.Matches(text, "/Type\s*/Page(?![s\w])").Count
                     sb.AppendLine("Pages:   " & pages)
                 Else

@@ -23,6 +23,8 @@ Namespace TELTANORSystem.TELTANORNetBase
         Private ReadOnly _TimePanel As New ToolStripStatusLabel With {.Name = "tslTime", .BorderSides = ToolStripStatusLabelBorderSides.Left}
         Private ReadOnly _VersionPanel As New ToolStripStatusLabel With {.Name = "tslVersion", .BorderSides = ToolStripStatusLabelBorderSides.Left}
         Private _Clock As Timer
+        ''' <summary>The width the message panel keeps beside the other panels.</summary>
+        Private Const MessageRoom As Integer = 200
         Private _StripMode As TELTANORStatusStripMode
         Private _FormMode As DATA_FORM_MODE
 
@@ -111,7 +113,11 @@ Namespace TELTANORSystem.TELTANORNetBase
             _StripMode = stripMode
             _FormMode = formMode
             If _Form Is Nothing Then Return
-            If _Strip Is Nothing OrElse _Strip.IsDisposed Then _Strip = FindOrMakeStrip(_Form)
+            If _Strip Is Nothing OrElse _Strip.IsDisposed Then
+                _Strip = FindOrMakeStrip(_Form)
+                _Strip.ShowItemToolTips = True
+                AddHandler _Strip.SizeChanged, Sub() FitLongPanels()
+            End If
 
             _Strip.SuspendLayout()
             Try
@@ -152,6 +158,7 @@ Namespace TELTANORSystem.TELTANORNetBase
             Finally
                 _Strip.ResumeLayout()
             End Try
+            FitLongPanels()
 
             If (showDate OrElse showTime) AndAlso _Clock Is Nothing Then
                 _Clock = New Timer With {.Interval = 30000}
@@ -227,6 +234,34 @@ Namespace TELTANORSystem.TELTANORNetBase
         ''' <summary>Shows the user's security line in its panel.</summary>
         Public Sub setUsersecString(ByVal usersec As String)
             _UsersecPanel.Text = If(usersec, "")
+            FitLongPanels()
+        End Sub
+
+        ''' <summary>
+        ''' Keeps MessageRoom pixels for the message panel: where the strip is too narrow, the long user security
+        ''' and version panels share what is left (their full text in the tool tip).
+        ''' </summary>
+        Private Sub FitLongPanels()
+            If _Strip Is Nothing OrElse _Strip.IsDisposed Then Return
+            Dim longPanels As ToolStripItem() = {_UsersecPanel, _VersionPanel}.Where(Function(x) _Strip.Items.Contains(x)).ToArray
+            If longPanels.Length = 0 Then Return
+            Dim room As Integer = _Strip.DisplayRectangle.Width - If(_Strip.Items.Contains(_MessagePanel), MessageRoom, 0)
+            If _Strip.SizingGrip Then room -= _Strip.GripRectangle.Width
+            Dim wanted As Integer = 0
+            For Each item As ToolStripItem In _Strip.Items
+                If item Is _MessagePanel OrElse Not item.Available Then Continue For
+                Dim w As Integer = item.GetPreferredSize(Size.Empty).Width
+                If longPanels.Contains(item) Then wanted += w Else room -= w + item.Margin.Horizontal
+            Next
+            For Each item As ToolStripItem In longPanels
+                room -= item.Margin.Horizontal
+                item.ToolTipText = item.Text
+            Next
+            For Each item As ToolStripItem In longPanels
+                Dim w As Integer = item.GetPreferredSize(Size.Empty).Width
+                item.AutoSize = (wanted <= room)
+                If Not item.AutoSize Then item.Width = Math.Max(24, CInt(CLng(w) * Math.Max(room, 0) \ Math.Max(wanted, 1)))
+            Next
         End Sub
 
         ''' <summary>Shows msg on form's status strip (its manager's message panel, or the strip's first label).</summary>

@@ -11,7 +11,7 @@
 '   po_header      PohxDist, PohxYear, PohxNo, PohxReqNo, PohxDate, PohxDateEnt, PohxDatePaid, PohxVeNo
 '   po_detail      PohxDist, PohxYear, PohxNo, PodxAtLine, PodxAtAmt
 '   d_notepad      NtglDist, NtglYear, NtglType (RQ, PO or PM), NtglRefNo (requisition or PO number)
-'   attachments    District, Year, ReqNo, PONo
+'   attachments    District, Year, ReqNo, PONo, Deleted (Y: deleted, not counted)
 '   location       District, No, Name            vendor (District, No, Name; Lookups/)
 
 Imports System.Globalization
@@ -223,7 +223,7 @@ Namespace TELTANORSystem.GUI.Libraries.POReqLookup
         End Sub
 
         Protected Shared Function HasAttachment(ByVal district As String, ByVal year As String, ByVal reqNo As String, ByVal poNo As String) As Boolean
-            Return DataStore.Find("attachments", Function(r) Same(r("District"), district) AndAlso Same(r("Year"), year) AndAlso
+            Return DataStore.Find("attachments", Function(r) Same(r("District"), district) AndAlso Same(r("Year"), year) AndAlso r("Deleted").Trim.ToUpper <> "Y" AndAlso
                                        ((Num(reqNo) > 0 AndAlso Same(r("ReqNo"), reqNo)) OrElse (Num(poNo) > 0 AndAlso Same(r("PONo"), poNo)))) IsNot Nothing
         End Function
 

@@ -220,7 +220,8 @@ Namespace TELTANORSystem.TELTANORNetBase
             End If
             SyncLock records
                 For Each values() As String In rows
-                    Dim record As Object = Activator.CreateInstance(recordType, New Object() {"Initialize"})
+                    ' Held as ValueType: an Object variable would let SetValue fill a copy of the boxed structure.
+                    Dim record As ValueType = CType(Activator.CreateInstance(recordType, New Object() {"Initialize"}), ValueType)
                     For i As Integer = 0 To Math.Min(columns.Count, values.Length) - 1
                         Dim p As PropertyInfo = recordType.GetProperty(columns(i), BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                         If p IsNot Nothing AndAlso p.CanWrite AndAlso p.PropertyType Is GetType(String) Then p.SetValue(record, values(i), Nothing)

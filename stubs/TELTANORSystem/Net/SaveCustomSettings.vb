@@ -27,7 +27,7 @@ Namespace TELTANORSystem.TELTANORNetBase
 
         ''' <summary>
         ''' Restores the saved place, size and state of the form (kept on a screen); without saved
-        ''' settings the form gets the default size (when given) and is centred on the screen.
+        ''' settings the form gets the default size (when given, but no smaller than designed) and is centred on the screen.
         ''' </summary>
         Public Sub LoadFormSettings(ByVal form As Form, Optional ByVal defaultWidth As Integer = 0, Optional ByVal defaultHeight As Integer = 0, Optional ByVal key As String = "")
             If form Is Nothing Then Return
@@ -45,7 +45,8 @@ Namespace TELTANORSystem.TELTANORNetBase
                 form.Bounds = bounds
                 If v(4) = CInt(FormWindowState.Maximized) Then form.WindowState = FormWindowState.Maximized
             Else
-                If defaultWidth > 0 AndAlso defaultHeight > 0 Then form.Size = New Size(defaultWidth, defaultHeight)
+                ' The default size never shrinks the form below its designed size (some callers pass a smaller one).
+                If defaultWidth > 0 AndAlso defaultHeight > 0 Then form.Size = New Size(Math.Max(defaultWidth, form.Width), Math.Max(defaultHeight, form.Height))
                 Dim screen As Rectangle = System.Windows.Forms.Screen.FromControl(form).WorkingArea
                 form.Location = New Point(screen.Left + Math.Max(0, (screen.Width - form.Width) \ 2),
                                           screen.Top + Math.Max(0, (screen.Height - form.Height) \ 2))
