@@ -36,7 +36,7 @@ Public Class PurchaseOrder
 
     Private _POHeaderRec As New PO_HEADER("Initialize")
     Private _PODRecord() As PO_DETAIL
-    ' Nothing when the PO has no requisition header on file.
+    ' Nothing (no requisition number) when the PO has no requisition header on file.
     Private _POReqHeader As PO_REQ_HEADER
     Private _intPODRecord As Integer = 0
 
@@ -240,7 +240,8 @@ Public Class PurchaseOrder
 
     Public ReadOnly Property HasReqHeader() As Boolean
         Get
-            Return Not IsNothing(_POReqHeader)
+            ' The header is a structure: set to Nothing it keeps its fields empty, never Nothing itself.
+            Return Not String.IsNullOrEmpty(_POReqHeader.PrNo)
         End Get
     End Property
 

@@ -111,6 +111,7 @@ Public Class ChangeOrderTests
             Next
             If _Shown IsNot Nothing Then TestSupport.EndOnUi(_Shown)
         Catch ex As Exception
+            IO.File.AppendAllText("/tmp/chgjobs-close.txt", ex.Message & vbLf)
         End Try
         _Shown = Nothing
     End Sub

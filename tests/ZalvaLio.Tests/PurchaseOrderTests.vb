@@ -58,11 +58,18 @@ Public Class PurchaseOrderTests
 
     ''' <summary>Waits until no request is out and the form (if given) is enabled again.</summary>
     Private Sub WaitIdle(Optional ByVal f As Form = Nothing)
-        TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso Main.Cursor IsNot Cursors.WaitCursor AndAlso (f Is Nothing OrElse f.Enabled), "the program is idle")
+        TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso (f Is Nothing OrElse f.Enabled), "the program is idle")
+    End Sub
+
+    ''' <summary>Waits until the main window is back from its command (its wait cursor) with no dialog open.</summary>
+    Private Sub WaitMainIdle()
+        TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso Main.Cursor IsNot Cursors.WaitCursor AndAlso
+                                  Not Application.OpenForms.Cast(Of Form).Any(Function(x) x.Visible AndAlso Not TypeOf x Is frmMain), "the main window is idle")
     End Sub
 
     ''' <summary>The PO screen of the main window listing every PO, with the row of the PO current.</summary>
     Private Sub SelectPO(ByVal poNo As String, Optional ByVal year As String = "27")
+        WaitMainIdle()
         TestSupport.OnUi(Sub()
                              Main.tsbPurchaseOrder.PerformClick()
                              Main.TeltanorPurchaseOrderLayout1.txtPOFrom.Text = "000001"
@@ -124,7 +131,7 @@ Public Class PurchaseOrderTests
 
     ''' <summary>Checks the queue row of the requisition (and clears the others) and makes it current.</summary>
     Private Sub CheckQueueRow(ByVal prNo As String)
-        WaitIdle()
+        WaitMainIdle()
         TestSupport.OnUi(Sub()
                              Main.tsbQueueMgt.PerformClick()
                              Dim grid = Main.grdQueueResults
@@ -197,9 +204,9 @@ Public Class PurchaseOrderTests
                                  Assert.True(f.tsbSave.Enabled, "Save is offered in change mode")
                                  f.txtVendor.Text = ""
                              End Sub)
-            TestSupport.BeginOnUi(Sub() f.tsbSave.PerformClick())
+            Dim saving As IAsyncResult = TestSupport.BeginOnUi(Sub() f.tsbSave.PerformClick())
             Assert.Equal("A vendor must be entered.", AnswerMessageBox())
-            WaitIdle(f)
+            TestSupport.EndOnUi(saving)
             TestSupport.OnUi(Sub()
                                  f.txtVendor.Text = "000204"
                                  f.txtDescription.Text = "Custodial supplies - spring B"
@@ -223,18 +230,18 @@ Public Class PurchaseOrderTests
             TestSupport.OnUi(Sub() f.tsbExtend.PerformClick())
 
             ' Add Account: an inactive account is refused, a valid one is stored and encumbered.
-            TestSupport.BeginOnUi(Sub() f.tsbAddAccount.PerformClick())
+            Dim adding As IAsyncResult = TestSupport.BeginOnUi(Sub() f.tsbAddAccount.PerformClick())
             Dim dlg As frmPOAccount = TestSupport.WaitForForm(Of frmPOAccount)()
             TestSupport.OnUi(Sub()
                                  dlg.acctAccount.ClipText = "014210002100"
                                  dlg.txtAmount.Text = "300"
                              End Sub)
-            TestSupport.BeginOnUi(Sub() dlg.btnOK.PerformClick())
+            Dim ok As IAsyncResult = TestSupport.BeginOnUi(Sub() dlg.btnOK.PerformClick())
             Assert.Contains("is inactive", AnswerMessageBox())
+            TestSupport.EndOnUi(ok)
             TestSupport.OnUi(Sub() dlg.acctAccount.ClipText = "015600009300")
             TestSupport.BeginOnUi(Sub() dlg.btnOK.PerformClick())
-            TestSupport.WaitUntil(Function() Not dlg.Visible, "the account dialog closes")
-            WaitIdle(f)
+            TestSupport.EndOnUi(adding)
             Dim added As StoreRow = POLines("000504").Single(Function(x) x("PodxAtAcctclass") = "015600009300")
             Assert.Equal(300D, added.Dec("PodxAtAmt"))
             Assert.Equal(before + 300D, Encumbered("015600009300"))
@@ -243,12 +250,11 @@ Public Class PurchaseOrderTests
 
             ' Change Account on the first line: the amount is stored.
             TestSupport.OnUi(Sub() f.grdMain.GoToRow(0))
-            TestSupport.BeginOnUi(Sub() f.tsbChangeAccount.PerformClick())
+            Dim changing As IAsyncResult = TestSupport.BeginOnUi(Sub() f.tsbChangeAccount.PerformClick())
             dlg = TestSupport.WaitForForm(Of frmPOAccount)()
             TestSupport.OnUi(Sub() dlg.txtAmount.Text = "1100")
             TestSupport.BeginOnUi(Sub() dlg.btnOK.PerformClick())
-            TestSupport.WaitUntil(Function() Not dlg.Visible, "the account dialog closes")
-            WaitIdle(f)
+            TestSupport.EndOnUi(changing)
             Assert.Equal(1100D, POLines("000504").Single(Function(x) x("PodxAtLine") = "0001").Dec("PodxAtAmt"))
 
             ' Delete Row (change mode) on the second line, confirmed.
@@ -257,9 +263,9 @@ Public Class PurchaseOrderTests
                                  f.tsbChange.PerformClick()
                                  f.grdMain.GoToRow(1)
                              End Sub)
-            TestSupport.BeginOnUi(Sub() f.tsbDeleteRow.PerformClick())
+            Dim deleting As IAsyncResult = TestSupport.BeginOnUi(Sub() f.tsbDeleteRow.PerformClick())
             Assert.Equal("Are you sure you want to delete the selected account?", AnswerMessageBox())
-            WaitIdle(f)
+            TestSupport.EndOnUi(deleting)
             Assert.Equal(New String() {"0001", "0003"}, POLines("000504").Select(Function(x) x("PodxAtLine")).OrderBy(Function(x) x).ToArray)
             Assert.Equal(2, TestSupport.OnUi(Function() f.grdMain.RowCount))
         Finally
@@ -276,9 +282,9 @@ Public Class PurchaseOrderTests
         Try
             Dim rows As Integer = TestSupport.OnUi(Function() Main.grdPOResults.RowCount)
             TestSupport.OnUi(Sub() f.tsbChange.PerformClick())
-            TestSupport.BeginOnUi(Sub() f.tsbDeletePO.PerformClick())
+            Dim deleting As IAsyncResult = TestSupport.BeginOnUi(Sub() f.tsbDeletePO.PerformClick())
             Assert.Equal("Are you sure you want to delete this Purchase Order?", AnswerMessageBox())
-            WaitIdle(f)
+            TestSupport.EndOnUi(deleting)
             Assert.Null(POHeader("000610"))
             Assert.Empty(POLines("000610"))
             Assert.Equal(before, Encumbered("014300009300"))
@@ -294,7 +300,7 @@ Public Class PurchaseOrderTests
         Try
             TestSupport.OnUi(Sub() f.tsbChange.PerformClick())
             For Each typed As String In New String() {"ovrd2027", "OVRD2027"}
-                TestSupport.BeginOnUi(Sub() Invoke(f, "mnuOverridePassword_Click", f.mnuOverridePassword, EventArgs.Empty))
+                Dim asking As IAsyncResult = TestSupport.BeginOnUi(Sub() Invoke(f, "mnuOverridePassword_Click", f.mnuOverridePassword, EventArgs.Empty))
                 Dim dlg As frmOverridePassword = TestSupport.WaitForForm(Of frmOverridePassword)()
                 TestSupport.OnUi(Sub()
                                      dlg.txtPassword.Text = typed
@@ -302,9 +308,9 @@ Public Class PurchaseOrderTests
                                  End Sub)
                 ' The password is compared exactly: the lower-case one is refused.
                 If typed = "ovrd2027" Then Assert.Equal("Incorrect override password", AnswerMessageBox())
-                TestSupport.WaitUntil(Function() Not dlg.Visible, "the password dialog closes")
+                TestSupport.EndOnUi(asking)
             Next
-            Assert.True(TestSupport.OnUi(Function() Field(Of Boolean)(f, "_booOverrideMode")), "override mode is on")
+            Assert.True(TestSupport.OnUi(Function() Field(Of Boolean)(f, "_booOverrideMode")), "override mode is on ")
         Finally
             CloseForm(f)
         End Try
@@ -315,7 +321,7 @@ Public Class PurchaseOrderTests
         Dim f As frmPOInspect = OpenInspect("000502")
         Try
             Assert.True(TestSupport.OnUi(Function() f.mnuPOCopy.Enabled), "PO/Req Xyr Synchronize is offered for a PO without requisition")
-            TestSupport.BeginOnUi(Sub() f.mnuPOCopy.PerformClick())
+            Dim syncing As IAsyncResult = TestSupport.BeginOnUi(Sub() f.mnuPOCopy.PerformClick())
             Dim copy As frmPOCopy = TestSupport.WaitForForm(Of frmPOCopy)()
             TestSupport.WaitUntil(Function() copy.Enabled AndAlso copy.grdMain.RowCount = 1, "the synchronize form shows the requisition")
             TestSupport.OnUi(Sub()
@@ -326,8 +332,7 @@ Public Class PurchaseOrderTests
                                  copy.tsNextShip.PerformClick()
                                  copy.tsbSave.PerformClick()
                              End Sub)
-            TestSupport.WaitUntil(Function() Not copy.Visible, "the synchronize form closes after the save")
-            WaitIdle(f)
+            TestSupport.EndOnUi(syncing)
             Assert.Equal("000112", POHeader("000502")("PohxReqNo"))
             Dim copied As StoreRow = DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", "27", "PrNo", "000112")
             Assert.Equal("000502", copied("PoNo"))
@@ -335,12 +340,11 @@ Public Class PurchaseOrderTests
             Assert.Equal("000112", TestSupport.OnUi(Function() f.txtReqNum.Text.Trim))
 
             Assert.True(TestSupport.OnUi(Function() f.mnuPOUnCopy.Enabled), "Remove Synchronization is offered now")
-            TestSupport.BeginOnUi(Sub() f.mnuPOUnCopy.PerformClick())
+            Dim removing As IAsyncResult = TestSupport.BeginOnUi(Sub() f.mnuPOUnCopy.PerformClick())
             copy = TestSupport.WaitForForm(Of frmPOCopy)()
             TestSupport.WaitUntil(Function() copy.Enabled AndAlso copy.grdMain.RowCount = 1, "the remove form shows the requisition")
             TestSupport.OnUi(Sub() copy.tsbSave.PerformClick())
-            TestSupport.WaitUntil(Function() Not copy.Visible, "the remove form closes after the save")
-            WaitIdle(f)
+            TestSupport.EndOnUi(removing)
             Assert.Equal("000000", POHeader("000502")("PohxReqNo"))
             Assert.Null(DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", "27", "PrNo", "000112"))
             Assert.Empty(DataStore.FindAll("d_req_enc", "RqeDist", "01", "RqeYear", "27", "RqeNo", "000112"))
@@ -376,14 +380,13 @@ Public Class PurchaseOrderTests
     <Fact>
     Public Sub AssignPOFromTheQueueGivesTheDistrictsNextNumberAndApprovesTheStep()
         CheckQueueRow("000101")
-        TestSupport.BeginOnUi(Sub() Main.mnuAssnPO.PerformClick())
+        Dim assigning As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.mnuAssnPO.PerformClick())
         Dim f As frmAssignPONote = TestSupport.WaitForForm(Of frmAssignPONote)()
         TestSupport.OnUi(Sub()
                              f.txtComments.Text = "Quote accepted, order placed."
                              f.tsbSave.PerformClick()
                          End Sub)
-        TestSupport.WaitUntil(Function() Not f.Visible, "the assign form closes after the last checked row")
-        WaitIdle()
+        TestSupport.EndOnUi(assigning)
         Dim poNo As String = DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", "27", "PrNo", "000101")("PoNo")
         Assert.NotEqual("", poNo.Trim)
         Assert.Equal("000101", POHeader(poNo)("PohxReqNo"))
@@ -400,9 +403,9 @@ Public Class PurchaseOrderTests
         options("AutoNumber") = "N"
         Try
             CheckQueueRow("000110")
-            TestSupport.BeginOnUi(Sub() Main.mnuAssnPO.PerformClick())
+            Dim assigning As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.mnuAssnPO.PerformClick())
             Dim f As frmAssignPONote = TestSupport.WaitForForm(Of frmAssignPONote)()
-            TestSupport.BeginOnUi(Sub() f.tsbSave.PerformClick())
+            Dim saving As IAsyncResult = TestSupport.BeginOnUi(Sub() f.tsbSave.PerformClick())
             ' The district does not number its POs: the number is asked for; one in use is refused.
             Dim ask As frmPONumber = TestSupport.WaitForForm(Of frmPONumber)()
             TestSupport.OnUi(Sub()
@@ -410,15 +413,14 @@ Public Class PurchaseOrderTests
                                  ask.btnOK.PerformClick()
                              End Sub)
             Assert.Equal("Error: Manually selected PO Number is already in use", AnswerMessageBox())
-            WaitIdle()
+            TestSupport.EndOnUi(saving)
             TestSupport.BeginOnUi(Sub() f.tsbSave.PerformClick())
             ask = TestSupport.WaitForForm(Of frmPONumber)()
             TestSupport.OnUi(Sub()
                                  ask.txtPONumber.Text = "777"
                                  ask.btnOK.PerformClick()
                              End Sub)
-            TestSupport.WaitUntil(Function() Not f.Visible, "the assign form closes")
-            WaitIdle()
+            TestSupport.EndOnUi(assigning)
             Assert.Equal("000110", POHeader("000777")("PohxReqNo"))
 
             TestSupport.BeginOnUi(Sub() Main.mnuApprovedPOs.PerformClick())
@@ -434,7 +436,7 @@ Public Class PurchaseOrderTests
 
     <Fact>
     Public Sub AssignPOsToSeveralRequisitionsListsThoseWaitingForAPOAndNumbersTheTickedOnes()
-        WaitIdle()
+        WaitMainIdle()
         TestSupport.BeginOnUi(Sub() Main.mnuAssignPOs.PerformClick())
         Dim f As frmAssignMultiPO = TestSupport.WaitForForm(Of frmAssignMultiPO)()
         Try
@@ -460,7 +462,7 @@ Public Class PurchaseOrderTests
 
     <Fact>
     Public Sub FormsToVendorFindsThePOsFormsAndOpensOne()
-        WaitIdle()
+        WaitMainIdle()
         TestSupport.BeginOnUi(Sub() Main.mnuPOPDFSearch.PerformClick())
         Dim f As frmPDFSearch = TestSupport.WaitForForm(Of frmPDFSearch)()
         Try
@@ -482,6 +484,153 @@ Public Class PurchaseOrderTests
                                      v.Close()
                                  Next
                              End Sub)
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+#End Region
+
+#Region "Rules the jobs rest on"
+    <Fact>
+    Public Sub ThePOReadsThroughTheRequisitionReadAndAPOWithoutRequisitionHasNone()
+        TestSupport.OnUi(Sub()
+                             Dim po As New PurchaseOrder()
+                             Assert.Null(po.PurchaseOrderRecord("01", "27", "000503"))
+                             Assert.False(po.HasReqHeader)
+                             Assert.Equal("000000", po.ReqNumber)
+                             Assert.Equal("09/30/2026", po.DatePaid)
+                             Assert.Equal(New String() {"0001", "0002"}, po.AccountClassInfo.Select(Function(l) l.PodxAtLine).ToArray)
+                             Assert.Equal("N/A", po.DisplayChangeOrder(""))
+                             ' A number nobody has is free, one on file is taken (the same read).
+                             Dim probe As New PurchaseOrder()
+                             Assert.False(probe("01", "27", "000999"))
+                             Assert.True(probe("01", "27", "000503"))
+                             Assert.NotNull(New PurchaseOrder().PurchaseOrderRecord("01", "27", "000999"))
+                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NewPONumbersComeFromTheCounterSkippingNumbersInUseAndATakenNumberIsRefused()
+        DataStore.Find("counters", "District", "01", "Counter", "PO")("Value") = "500"
+        TestSupport.OnUi(Sub()
+                             Dim po As New PurchaseOrder()
+                             po.Description = "Counter check"
+                             po.PODate = #9/2/2026#
+                             po.Vendor = "000101"
+                             Dim line As New PO_DETAIL("Initialize")
+                             line.PodxAtAcctclass = "014100002100"
+                             line.PodxAtAmt = 10D
+                             po.AddPurchaseOrder("01", "27", "", True, New PO_DETAIL() {line})
+                             Assert.True(po.AddSuccessful, po.ServerError)
+                             ' 000501 to 000505 are taken in 2027, whatever later tests added.
+                             Assert.True(CInt(po.PONumber) > 505, po.PONumber)
+                             Dim again As New PurchaseOrder()
+                             again.Vendor = "000101"
+                             again.AddPurchaseOrder("01", "27", "000501", False, New PO_DETAIL() {line})
+                             Assert.False(again.AddSuccessful)
+                             Assert.Equal("Error: Purchase Order 000501 already exists", again.ServerError)
+                         End Sub)
+        Dim options As StoreRow = DataStore.Find("po_options", "District", "01", "Year", "28")
+        Assert.Equal("N", options("AutoNumber"))
+        TestSupport.OnUi(Sub()
+                             Dim po As New PurchaseOrder()
+                             po.Vendor = "000101"
+                             Dim line As New PO_DETAIL("Initialize")
+                             line.PodxAtAcctclass = "014100002100"
+                             line.PodxAtAmt = 10D
+                             po.AddPurchaseOrder("01", "28", "", True, New PO_DETAIL() {line})
+                             Assert.Equal("Error: Could not automatically assign PO number", po.ServerError)
+                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PaymentActivityKeepsAnAccountLineAndThePO()
+        Dim lines As Integer = POLines("000503").Count
+        Dim f As frmPOInspect = OpenInspect("000503")
+        Try
+            TestSupport.OnUi(Sub()
+                                 f.tsbChange.PerformClick()
+                                 f.grdMain.GoToRow(0)
+                             End Sub)
+            Dim deleting As IAsyncResult = TestSupport.BeginOnUi(Sub() f.tsbDeleteRow.PerformClick())
+            Assert.Equal("There is payment activity on this account, cannot delete.", AnswerMessageBox())
+            TestSupport.EndOnUi(deleting)
+            ' The server keeps to the same rule when asked directly, and keeps the paid PO.
+            TestSupport.OnUi(Sub()
+                                 Assert.False(f.CurrentPO.DeleteAccount(0))
+                                 f.CurrentPO.ChangeAccount(0, "014100002100", 1800, "P")
+                                 Assert.False(f.CurrentPO.UpdateAccountSuccessful)
+                                 Assert.Equal("Error: There is payment activity on this account, the account cannot be changed", f.CurrentPO.ServerError)
+                                 f.CurrentPO.DeletePurchaseOrder()
+                                 Assert.False(f.CurrentPO.DeleteSuccessful)
+                             End Sub)
+            Assert.Equal(lines, POLines("000503").Count)
+            Assert.NotNull(POHeader("000503"))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheInspectFormsBudgetCheckIsInitializedAndReportsTheFundsStatus()
+        Dim f As frmPOInspect = OpenInspect("000501")
+        Try
+            TestSupport.OnUi(Sub()
+                                 Assert.True(Field(Of Boolean)(f, "_booBugetCheckingInit"), "32/01 initialized the budget check")
+                                 f.FundsVerification("100.00", "014100001100")
+                                 Assert.Equal("OK", Field(Of String)(f, "_FundsVerificationStatus"))
+                                 ' More than the account and its fund/object hold: a soft-posting warning.
+                                 f.FundsVerification("900000.00", "014100001100")
+                                 Assert.Equal("BW", Field(Of String)(f, "_FundsVerificationStatus"))
+                             End Sub)
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SynchronizeRefusesAPOWithARequisitionOrWithoutAPriorYearOneAndRenumbersATakenNumber()
+        TestSupport.OnUi(Sub()
+                             Dim linked As New GlobalServerCalls.POCOPYData With {.District = "01", .FiscalYear = "2027", .PONumber = "000501"}
+                             Assert.False(GlobalServerCalls.CanCopyPO(linked))
+                             Assert.Equal("Error: Purchase Order 000501 already has requisition 000106", linked.DBError.Trim)
+                             Dim orphan As New GlobalServerCalls.POCOPYData With {.District = "01", .FiscalYear = "2027", .PONumber = "000503"}
+                             Assert.False(GlobalServerCalls.CanCopyPO(orphan))
+                             Assert.StartsWith("Error: No requisition of the prior fiscal year", orphan.DBError)
+                             Dim never As New GlobalServerCalls.POUNCOPYData With {.District = "01", .FiscalYear = "2027", .PONumber = "000501"}
+                             Assert.False(GlobalServerCalls.CanUnCopyPO(never))
+                         End Sub)
+
+        ' A PO rolled from 2026 whose requisition number is taken in 2027 gets a new number.
+        Dim po As StoreRow = DataStore.NewRow("po_header")
+        po("PohxDist") = "01" : po("PohxYear") = "27" : po("PohxNo") = "000620" : po("PohxReqNo") = "000000" : po("PohxVeNo") = "000101"
+        DataStore.Add("po_header", po)
+        Dim old As StoreRow = DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", "26", "PrNo", "000109").Copy
+        old("PrNo") = "000102" : old("PoNo") = "000620"
+        DataStore.Add("po_req_header", old)
+        TestSupport.OnUi(Sub()
+                             Dim copy As New GlobalServerCalls.POCOPYData With {.District = "01", .FiscalYear = "2027", .PONumber = "000620"}
+                             Assert.True(GlobalServerCalls.CanCopyPO(copy), copy.DBError)
+                             Assert.Equal("000102", copy.ReturnedReqNumber)
+                             copy = New GlobalServerCalls.POCOPYData With {.District = "01", .FiscalYear = "2027", .PONumber = "000620",
+                                                                         .CallingMode = GlobalServerCalls.POCOPYData.CopyMode.Update, .CallingReqNumber = "000102"}
+                             Assert.True(GlobalServerCalls.CanCopyPO(copy), copy.DBError)
+                         End Sub)
+        Dim newNo As String = POHeader("000620")("PohxReqNo")
+        Assert.NotEqual("000102", newNo)
+        Assert.Equal("000102", DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", "27", "PrNo", newNo)("CreatedFromReqNo"))
+        Assert.Equal("Evergreen Books and Media", DataStore.Find("vendor", "No", DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", "27", "PrNo", "000102")("RemoteVeNo"))("Name"))
+    End Sub
+
+    <Fact>
+    Public Sub MassSynchronizationNeedsTheFromYearBeforeTheToYear()
+        Dim f As frmPOInspect = OpenInspect("000501")
+        Try
+            TestSupport.BeginOnUi(Sub() f.mnuMassSynch.PerformClick())
+            Dim mass As frmPOMassSync = TestSupport.WaitForForm(Of frmPOMassSync)()
+            TestSupport.OnUi(Sub() mass.cboFromYear.SelectedValue = "2027")
+            Assert.False(TestSupport.OnUi(Function() mass.GetSearchData()))
+            Assert.Equal("Error: The From Year must be before the To Year", TestSupport.OnUi(Function() Field(Of String)(mass, "_DBErrorMessage")))
         Finally
             CloseForm(f)
         End Try

@@ -99,21 +99,79 @@ Public Class RequisitionTests
         Return form
     End Function
 
+    ''' <summary>
+    ''' Disposes a dialog the program showed and closed but left to the finalizer (which under Mono
+    ''' fails on an owned form once the test domain unloads).
+    ''' </summary>
+    Private Shared Sub DisposeClosed(ByVal dialog As Form)
+        TestSupport.OnUi(Sub() If Not dialog.IsDisposed Then dialog.Dispose())
+    End Sub
+
     ''' <summary>Closes the inspect form and waits for the Inspect that opened it to end.</summary>
     Private Sub CloseInspect(ByVal form As frmRQInspect, ByVal showing As IAsyncResult)
         ' Closing validates the fields, and under Mono every field's validation runs: the vendor's
         ' reloads its addresses, which marks the form changed; the question is answered No.
-        ' (A requisition deleted meanwhile has no vendor: its check says so.)
+        ' (A requisition deleted meanwhile has no vendor, one of a deleted vendor is told so.)
         TestSupport.BeginOnUi(Sub() form.Close())
         Do
             TestSupport.WaitUntil(Function() showing.IsCompleted OrElse Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible),
                                   "the inspect form closes or asks")
             If showing.IsCompleted Then Exit Do
             Dim text As String = AnswerMessageBox(DialogResult.No)
-            Assert.True(text.StartsWith("You have unsaved changes") OrElse text.StartsWith("Vendor 000000"), text)
+            Assert.True(text.StartsWith("You have unsaved changes") OrElse text.StartsWith("Vendor 000000") OrElse text = "The Vendor is not valid, it is deleted.", text)
         Loop
         TestSupport.EndOnUi(showing)
+        DisposeClosed(form)
     End Sub
+
+    ''' <summary>
+    ''' A requisition of the test's own: a copy of a seed requisition's stored records under a new
+    ''' number (the server's own store calls), on a route given as "QUEUE:Status,..." (series 01).
+    ''' </summary>
+    Private Shared Sub NewRequisition(ByVal prNo As String, ByVal fromPrNo As String, ByVal route As String)
+        Dim key As New ReqHandlers.ReqKey("01", "27", prNo)
+        ReqHandlers.StoreSegments(key, ReqHandlers.ParseSegments(ReqHandlers.RequisitionSegments(New ReqHandlers.ReqKey("01", "27", fromPrNo), "QDBI")), "QDBI")
+        Dim n As Integer = 0
+        For Each stepText As String In route.Split(","c)
+            n += 1
+            Dim r As StoreRow = DataStore.NewRow("route")
+            r("District") = "01" : r("Year") = "27" : r("PrNo") = prNo
+            r("Series") = "01" : r("Seq") = n.ToString("00") : r("Suffix") = "00"
+            r("Queue") = stepText.Split(":"c)(0) : r("Status") = stepText.Split(":"c)(1)
+            r("Referred") = "N" : r("ReferredBack") = "N"
+            DataStore.Add("route", r)
+        Next
+        ReqHandlers.SyncQueueCode(key)
+    End Sub
+
+    ''' <summary>Switches the user's profile (Select User Profile), 1 being the one in force at start.</summary>
+    Private Sub UseProfile(ByVal profile As Integer)
+        TestSupport.OnUi(Sub()
+                             Select Case profile
+                                 Case 1 : Main.mnuProfile1.PerformClick()
+                                 Case 2 : Main.mnuProfile2.PerformClick()
+                                 Case 3 : Main.mnuProfile3.PerformClick()
+                             End Select
+                             Main.tsbQueueMgt.PerformClick()
+                             Main.tsbRefresh.PerformClick()
+                         End Sub)
+    End Sub
+
+    ''' <summary>Opens the inspect form on a requisition found on the Requisitions screen (as a double-click on its row).</summary>
+    Private Function OpenFromSearch(ByVal prNo As String, ByRef showing As IAsyncResult) As frmRQInspect
+        TestSupport.OnUi(Sub()
+                             Main.tsbRequisition.PerformClick()
+                             Main.TeltanorRequisitionLayout1.txtReqFrom.Text = prNo
+                             Main.TeltanorRequisitionLayout1.txtReqTo.Text = prNo
+                             Invoke(Main, "LoadSearch")
+                             Main.grdReqResults.GoToRow(0)
+                         End Sub)
+        showing = TestSupport.BeginOnUi(Sub() Invoke(Main, "InspectReq", " "))
+        Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
+        TestSupport.WaitUntil(Function() form.txtReqNum.Text.Trim = prNo AndAlso Not modGlobal._IsProcessing AndAlso form.Enabled,
+                              "the inspect form shows requisition " & prNo)
+        Return form
+    End Function
 #End Region
 
 #Region "Inspect, change and save"
@@ -171,6 +229,69 @@ Public Class RequisitionTests
     End Sub
 #End Region
 
+#Region "Add"
+    <Fact>
+    Public Sub AddStoresANewRequisitionWithItsItemAndItsPOUnderTheNextNumbers()
+        Dim adding As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.tsbAdd.PerformClick())
+        Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
+        TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form is ready")
+
+        ' An unknown vendor is refused, a known one brings its addresses.
+        TestSupport.BeginOnUi(Sub()
+                                  form.txtVendor.Text = "999999"
+                                  Invoke(form, "txtVendor_Validated", form.txtVendor, EventArgs.Empty)
+                              End Sub)
+        Assert.Equal("Vendor 999999 is not on file.", AnswerMessageBox())
+        TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso form.Enabled, "the vendor check ends")
+        TestSupport.OnUi(Sub()
+                             form.txtVendor.Text = "000115"
+                             Invoke(form, "txtVendor_Validated", form.txtVendor, EventArgs.Empty)
+                             form.txtDescription.Text = "Lab glassware for chemistry"
+                             form.cboPOType.SelectedValue = "01"
+                             form.cboCommodity.SelectedValue = "SCIENCE"
+                             modGlobal.SetDateControl(form.dtpDelDate, #1/15/2027#)
+                             form.grdMain.SetCellValue(2, 0, "014100002100")
+                             form.grdMain.SetCellValue(3, 0, "100")
+                         End Sub)
+        Assert.Contains("4 Research Park Drive", TestSupport.OnUi(Function() form.txtVenAddress.Text))
+
+        ' The item, committed and saved with the requisition (Save Item/Main/Save).
+        Dim items As IAsyncResult = TestSupport.BeginOnUi(Sub() form.tsbItems.PerformClick())
+        Dim item As frmRQItem = TestSupport.WaitForForm(Of frmRQItem)()
+        TestSupport.WaitUntil(Function() item.Enabled AndAlso Not modGlobal._IsProcessing, "the item form is ready")
+        TestSupport.BeginOnUi(Sub()
+                                  item.txtQuantity.Text = "12"
+                                  item.txtUnit.Text = "EA"
+                                  item.txtUnitCost.Text = "24.50"
+                                  item.txtDesc.Text = "Borosilicate beakers, 250 ml"
+                                  item.tsbCommitUpdate.PerformClick()
+                              End Sub)
+        Dim added As String = AnswerMessageBox()
+        TestSupport.EndOnUi(items)
+        DisposeClosed(item)
+        CloseInspect(form, adding)
+
+        ' "Requisition Number nnnnnn and PO Number nnnnnn have been added."
+        Assert.Matches("^Requisition Number \d{6} and PO Number \d{6} have been added\.$", added)
+        Dim prNo As String = Mid(added, 20, 6)
+        Dim poNo As String = Mid(added, 41, 6)
+        Assert.Equal(CInt(prNo), DataStore.Find("counters", "District", "01", "Counter", "REQ").Int("Value"))
+        Assert.Equal(CInt(poNo), DataStore.Find("counters", "District", "01", "Counter", "PO").Int("Value"))
+        Dim h As StoreRow = Header(prNo)
+        Assert.Equal("Lab glassware for chemistry", h("BoardDesc").Trim)
+        Assert.Equal(poNo, h("PoNo").Trim)
+        Assert.Equal("JBUYER", h("AuditId").Trim)
+        Dim i As StoreRow = DataStore.Find("po_req_item", "RefYear", "27", "PrNo", prNo)
+        Assert.Equal({"12", "EA", "24.5"}, {i("Quantity"), i("UnitIssue").Trim, i("Price")})
+        Assert.Equal("Borosilicate beakers, 250 ml", DataStore.Find("po_req_desc", "RefYear", "27", "PrNo", prNo)("Desc").Trim)
+        ' The purchasing user's accounts are the PO's lines: 12 x 24.50 and 6.25% tax.
+        Dim line As StoreRow = DataStore.Find("po_detail", "PohxYear", "27", "PohxNo", poNo)
+        Assert.Equal("014100002100", line("PodxAtAcctclass").Trim)
+        Assert.Equal(312.38D, line.Dec("PodxAtAmt"))
+        Assert.Equal(prNo, DataStore.Find("po_header", "PohxYear", "27", "PohxNo", poNo)("PohxReqNo").Trim)
+    End Sub
+#End Region
+
 #Region "Copy Requisition"
     <Fact>
     Public Sub CopyRequisitionAddsACopyUnderTheNextNumberAndSaysWhenNoneIsFound()
@@ -188,6 +309,7 @@ Public Class RequisitionTests
         TestSupport.BeginOnUi(Sub() copy.tsbSave.PerformClick())
         Dim added As String = AnswerMessageBox()
         TestSupport.EndOnUi(copying)
+        DisposeClosed(copy)
 
         ' "Requisition Number nnnnnn and PO Number nnnnnn have been added."
         Dim prNo As String = Mid(added, 20, 6)
@@ -222,6 +344,7 @@ Public Class RequisitionTests
         Assert.StartsWith("Error: Manually selected PO Number is already in use", AnswerMessageBox())
         ' The number dialog comes again; this time the district numbers the PO.
         TestSupport.WaitUntil(Function() Application.OpenForms.OfType(Of frmAssignPONum).Any(Function(f) f.Visible AndAlso f IsNot dialog), "the PO number dialog shows again")
+        DisposeClosed(dialog)
         dialog = Application.OpenForms.OfType(Of frmAssignPONum).First(Function(f) f.Visible)
         TestSupport.BeginOnUi(Sub()
                                   dialog.cboAutoNum.SelectedValue = "Y"
@@ -229,6 +352,7 @@ Public Class RequisitionTests
                               End Sub)
         Dim assigned As String = AnswerMessageBox()
         TestSupport.EndOnUi(assigning)
+        DisposeClosed(dialog)
         CloseInspect(form, showing)
 
         Dim poNo As String = Mid(assigned, 11, 6)
@@ -250,6 +374,7 @@ Public Class RequisitionTests
         Assert.Equal("Cancel Requisition Successful.", AnswerMessageBox())
         TestSupport.EndOnUi(cancelling)
         TestSupport.EndOnUi(showing)
+        DisposeClosed(form)
 
         Assert.Equal("X", Header("000104")("RemoteReqStatus").Trim)
         Assert.Equal("", Header("000104")("QueueCode").Trim)
@@ -303,6 +428,7 @@ Public Class RequisitionTests
                               End Sub)
         Assert.Equal("Delete Requisition Successful.", AnswerMessageBox())
         TestSupport.EndOnUi(deleting)
+        DisposeClosed(dialog)
         Assert.Equal({"0001"}, DataStore.FindAll("po_req_item", "RefYear", "27", "PrNo", "000105").Select(Function(r) r("LineNo").Trim).ToArray)
         Assert.Empty(DataStore.FindAll("po_req_desc", "RefYear", "27", "PrNo", "000105").Where(Function(r) r.Int("LineNo") = 2))
 
@@ -321,11 +447,166 @@ Public Class RequisitionTests
                               End Sub)
         Assert.Equal("Delete Requisition Successful.", AnswerMessageBox())
         TestSupport.EndOnUi(deleting)
+        DisposeClosed(dialog)
         CloseInspect(form, showing)
 
         Assert.Null(Header("000105"))
         Assert.Empty(DataStore.FindAll("po_req_item", "RefYear", "27", "PrNo", "000105"))
         Assert.Empty(DataStore.FindAll("route", "Year", "27", "PrNo", "000105"))
+    End Sub
+#End Region
+
+#Region "Options actions of the other profiles"
+    <Fact>
+    Public Sub HoldForReviewHoldsTheRequisitionOnceAndSaysWhenItIsHeldAlready()
+        NewRequisition("000301", "000101", "PRINC1:A,PURCH:W")
+        UseProfile(3)
+        Try
+            Dim showing As IAsyncResult = Nothing
+            Dim form As frmRQInspect = OpenFromQueue("000301", showing)
+            Dim holding As IAsyncResult = TestSupport.BeginOnUi(Sub() form.mnuHoldReq.PerformClick())
+            Assert.Equal("Do you want to hold the requisition for review?", AnswerMessageBox(DialogResult.Yes))
+            TestSupport.EndOnUi(holding)
+            Assert.Equal("H", Header("000301")("FinApprovedFlag").Trim)
+            Assert.Equal("JBUYER", DataStore.Find("po_req_action", "RefYear", "27", "PrNo", "000301", "Kind", "PU")("UserName").Trim)
+
+            holding = TestSupport.BeginOnUi(Sub() form.mnuHoldReq.PerformClick())
+            Assert.Equal("Requisition 000301 is already held for review.", AnswerMessageBox())
+            TestSupport.EndOnUi(holding)
+            CloseInspect(form, showing)
+        Finally
+            UseProfile(1)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReturnToOriginatorMakesTheRequisitionADraftOffItsRoute()
+        NewRequisition("000302", "000101", "PRINC1:A,PURCH:W")
+        UseProfile(3)
+        Try
+            Dim showing As IAsyncResult = Nothing
+            Dim form As frmRQInspect = OpenFromQueue("000302", showing)
+            Dim returning As IAsyncResult = TestSupport.BeginOnUi(Sub() form.mnuReturnToOrigin.PerformClick())
+            Assert.Equal("Do you want to return the requisition to the originator?", AnswerMessageBox(DialogResult.Yes))
+            TestSupport.EndOnUi(returning)
+            CloseInspect(form, showing)
+        Finally
+            UseProfile(1)
+        End Try
+        Dim h As StoreRow = Header("000302")
+        Assert.StartsWith("D", h("Rfu3"))
+        Assert.Equal("D", h("CompleteStatus").Trim)
+        Assert.Equal("PRINC1:A,PURCH:X", RouteStatus("000302"))
+        Assert.DoesNotContain("000302", QueueReqs())
+    End Sub
+
+    <Fact>
+    Public Sub SignOffToPurchasingApprovesTheStepsBeforePurchasing()
+        NewRequisition("000303", "000102", "BUYREV:W,PRINC1:P,PURCH:P")
+        UseProfile(3)
+        Try
+            Dim showing As IAsyncResult = Nothing
+            Dim form As frmRQInspect = OpenFromQueue("000303", showing)
+            Dim signing As IAsyncResult = TestSupport.BeginOnUi(Sub() form.mnuSignOffToPurch.PerformClick())
+            Assert.Equal("Do you want to sign-off the requisition to purchasing?", AnswerMessageBox(DialogResult.Yes))
+            TestSupport.EndOnUi(signing)
+            ' Once in purchasing it can't be signed off again.
+            signing = TestSupport.BeginOnUi(Sub() form.mnuSignOffToPurch.PerformClick())
+            Assert.Equal("Requisition 000303 is already in purchasing.", AnswerMessageBox())
+            TestSupport.EndOnUi(signing)
+            CloseInspect(form, showing)
+        Finally
+            UseProfile(1)
+        End Try
+        Assert.Equal("BUYREV:A,PRINC1:A,PURCH:W", RouteStatus("000303"))
+        Assert.Equal("PURCH", Header("000303")("QueueCode").Trim)
+    End Sub
+
+    <Fact>
+    Public Sub ResetPrintDateLetsThePrintedRequisitionPrintAgain()
+        UseProfile(2)
+        Try
+            Dim showing As IAsyncResult = Nothing
+            Dim form As frmRQInspect = OpenFromSearch("000106", showing)
+            Dim resetting As IAsyncResult = TestSupport.BeginOnUi(Sub() form.mnuResetPrintDate.PerformClick())
+            ' Its vendor (000499) is no longer used: the form says so on the way.
+            Dim text As String = AnswerMessageBox(DialogResult.Yes)
+            If text = "The Vendor is not valid, it is deleted." Then text = AnswerMessageBox(DialogResult.Yes)
+            Assert.Equal("Do you want to reset the requisitions print date?", text)
+            TestSupport.EndOnUi(resetting)
+            ' Not printed any more: the option is off.
+            Assert.False(TestSupport.OnUi(Function() form.mnuResetPrintDate.Enabled))
+            CloseInspect(form, showing)
+        Finally
+            UseProfile(1)
+        End Try
+        Assert.Equal("", Header("000106")("DatePrinted").Trim)
+        Assert.Equal("20260825", Header("000106")("OrigPrintDate").Trim)
+    End Sub
+
+    <Fact>
+    Public Sub BoardActionShowsTheStoredActionAndStoresTheNewOneWithItsDate()
+        UseProfile(2)
+        Try
+            Dim showing As IAsyncResult = Nothing
+            Dim form As frmRQInspect = OpenFromSearch("000103", showing)
+            Dim updating As IAsyncResult = TestSupport.BeginOnUi(Sub() form.mnuBoardActionUpdate.PerformClick())
+            Dim dialog As frmRQBAUpdate = TestSupport.WaitForForm(Of frmRQBAUpdate)()
+            TestSupport.WaitUntil(Function() dialog.Enabled AndAlso Not modGlobal._IsProcessing, "the board action dialog has read the stored action")
+            ' The board action stored for 000103: waiting for approval.
+            Assert.Equal("Y", TestSupport.OnUi(Function() CStr(dialog.cboBoardAction.SelectedValue)))
+            TestSupport.BeginOnUi(Sub()
+                                      dialog.cboBoardAction.SelectedValue = "A"
+                                      dialog.btnOK.PerformClick()
+                                  End Sub)
+            Assert.Equal("A valid Date must be entered.", AnswerMessageBox())
+            TestSupport.WaitUntil(Function() dialog.Enabled, "the board action dialog is enabled again")
+            TestSupport.BeginOnUi(Sub()
+                                      modGlobal.SetDateControl(dialog.dtpBADate, #11/12/2026#)
+                                      dialog.txtAgendaItem.Text = "B-114"
+                                      dialog.txtApprovalPerson.Text = "BOARD"
+                                      dialog.btnOK.PerformClick()
+                                  End Sub)
+            Assert.Equal("Board Action Update Successful.", AnswerMessageBox())
+            TestSupport.EndOnUi(updating)
+            DisposeClosed(dialog)
+            CloseInspect(form, showing)
+        Finally
+            UseProfile(1)
+        End Try
+        Dim a As StoreRow = DataStore.Find("po_req_action", "RefYear", "27", "PrNo", "000103", "Kind", "BO")
+        Assert.Equal({"A", "20261112", "B-114", "BOARD"}, {a("Flag"), a("ActionDate"), a("Text"), a("UserName")})
+        Assert.Equal("A", Header("000103")("HoldBoardFlag").Trim)
+    End Sub
+
+    <Fact>
+    Public Sub HoldUnapproveStoresThePurchasingActionOfAReleasedRequisition()
+        ' A requisition entered by purchasing (not remote) and released.
+        NewRequisition("000304", "000102", "BUYREV:W")
+        DataStore.Update("po_req_header", Function(r) r("PrNo").Trim = "000304", Sub(r)
+                                                                                 r("Status") = ""
+                                                                                 r("ReleasedFlag") = "Y"
+                                                                             End Sub)
+        TestSupport.OnUi(Sub() Main.tsbRefresh.PerformClick())
+        Dim showing As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenFromQueue("000304", showing)
+        Dim holding As IAsyncResult = TestSupport.BeginOnUi(Sub() form.mnuHoldUnapprove.PerformClick())
+        Dim dialog As frmRQHoldUnapprove = TestSupport.WaitForForm(Of frmRQHoldUnapprove)()
+        TestSupport.WaitUntil(Function() dialog.Enabled AndAlso Not modGlobal._IsProcessing, "the hold/unapprove dialog has read the stored action")
+        TestSupport.BeginOnUi(Sub()
+                                  dialog.cboAction.SelectedValue = "U"
+                                  modGlobal.SetDateControl(dialog.dtpDate, #12/1/2026#)
+                                  dialog.txtReason.Text = "Vendor quote expired"
+                                  dialog.txtPerson.Text = "JBUYER"
+                                  dialog.btnOK.PerformClick()
+                              End Sub)
+        Assert.Equal("Hold/Unapprove Successful.", AnswerMessageBox())
+        TestSupport.EndOnUi(holding)
+        DisposeClosed(dialog)
+        CloseInspect(form, showing)
+
+        Assert.Equal("U", Header("000304")("FinApprovedFlag").Trim)
+        Assert.Equal("Vendor quote expired", DataStore.Find("po_req_action", "RefYear", "27", "PrNo", "000304", "Kind", "PU")("Text").Trim)
     End Sub
 #End Region
 
@@ -371,11 +652,11 @@ Public Class RequisitionTests
     Public Sub ARequisitionOnAPrintedPOCannotBeChanged()
         Dim req As New Requisition
         Dim updatable As Boolean = TestSupport.OnUi(Function()
-                                                        req.RequisitionRecord("01", "27", "000106")
+                                                        req.RequisitionRecord("01", "26", "000112")
                                                         Return req.IsUpdatable(False)
                                                     End Function)
         Assert.False(updatable)
-        Assert.Equal("Requisition 000106 is on printed PO 000501; change it with a change order.", req.CheckUpdateError)
+        Assert.Equal("Requisition 000112 is on printed PO 000502; change it with a change order.", req.CheckUpdateError)
     End Sub
 
     <Fact>

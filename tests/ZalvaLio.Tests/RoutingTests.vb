@@ -97,14 +97,15 @@ Public Class RoutingTests
     Private Function OpenDialog(Of TForm As Form)(ByVal open As Action, Optional ByVal ready As Func(Of TForm, Boolean) = Nothing) As TForm
         TestSupport.BeginOnUi(open)
         Dim f As TForm = TestSupport.WaitForForm(Of TForm)()
-        TestSupport.WaitUntil(Function() f.Enabled AndAlso Not modGlobal._IsProcessing AndAlso (ready Is Nothing OrElse ready(f)) AndAlso
-                                         Not Application.OpenForms.OfType(Of frmWait).Any(Function(w) w.Visible),
+        TestSupport.WaitUntil(Function() f.Enabled AndAlso Not modGlobal._IsProcessing AndAlso (ready Is Nothing OrElse ready(f)),
                               "the " & GetType(TForm).Name & " has read its data")
         Return f
     End Function
 
+    ''' <summary>Waits until the dialog has closed and disposes it (a dialog closed is only hidden; left to the finalizer it fails under Mono).</summary>
     Private Sub WaitClosed(ByVal f As Form)
         TestSupport.WaitUntil(Function() Not f.Visible, "the " & f.GetType.Name & " closes")
+        TestSupport.OnUi(Sub() f.Dispose())
     End Sub
 
     Private Sub CloseForm(ByVal f As Form)

@@ -153,10 +153,6 @@ Namespace TELTANORSystem.AppServer
             Next
             Return lines.Take(10).ToList
         End Function
-
-        Private Shared Function StepText(ByVal stepRow As StoreRow) As String
-            Return Fixed.Zero(stepRow("Series"), 2) & "/" & Fixed.Zero(stepRow("Seq"), 2) & "/" & Fixed.Zero(stepRow("Suffix"), 2)
-        End Function
 #End Region
 
 #Region "Approval (03/06)"
