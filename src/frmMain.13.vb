@@ -1311,7 +1311,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub grdQueueResults_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles grdQueueResults.CellClick
         If e.RowIndex < 0 Then Exit Sub
-        If CStr(grdQueueResults.GetCellValue(e.ColumnIndex, e.RowIndex)).Trim <> "Yes" Then Exit Sub
+        If CStr(grdQueueResults.GetCellValue(e.ColumnIndex, e.RowIndex) & "").Trim <> "Yes" Then Exit Sub
         Select Case e.ColumnIndex
             Case CAppNotesPresent
                 Dim oFrmApprovalNotes As New frmApprovalNotes(CStr(grdQueueResults.GetCellValue(CRoutingSeqSuf, e.RowIndex)), CStr(grdQueueResults.GetCellValue(CReqNumber, e.RowIndex)))

@@ -111,7 +111,7 @@ Public Class ChangeOrderTests
             Next
             If _Shown IsNot Nothing Then TestSupport.EndOnUi(_Shown)
         Catch ex As Exception
-            IO.File.AppendAllText("/tmp/chgjobs-close.txt", ex.Message & vbLf)
+            IO.File.AppendAllText("/tmp/chgjobs-close.txt", ex.Message & vbLf & TestSupport.OnUi(Function() String.Join(" ", GetType(Form).GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) {"closing", "closed", "is_loaded", "dialog_result", "shown_raised", "is_modal"}.Contains(x.Name)).Select(Function(x) x.Name & "=" & CStr(If(x.GetValue(f), "").ToString))) & " enabled=" & f.Enabled & " proc=" & modGlobal._IsProcessing) & vbLf)
         End Try
         _Shown = Nothing
     End Sub

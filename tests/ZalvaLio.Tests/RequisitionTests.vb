@@ -126,13 +126,13 @@ Public Class RequisitionTests
 
     ''' <summary>
     ''' A requisition of the test's own: a copy of a seed requisition's stored records under a new
-    ''' number (the server's own store calls), on a route given as "QUEUE:Status,..." (series 01).
+    ''' number (the server's own store calls), on a route given as "QUEUE:Status,..." (series 01; "" none).
     ''' </summary>
     Private Shared Sub NewRequisition(ByVal prNo As String, ByVal fromPrNo As String, ByVal route As String)
         Dim key As New ReqHandlers.ReqKey("01", "27", prNo)
         ReqHandlers.StoreSegments(key, ReqHandlers.ParseSegments(ReqHandlers.RequisitionSegments(New ReqHandlers.ReqKey("01", "27", fromPrNo), "QDBI")), "QDBI")
         Dim n As Integer = 0
-        For Each stepText As String In route.Split(","c)
+        For Each stepText As String In route.Split({","c}, StringSplitOptions.RemoveEmptyEntries)
             n += 1
             Dim r As StoreRow = DataStore.NewRow("route")
             r("District") = "01" : r("Year") = "27" : r("PrNo") = prNo
@@ -226,6 +226,50 @@ Public Class RequisitionTests
         Assert.Equal("Reading books grades 2 and 3", again.BoardDescription.Trim)
         Assert.Equal("Spring adoption", again.MiscText.Trim)
         Assert.Equal(1, again.ItemCount)
+    End Sub
+
+    <Fact>
+    Public Sub SaveDraftKeepsTheDraftOffRoutingAndSaveSubmitsItOnceItHasAccounts()
+        ' A copy of the draft 000108 (no accounts, no route), changed by the remote administrator.
+        NewRequisition("000306", "000108", "")
+        DataStore.Update("usersec", Function(r) r("SecId") = "GUIPURCH", Sub(r) r("Value") = r("Value").Replace("Y00036Y", "Y00026Y")) 'TEMPREQ
+        UseProfile(3)
+        Try
+            Dim showing As IAsyncResult = Nothing
+            Dim form As frmRQInspect = OpenFromSearch("000306", showing)
+            TestSupport.OnUi(Sub()
+                                 form.tsbChange.PerformClick()
+                                 Assert.True(form.tsbSaveDraft.Enabled)
+                                 form.txtDescription.Text = "Watercolor sets, art room"
+                                 form.tsbSaveDraft.PerformClick()
+                             End Sub)
+            TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso form.Enabled, "the draft is saved")
+            Assert.StartsWith("D", Header("000306")("Rfu3"))
+            Assert.Equal("Watercolor sets, art room", Header("000306")("BoardDesc").Trim)
+            Assert.Empty(DataStore.FindAll("route", "Year", "27", "PrNo", "000306"))
+
+            ' Saved for good it needs an account line first.
+            Dim saving As IAsyncResult = TestSupport.BeginOnUi(Sub() form.tsbSave.PerformClick())
+            Assert.Equal("You have no valid account lines.", AnswerMessageBox())
+            TestSupport.EndOnUi(saving)
+            Assert.StartsWith("D", Header("000306")("Rfu3"))
+            TestSupport.OnUi(Sub()
+                                 form.grdMain.SetCellValue(2, 0, "01-4100-001-100")
+                                 form.grdMain.SetCellValue(3, 0, "100.00")
+                                 form.tsbSave.PerformClick()
+                             End Sub)
+            TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso form.Enabled, "the requisition is saved")
+            CloseInspect(form, showing)
+        Finally
+            UseProfile(1)
+        End Try
+        ' No longer a draft: on its routing group's route (req_route_group ELEMENTARY1), waiting at the first step.
+        Dim h As StoreRow = Header("000306")
+        Assert.False(h("Rfu3").StartsWith("D"))
+        Assert.Equal("PRINC1:W,BUDGET:P,PURCH:P", RouteStatus("000306"))
+        Assert.Equal("PRINC1", h("QueueCode").Trim)
+        Dim enc As StoreRow = DataStore.Find("d_req_enc", "RqeYear", "27", "RqeNo", "000306")
+        Assert.Equal({"014100001100", "330"}, {enc("RqeAcctclass").Trim, enc("RqeAmount").Trim})
     End Sub
 #End Region
 

@@ -102,10 +102,8 @@ Public Class RoutingTests
         Return f
     End Function
 
-    ''' <summary>Waits until the dialog has closed and disposes it (a dialog closed is only hidden; left to the finalizer it fails under Mono).</summary>
     Private Sub WaitClosed(ByVal f As Form)
         TestSupport.WaitUntil(Function() Not f.Visible, "the " & f.GetType.Name & " closes")
-        TestSupport.OnUi(Sub() f.Dispose())
     End Sub
 
     Private Sub CloseForm(ByVal f As Form)

@@ -527,7 +527,11 @@ Namespace TELTANORSystem.AppServer
             Dim misc As StoreRow = DataStore.Find("po_req_misc", Function(x) key.Matches(x, "RefDist", "RefYear", "PrNo"))
             sb.Append(Segment("MISC", If(misc Is Nothing, Fixed.Left("", 128), Fixed.Left(misc("MiscProg"), 20) & Fixed.Left(misc("MiscRoom"), 20) & Fixed.Left(misc("Rfu"), 88))))
 
-            For Each r As StoreRow In DataStore.FindAll("d_req_enc", Function(x) key.Matches(x, "RqeDist", "RqeYear", "RqeNo")).OrderBy(Function(x) x.Int("RqeSeqNo"))
+            ' Once its PO carries the accounts (POD lines), the requisition's own encumbrance lines are
+            ' not sent: the program takes the accounts from the RQE lines and the POD lines together.
+            Dim poSegments As String = If(IsZero(h("PoNo")), "", POHandlers.POSegments(key.District, key.Year, Fixed.Zero(h("PoNo"), 6), dataType))
+            Dim poCarriesAccounts As Boolean = ParseSegments(poSegments).Any(Function(x) x.Key = "POD")
+            For Each r As StoreRow In DataStore.FindAll("d_req_enc", Function(x) Not poCarriesAccounts AndAlso key.Matches(x, "RqeDist", "RqeYear", "RqeNo")).OrderBy(Function(x) x.Int("RqeSeqNo"))
                 Dim e As D_REQ_ENC = RowToRecord(Of D_REQ_ENC)(r)
                 e.RqeDist = key.District
                 e.RqeYear = key.Year
@@ -537,7 +541,6 @@ Namespace TELTANORSystem.AppServer
                 sb.Append(Segment("RQE", e.AsString(dataType)))
             Next
 
-            Dim poSegments As String = If(IsZero(h("PoNo")), "", POHandlers.POSegments(key.District, key.Year, Fixed.Zero(h("PoNo"), 6), dataType))
             If poSegments <> "" Then
                 sb.Append(poSegments)
             Else
@@ -622,6 +625,8 @@ Namespace TELTANORSystem.AppServer
             For Each c As String In {"Site", "ShipAddress"}
                 If IsNumeric(h(c).Trim) Then h(c) = Fixed.Zero(h(c).Trim, 4)
             Next
+            ' No PO yet is kept blank, as in the seed (the program sends 000000).
+            If IsZero(h("PoNo")) Then h("PoNo") = ""
             h("DateChged") = Today8()
             If isNew Then DataStore.Add("po_req_header", h) Else DataStore.Save("po_req_header")
             Dim poNo As String = If(IsZero(h("PoNo")), "", Fixed.Zero(h("PoNo"), 6))
@@ -652,7 +657,10 @@ Namespace TELTANORSystem.AppServer
                 DataStore.Add("po_req_misc", r)
             Next
 
-            DataStore.Delete("d_req_enc", Function(x) key.Matches(x, "RqeDist", "RqeYear", "RqeNo"))
+            ' A requisition whose PO is stored keeps its encumbrance lines when none are sent (05/03
+            ' leaves them out once the PO carries the accounts).
+            Dim rqeSent As Boolean = segments.Any(Function(x) x.Key = "RQE")
+            DataStore.Delete("d_req_enc", Function(x) (rqeSent OrElse poNo = "") AndAlso key.Matches(x, "RqeDist", "RqeYear", "RqeNo"))
             For Each s In segments.Where(Function(x) x.Key = "RQE")
                 Dim e As D_REQ_ENC = New D_REQ_ENC("Initialize").FromString(s.Value, dataType)
                 If e.RqeAcctclass.Trim = "" AndAlso e.RqeAmount = 0 Then Continue For
