@@ -529,10 +529,12 @@ Partial Public Class Requisition
 
     ''' <summary>
     ''' What the account held when the requisition was loaded, from the encumbrance lines that are
-    ''' not flagged "D" and the PO account lines. Zero for an account the requisition did not have.
+    ''' not flagged "D" and the PO account lines. Zero for an account the requisition did not have,
+    ''' and for every account of a requisition not added yet (number 000000: a new one or a copy).
     ''' </summary>
     Private Function OriginalAccountAmount(ByVal strAccount As String) As Decimal
         Dim decAmount As Decimal = 0
+        If Val(_POReqHeader.PrNo) = 0 Then Return 0
 
         If Not IsNothing(_OriginalRQERecord) Then
             For Each tmpRQE As D_REQ_ENC In _OriginalRQERecord

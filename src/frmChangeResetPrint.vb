@@ -101,6 +101,8 @@ Public Class frmChangeResetPrint
             ResetPrintDate(True)
             If _DBErrorSuccess Then
                 RaiseEvent PrintDateReset()
+                ' Enabled again first (as frmUploadChgDesc does): a disabled form ignores Close under Mono.
+                Me.Enabled = True
                 Me.Close()
             End If
         Catch ex As Exception

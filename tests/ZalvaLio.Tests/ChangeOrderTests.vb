@@ -80,6 +80,7 @@ Public Class ChangeOrderTests
                                   End If
                                   Return started.IsCompleted
                               End Function, "the action ends (messages so far: " & String.Join(" | ", texts) & ")")
+        TestSupport.EndOnUi(started)
         Return texts
     End Function
 
@@ -94,6 +95,8 @@ Public Class ChangeOrderTests
         Assert.True(msg = "" OrElse msg.StartsWith("You have unsaved changes"), "saving shows: " & msg)
         TestSupport.WaitUntil(Function() dialog.IsDisposed OrElse Not dialog.Visible, "the " & dialog.GetType.Name & " closes after saving (it showed """ & msg & """, status """ &
                               TestSupport.OnUi(Function() String.Join(" ", dialog.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Select(Function(i) i.Text))) & """)")
+        Dim owner As Form = dialog.Owner
+        If owner IsNot Nothing Then TestSupport.WaitUntil(Function() owner.Enabled AndAlso Not modGlobal._IsProcessing, "the " & owner.GetType.Name & " has reloaded")
     End Sub
 
     ''' <summary>Closes the form and the dialogs over it on the UI thread, answering unsaved-changes questions with No (clean-up: never fails).</summary>
@@ -105,6 +108,9 @@ Public Class ChangeOrderTests
                     TestSupport.OnUi(Sub() o.Controls.OfType(Of Button).Last.PerformClick())
                     Continue For
                 End If
+                ' A form that reloads after a dialog is disabled until the reload ends; closing it
+                ' before that closes it from a nested message loop, which Mono's modal loop misses.
+                TestSupport.WaitUntil(Function() o.Enabled AndAlso Not modGlobal._IsProcessing, "the " & o.GetType.Name & " is idle", 5000)
                 Answer(Sub() o.Close(), "No")
                 TestSupport.WaitUntil(Function() o.IsDisposed OrElse Not o.Visible, "the " & o.GetType.Name & " closes", 5000)
                 If o Is f Then Exit For
@@ -142,7 +148,6 @@ Public Class ChangeOrderTests
 
     <Fact>
     Public Sub ItemChangeIsStoredWithTheNewPOAmount()
-        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
         Dim f As frmChangeOrder = OpenChangeOrder("000501")
         Try
             Dim d As frmChangeItem = OpenDialog(Of frmChangeItem)(f.mnuChangeItem)
@@ -165,7 +170,6 @@ Public Class ChangeOrderTests
 
     <Fact>
     Public Sub AddedItemIsStoredAndRaisesThePOAmount()
-        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
         Dim f As frmChangeOrder = OpenChangeOrder("000501")
         Try
             Dim before As Decimal = DataStore.FindAll("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501").Sum(Function(x) x.Dec("PodxAtAmt"))
@@ -193,7 +197,6 @@ Public Class ChangeOrderTests
 
     <Fact>
     Public Sub ItemDescriptionChangeIsStoredAndLogged()
-        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
         Dim f As frmChangeOrder = OpenChangeOrder("000501")
         Try
             Dim d As frmChangeDescription = OpenDialog(Of frmChangeDescription)(f.mnuChangeDesc)
@@ -210,22 +213,26 @@ Public Class ChangeOrderTests
         End Try
     End Sub
 
-    ''' <summary>Gives requisition 000106 (PO 000501) a second item (the store as a committed add would leave it), charged to the PO's line 1.</summary>
-    Private Shared Sub GiveSecondItem(ByVal qty As Decimal, ByVal price As Decimal, ByVal desc As String)
-        If DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", "0002") IsNot Nothing Then Exit Sub
+    ''' <summary>Gives requisition 000106 (PO 000501) one more item (the store as a committed add leaves it), charged to the PO's line 1; returns its line.</summary>
+    Private Shared Function NewItem(ByVal qty As Decimal, ByVal price As Decimal, ByVal desc As String) As String
+        Dim items As List(Of StoreRow) = DataStore.FindAll("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106")
+        Dim line As String = (items.Select(Function(x) x.Int("LineNo")).DefaultIfEmpty(0).Max + 1).ToString("0000")
         Dim i As StoreRow = DataStore.NewRow("po_req_item")
-        For Each kv In {"RefDist=01", "RefYear=27", "PrNo=000106", "LineNo=0002", "ItemNo=0002", "Kind=Y", "UnitIssue=EA", "SubjTax=N", "AcctSplit=N", "SkNo=000000", "Asset=N", "DiscountFlag=N"}
+        For Each kv In {"RefDist=01", "RefYear=27", "PrNo=000106", "Kind=Y", "UnitIssue=EA", "SubjTax=N", "AcctSplit=N", "SkNo=000000", "Asset=N", "DiscountFlag=N"}
             i(kv.Split("="c)(0)) = kv.Split("="c)(1)
         Next
+        i("LineNo") = line
+        i("ItemNo") = line
         i("Quantity") = qty.ToString(Globalization.CultureInfo.InvariantCulture)
         i("Price") = price.ToString(Globalization.CultureInfo.InvariantCulture)
         DataStore.Add("po_req_item", i)
         Dim d As StoreRow = DataStore.NewRow("po_req_desc")
-        d("RefDist") = "01" : d("RefYear") = "27" : d("PrNo") = "000106" : d("LineNo") = "0002" : d("Seq") = "01" : d("Desc") = desc
+        d("RefDist") = "01" : d("RefYear") = "27" : d("PrNo") = "000106" : d("LineNo") = line : d("Seq") = "01" : d("Desc") = desc
         DataStore.Add("po_req_desc", d)
         DataStore.Update("po_detail", Function(x) x("PohxNo").Trim = "000501" AndAlso x("PohxYear").Trim = "27" AndAlso x.Int("PodxAtLine") = 1,
                          Sub(x) x("PodxAtAmt") = (x.Dec("PodxAtAmt") + qty * price).ToString("0.00", Globalization.CultureInfo.InvariantCulture))
-    End Sub
+        Return line
+    End Function
 
     Private Shared Function POAmount(ByVal poNo As String) As Decimal
         Return DataStore.FindAll("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", poNo).Sum(Function(x) x.Dec("PodxAtAmt"))
@@ -233,20 +240,20 @@ Public Class ChangeOrderTests
 
     <Fact>
     Public Sub DeletedItemIsMarkedAndTakenOffThePO()
-        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
-        GiveSecondItem(50D, 2D, "Bookmarks")
+        Dim line As String = NewItem(50D, 2D, "Bookmarks")
+        Dim pointer As Integer = DataStore.FindAll("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106").Count - 1
         Dim before As Decimal = POAmount("000501")
         Dim f As frmChangeOrder = OpenChangeOrder("000501")
         Try
             Dim d As frmChangeDelete = OpenDialog(Of frmChangeDelete)(f.mnuDeleteItem)
             TestSupport.OnUi(Sub()
-                                 d.ItemPointer = 1
+                                 d.ItemPointer = pointer
                                  d.tsbDeleteItem.PerformClick()
                              End Sub)
             Dim msgs As List(Of String) = Answers(Sub() d.tsbSave.PerformClick(), "Yes", "No")
             Assert.StartsWith("Are you sure you want to delete the following item(s)", msgs(0))
             TestSupport.WaitUntil(Function() d.IsDisposed OrElse Not d.Visible, "the delete dialog closes after saving")
-            Assert.Equal("D", DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", "0002")("Status"))
+            Assert.Equal("D", DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", line)("Status"))
             Dim c As StoreRow = Changes("000501").Last
             Assert.Equal("$DITEM", c("TypeCode"))
             Assert.Contains(LogOf("000501", c("Seq")), Function(x) x("Type").Trim = "$IDESC" AndAlso x("FromValue") = "Bookmarks")
@@ -262,7 +269,6 @@ Public Class ChangeOrderTests
 
     <Fact>
     Public Sub AccountOfALineIsReplacedAndTheEncumbranceMoves()
-        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
         Dim f As frmChangeOrder = OpenChangeOrder("000501")
         Try
             Dim line As StoreRow = DataStore.Find("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501", "PodxAtLine", "0001")
@@ -287,7 +293,6 @@ Public Class ChangeOrderTests
 
     <Fact>
     Public Sub ItemMergedFromAnotherRequisitionJoinsThePO()
-        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
         Dim before As Decimal = POAmount("000501")
         Dim f As frmChangeOrder = OpenChangeOrder("000501")
         Try
@@ -319,7 +324,6 @@ Public Class ChangeOrderTests
 
     <Fact>
     Public Sub CancelThenUncancelPutsThePOBack()
-        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
         Dim account As String = DataStore.Find("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501", "PodxAtLine", "0001")("PodxAtAcctclass").Trim
         Dim enc As Decimal = Encumbered(account)
         Dim amount As Decimal = POAmount("000501")
@@ -387,7 +391,6 @@ Public Class ChangeOrderTests
 
     <Fact>
     Public Sub ResetPrintDateClearsThePrintedChangesThenFindsNone()
-        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
         DataStore.Update("po_change", Function(x) x("PoNo").Trim = "000501" AndAlso x.Int("Seq") = 1, Sub(x) x("DatePrinted") = "20260820")
         Dim f As frmChangeOrder = OpenChangeOrder("000501")
         Try
@@ -446,19 +449,22 @@ Public Class ChangeOrderTests
 
     <Fact>
     Public Sub ZDebug()
-        Dim f As frmChangeOrder = OpenChangeOrder("000501")
-        Try
-            Dim t As Type = GetType(Form)
-            Dim txt As String = TestSupport.OnUi(Function() String.Join(vbLf, t.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Select(Function(x) x.Name & "=" & CStr(If(x.GetValue(f), "").ToString))))
-            IO.File.WriteAllText("/tmp/chgjobs-debug.txt", txt)
-        Finally
-            CloseForm(f)
-        End Try
+        Dim r As String = TestSupport.OnUi(Function()
+                                               Dim g As New Form
+                                               g.Show()
+                                               TestSupport.PumpUntil(Function() False, 200)
+                                               g.Enabled = False
+                                               g.Close()
+                                               Dim a As String = "disabled-close: visible=" & g.Visible & " disposed=" & g.IsDisposed
+                                               g.Enabled = True
+                                               g.Close()
+                                               Return a & " / enabled-close: visible=" & g.Visible & " disposed=" & g.IsDisposed
+                                           End Function)
+        IO.File.WriteAllText("/tmp/chgjobs-debug.txt", r)
     End Sub
 
     <Fact>
     Public Sub HeaderChangeIsStoredAndShowsInTheHistory()
-        DataStore.Update("po_req_header", Function(x) x("PrNo").Trim = "000106", Sub(x) x("RemoteReqStatus") = "R")
         Dim f As frmChangeOrder = OpenChangeOrder("000501")
         Try
             TestSupport.OnUi(Sub() f.txtNote.Text = "Handbook title corrected")

@@ -232,7 +232,6 @@ Public Class RequisitionTests
     Public Sub SaveDraftKeepsTheDraftOffRoutingAndSaveSubmitsItOnceItHasAccounts()
         ' A copy of the draft 000108 (no accounts, no route), changed by the remote administrator.
         NewRequisition("000306", "000108", "")
-        DataStore.Update("usersec", Function(r) r("SecId") = "GUIPURCH", Sub(r) r("Value") = r("Value").Replace("Y00036Y", "Y00026Y")) 'TEMPREQ
         UseProfile(3)
         Try
             Dim showing As IAsyncResult = Nothing
@@ -270,6 +269,101 @@ Public Class RequisitionTests
         Assert.Equal("PRINC1", h("QueueCode").Trim)
         Dim enc As StoreRow = DataStore.Find("d_req_enc", "RqeYear", "27", "RqeNo", "000306")
         Assert.Equal({"014100001100", "330"}, {enc("RqeAcctclass").Trim, enc("RqeAmount").Trim})
+    End Sub
+
+    <Fact>
+    Public Sub BrowseMovesThroughTheRequisitionsFound()
+        TestSupport.OnUi(Sub()
+                             Main.tsbRequisition.PerformClick()
+                             Main.TeltanorRequisitionLayout1.txtReqFrom.Text = "000101"
+                             Main.TeltanorRequisitionLayout1.txtReqTo.Text = "000104"
+                             Invoke(Main, "LoadSearch")
+                             Main.grdReqResults.GoToRow(0)
+                         End Sub)
+        Dim found As List(Of String) = TestSupport.OnUi(Function() Enumerable.Range(0, Main.grdReqResults.RowCount).
+                                                                      Select(Function(r) CStr(Main.grdReqResults.GetCellValue(1, r)).Trim).ToList) ' column 1: Req# (frmMain.RQGReqNumber)
+        Assert.True(found.Count >= 3, String.Join(",", found))
+        Dim showing As IAsyncResult = TestSupport.BeginOnUi(Sub() Invoke(Main, "InspectReq", " "))
+        Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
+        Dim shows = Sub(button As ToolStripButton, prNo As String)
+                        If button IsNot Nothing Then TestSupport.OnUi(Sub() button.PerformClick())
+                        TestSupport.WaitUntil(Function() form.txtReqNum.Text.Trim = prNo AndAlso Not modGlobal._IsProcessing AndAlso form.Enabled,
+                                              "the inspect form shows requisition " & prNo)
+                    End Sub
+        shows(Nothing, found(0))
+        shows(form.tsbNext, found(1))
+        shows(form.tsbLast, found(found.Count - 1))
+        shows(form.tsbPrevious, found(found.Count - 2))
+        shows(form.tsbFirst, found(0))
+        CloseInspect(form, showing)
+    End Sub
+
+    <Fact>
+    Public Sub OverridePasswordIsTakenOnlyWhenItIsTheDistricts()
+        Dim showing As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenFromSearch("000102", showing)
+        TestSupport.OnUi(Sub() form.tsbChange.PerformClick())
+        Dim prompt As frmOverridePassword = Nothing
+        Dim enter = Function(password As String) As IAsyncResult
+                        Dim asking As IAsyncResult = TestSupport.BeginOnUi(Sub() form.mnuOverridePassword.PerformClick())
+                        TestSupport.WaitUntil(Function()
+                                                  prompt = Application.OpenForms.OfType(Of frmOverridePassword).FirstOrDefault(Function(f) f.Visible)
+                                                  Return prompt IsNot Nothing
+                                              End Function, "the override password prompt opens")
+                        TestSupport.BeginOnUi(Sub()
+                                                  prompt.txtPassword.Text = password
+                                                  prompt.btnOK.PerformClick()
+                                              End Sub)
+                        Return asking
+                    End Function
+        Dim entering As IAsyncResult = enter("OVRD")
+        Assert.Equal("Incorrect override password", AnswerMessageBox())
+        TestSupport.EndOnUi(entering)
+        Assert.True(TestSupport.OnUi(Function() form.mnuOverridePassword.Enabled))
+        ' District 01's password for 2027 (district_years.tsv).
+        TestSupport.EndOnUi(enter("OVRD2027"))
+        Assert.False(TestSupport.OnUi(Function() form.mnuOverridePassword.Enabled))
+        DisposeClosed(prompt)
+        CloseInspect(form, showing)
+    End Sub
+
+    <Fact>
+    Public Sub TheTaxableDefaultChosenIsKeptForTheNextNewRequisition()
+        Dim showing As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenFromSearch("000102", showing)
+        TestSupport.OnUi(Sub() form.mnuAllTax.PerformClick())
+        CloseInspect(form, showing)
+        Try
+            Assert.Equal("Y", DataStore.Find("settings", "UserName", "JBUYER", "Key", "TaxDefault")("Value").Trim)
+            Dim adding As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.tsbAdd.PerformClick())
+            form = TestSupport.WaitForForm(Of frmRQInspect)()
+            TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form is ready")
+            Assert.Equal("Y", TestSupport.OnUi(Function() CStr(form.cboTaxSetting.SelectedValue)))
+            Assert.True(TestSupport.OnUi(Function() form.mnuAllTax.Checked AndAlso Not form.mnuMixedTax.Checked))
+            ' Mixed again, as at the start.
+            TestSupport.OnUi(Sub() form.mnuMixedTax.PerformClick())
+            CloseInspect(form, adding)
+        Finally
+            DataStore.Update("settings", Function(r) r("Key") = "TaxDefault", Sub(r) r("Value") = "B")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FOBAndTermsShorthandTakesTheDistrictsSubstituteText()
+        Dim showing As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenFromSearch("000102", showing)
+        TestSupport.OnUi(Sub()
+                             form.tsbChange.PerformClick()
+                             form.txtFOB.Text = "/B"
+                         End Sub)
+        ' program_options.tsv PXFOBB
+        Assert.Equal("Shipping point - freight collect", TestSupport.OnUi(Function() form.txtFOB.Text.Trim))
+        ' No PXTRMZ: told so, the shorthand stays.
+        TestSupport.BeginOnUi(Sub() form.txtTerms.Text = "/Z")
+        Assert.Equal("The substitute text specified does not exist.", AnswerMessageBox())
+        TestSupport.WaitUntil(Function() form.Enabled, "the form is enabled again")
+        Assert.Equal("/Z", TestSupport.OnUi(Function() form.txtTerms.Text.Trim))
+        CloseInspect(form, showing)
     End Sub
 #End Region
 
@@ -498,6 +592,49 @@ Public Class RequisitionTests
         Assert.Empty(DataStore.FindAll("po_req_item", "RefYear", "27", "PrNo", "000105"))
         Assert.Empty(DataStore.FindAll("route", "Year", "27", "PrNo", "000105"))
     End Sub
+    <Fact>
+    Public Sub LinkToStoresGivesTheRequisitionTheStoresOrderOfTheChosenWarehouse()
+        ' Stores processing and the stores link switched on for the user (PXENCM/PXENCD column 19),
+        ' and a stock number on the item of 000106 (which has PO 000501).
+        Dim flags = Sub(value As String)
+                        DataStore.Update("usersec", Function(r) r("SecId") = "PXENCM" OrElse r("SecId") = "PXENCD",
+                                         Sub(r) r("Value") = r("Value").PadRight(19).Remove(18, 1).Insert(18, value))
+                        TestSupport.OnUi(Sub()
+                                             modGlobal._USERSEC_PXENCM.Initialize()
+                                             modGlobal._USERSEC_PXENCD.Initialize()
+                                         End Sub)
+                    End Sub
+        flags("Y")
+        Try
+            DataStore.Update("po_req_item", Function(r) r("PrNo").Trim = "000106", Sub(r) r("SkNo") = "100234")
+            Dim showing As IAsyncResult = Nothing
+            Dim form As frmRQInspect = OpenFromSearch("000106", showing)
+            Assert.True(TestSupport.OnUi(Function() form.mnuLinkStores.Enabled))
+            Dim linking As IAsyncResult = TestSupport.BeginOnUi(Sub() form.mnuLinkStores.PerformClick())
+            Dim warehouse As frmWarehouse = TestSupport.WaitForForm(Of frmWarehouse)()
+            ' Warehouse 02 does not number its orders: the user gives one.
+            TestSupport.BeginOnUi(Sub()
+                                      warehouse.cboWarehouse.SelectedValue = "02"
+                                      warehouse.btnOK.PerformClick()
+                                  End Sub)
+            Dim number As frmStoresNumber = TestSupport.WaitForForm(Of frmStoresNumber)()
+            TestSupport.BeginOnUi(Sub()
+                                      number.txtStores.Text = "4417"
+                                      number.btnOK.PerformClick()
+                                  End Sub)
+            Assert.Equal("Stores Order Number: 004417 was added.", AnswerMessageBox())
+            TestSupport.EndOnUi(linking)
+            TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso form.Enabled, "the requisition is read again")
+            Assert.Equal("004417", TestSupport.OnUi(Function() form.txtStores.Text.Trim))
+            Assert.False(TestSupport.OnUi(Function() form.mnuLinkStores.Enabled))
+            DisposeClosed(warehouse)
+            DisposeClosed(number)
+            CloseInspect(form, showing)
+        Finally
+            flags("N")
+        End Try
+        Assert.Equal({"02", "004417"}, {Header("000106")("WarehouseNo").Trim, Header("000106")("SoNo").Trim})
+    End Sub
 #End Region
 
 #Region "Options actions of the other profiles"
@@ -673,6 +810,25 @@ Public Class RequisitionTests
         Assert.True(balances(0).BudgetFound)
         Assert.Equal("7,700.00", balances(0).BudgetAmt)
         Assert.False(balances(1).BudgetFound)
+    End Sub
+
+    <Fact>
+    Public Sub TheBudgetCheckCountsWhatASaveAddsAllOfACopyNothingOfAnUnchangedRequisition()
+        ' 000106: 2,820.00 on 01-5800-001-100 (its PO's line), whose balance is 100.00.
+        Dim loaded As New Requisition
+        Assert.True(TestSupport.OnUi(Function()
+                                         loaded.RequisitionRecord("01", "27", "000106")
+                                         Return loaded.CheckAccountBalancesOK(False)
+                                     End Function))
+        Dim copy As New Requisition
+        Dim checking As IAsyncResult = TestSupport.BeginOnUi(Sub()
+                                                                 copy.RequisitionRecord("01", "27", "000106")
+                                                                 copy.CopyRequisition(False)
+                                                                 ' Soft posting (ActbalFlag PS): a warning, then it passes.
+                                                                 Assert.True(copy.CheckAccountBalancesOK(False))
+                                                             End Sub)
+        Assert.Equal("Warning: these accounts do not have a sufficient budget balance:" & vbNewLine & "01-5800-001-100  needs 2,820.00, balance 100.00", AnswerMessageBox())
+        TestSupport.EndOnUi(checking)
     End Sub
 
     <Fact>

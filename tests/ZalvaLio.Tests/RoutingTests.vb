@@ -408,6 +408,8 @@ Public Class RoutingTests
         Assert.Equal("PURCH", Waiting("000111")("Queue"))
         Assert.Equal("PURCH", Header("000111")("QueueCode"))
         CloseForm(f)
+        ' The program never disposes this dialog; left to the finalizer it can fail under Mono.
+        TestSupport.OnUi(Sub() f.Dispose())
     End Sub
 #End Region
 

@@ -31,8 +31,8 @@ Namespace TELTANORSystem.AppServer
 
         ''' <summary>Status of the requisition header (PO_REQ_HEADER.Status) of a cancelled PO; ChangeOrder.POIsCancelled reads it.</summary>
         Public Const CancelledStatus As String = "C"
-        ''' <summary>Status of a PO account line (PodxAtStat) while its PO is cancelled.</summary>
-        Public Const CancelledLine As String = "CN"
+        ''' <summary>Status of a PO account line (PodxAtStat) while its PO is cancelled: C - Closed (frmPOInspect's pay status codes).</summary>
+        Public Const CancelledLine As String = "C"
         ''' <summary>Status of a deleted item (PO_REQ_ITEM.Status); the item forms skip it.</summary>
         Public Const DeletedItem As String = "D"
 
@@ -588,8 +588,7 @@ Namespace TELTANORSystem.AppServer
             For Each c As String In {"PohxDate", "PohxDateEnt", "PohxDatePaid", "PohxApprovedFlag", "PohxEcommerceFlag"}
                 keep(c) = po(c)
             Next
-            GetType(ReqHandlers).GetMethod("StoreSegments", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static).
-                Invoke(Nothing, New Object() {rk, ChangedSegments(rk, stage), stage.DataType})
+            ReqHandlers.StoreSegments(rk, ChangedSegments(rk, stage), stage.DataType)
             po = PORow(k)
             If po IsNot Nothing Then
                 For Each c As String In keep.Keys
@@ -620,7 +619,7 @@ Namespace TELTANORSystem.AppServer
             Tuple.Create(Of String, String, Func(Of PO_REQ_HEADER, String))("$CTLNO", "Control Number", Function(h) h.ControlNo.Trim),
             Tuple.Create(Of String, String, Func(Of PO_REQ_HEADER, String))("$TAX  ", "Tax Percent", Function(h) ValueText(h.TaxPct)),
             Tuple.Create(Of String, String, Func(Of PO_REQ_HEADER, String))("$DISC ", "Discount Percent", Function(h) ValueText(h.DiscountPct)),
-            Tuple.Create(Of String, String, Func(Of PO_REQ_HEADER, String))("$SITE ", "Site", Function(h) h.Site.Trim),
+            Tuple.Create(Of String, String, Func(Of PO_REQ_HEADER, String))("$SITE ", "Site", Function(h) h.Site.ToString(Inv)),
             Tuple.Create(Of String, String, Func(Of PO_REQ_HEADER, String))("$WHSE ", "Warehouse", Function(h) h.WarehouseNo.Trim)}
 
         Private Shared ReadOnly AddtlFields As New List(Of Tuple(Of String, String, Func(Of PO_REQ_ADDTL, String))) From {
@@ -901,8 +900,10 @@ Namespace TELTANORSystem.AppServer
             For Each l As StoreRow In Lines(k)
                 Dim bal As Decimal = LineBalance(k, l)
                 Dim status As String
-                If cancelled OrElse l("PodxAtStat").Trim.ToUpper = CancelledLine Then
+                If cancelled Then
                     status = "Cancelled"
+                ElseIf l("PodxAtStat").Trim.ToUpper = CancelledLine Then
+                    status = "Closed"
                 ElseIf bal <= 0 Then
                     status = "Paid in full"
                 ElseIf bal < l.Dec("PodxAtAmt") Then
@@ -949,7 +950,7 @@ Namespace TELTANORSystem.AppServer
                     ElseIf l("PodxAtAcctclass").Trim <> c.Item2 Then
                         err = "Error: Line " & Fixed.Zero(c.Item1, 4) & " is not charged to account " & c.Item2
                     ElseIf l("PodxAtStat").Trim.ToUpper = CancelledLine Then
-                        err = "Error: Line " & Fixed.Zero(c.Item1, 4) & " is cancelled"
+                        err = "Error: Line " & Fixed.Zero(c.Item1, 4) & " is closed"
                     ElseIf c.Item4 <= 0 OrElse c.Item4 > LineBalance(k, l) Then
                         err = "Error: Line " & Fixed.Zero(c.Item1, 4) & ": the amount must be more than zero and not more than the balance " & Amount(LineBalance(k, l))
                     Else
@@ -1214,7 +1215,7 @@ Namespace TELTANORSystem.AppServer
 #End Region
 
 #Region "Cancel (08/01), uncancel (08/02)"
-        ''' <summary>Cancels a PO: its requisition's status C (the one before kept in PriorStatus), its lines CN (PodxPriorStat), their encumbrance released.</summary>
+        ''' <summary>Cancels a PO: its requisition's status C (the one before kept in PriorStatus), its open lines C (the status before kept in PodxPriorStat, PodxCancelled Y), their encumbrance released.</summary>
         Private Shared Sub CancelPO(ByVal k As POKey)
             Dim before As Dictionary(Of String, Decimal) = LineAmounts(k)
             Dim rk As ReqHandlers.ReqKey = ReqKeyOf(k, PORow(k))
@@ -1229,6 +1230,7 @@ Namespace TELTANORSystem.AppServer
                                                       x("PodxAtStat").Trim.ToUpper <> CancelledLine,
                              Sub(x)
                                  x("PodxPriorStat") = x("PodxAtStat")
+                                 x("PodxCancelled") = "Y"
                                  x("PodxAtStat") = CancelledLine
                              End Sub)
             Reencumber(k, before)
@@ -1283,10 +1285,11 @@ Namespace TELTANORSystem.AppServer
                                  x("PriorStatus") = ""
                              End Sub)
             DataStore.Update("po_detail", Function(x) Same(x("PohxDist"), k.District) AndAlso Same(x("PohxYear"), k.Year) AndAlso Same(x("PohxNo"), k.PONo) AndAlso
-                                                      x("PodxAtStat").Trim.ToUpper = CancelledLine,
+                                                      x("PodxCancelled").Trim.ToUpper = "Y",
                              Sub(x)
                                  x("PodxAtStat") = x("PodxPriorStat")
                                  x("PodxPriorStat") = ""
+                                 x("PodxCancelled") = ""
                              End Sub)
             Reencumber(k, before)
             Dim logs As New List(Of LogEntry) From {New LogEntry("$UNCXL", "PO Status", "Cancelled", "Open " & Amount(POTotal(k)))}

@@ -32,11 +32,27 @@ Namespace TELTANORSystem.TELTANORNetBase
         Public Sub New(ByVal form As Form)
             _Form = form
             If form IsNot Nothing Then
+                Dim earlier As TELTANORStatusStripManager = Nothing
                 SyncLock _Managers
+                    If _Managers.TryGetValue(form, earlier) AndAlso earlier Is Me Then earlier = Nothing
                     _Managers(form) = Me
                 End SyncLock
+                ' A new manager for the form takes over from the one it had (whose panels would stand twice).
+                If earlier IsNot Nothing Then earlier.Retire()
                 AddHandler form.FormClosed, AddressOf FormClosed
             End If
+        End Sub
+
+        ''' <summary>Takes this manager's panels off the strip and stops its clock.</summary>
+        Private Sub Retire()
+            If _Clock IsNot Nothing Then _Clock.Stop()
+            If _Form IsNot Nothing Then RemoveHandler _Form.FormClosed, AddressOf FormClosed
+            If _Strip Is Nothing OrElse _Strip.IsDisposed Then Return
+            RemoveHandler _Strip.Layout, AddressOf StripLayout
+            For Each item As ToolStripItem In New ToolStripItem() {_MessagePanel, _UserPanel, _DistrictYearPanel, _ProgressbarPanel,
+                                                                   _DataAccessModePanel, _UsersecPanel, _DatePanel, _TimePanel, _VersionPanel}
+                If _Strip.Items.Contains(item) Then _Strip.Items.Remove(item)
+            Next
         End Sub
 
         Private Sub FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
@@ -116,7 +132,9 @@ Namespace TELTANORSystem.TELTANORNetBase
             If _Strip Is Nothing OrElse _Strip.IsDisposed Then
                 _Strip = FindOrMakeStrip(_Form)
                 _Strip.ShowItemToolTips = True
-                AddHandler _Strip.SizeChanged, Sub() FitLongPanels()
+                ' Mono lays a strip docked at the top out as a stack, where spring panels get no width.
+                _Strip.LayoutStyle = ToolStripLayoutStyle.Table
+                AddHandler _Strip.Layout, AddressOf StripLayout
             End If
 
             _Strip.SuspendLayout()
@@ -237,32 +255,53 @@ Namespace TELTANORSystem.TELTANORNetBase
             FitLongPanels()
         End Sub
 
+        Private Sub StripLayout(ByVal sender As Object, ByVal e As LayoutEventArgs)
+            ' Panels of the form's own may be shown or hidden after the set-up.
+            FitLongPanels()
+        End Sub
+
         ''' <summary>
-        ''' Keeps MessageRoom pixels for the message panel: where the strip is too narrow, the long user security
+        ''' Keeps MessageRoom pixels for each spring (message) panel: where the strip is too narrow, the long user security
         ''' and version panels share what is left (their full text in the tool tip).
         ''' </summary>
         Private Sub FitLongPanels()
             If _Strip Is Nothing OrElse _Strip.IsDisposed Then Return
             Dim longPanels As ToolStripItem() = {_UsersecPanel, _VersionPanel}.Where(Function(x) _Strip.Items.Contains(x)).ToArray
             If longPanels.Length = 0 Then Return
-            Dim room As Integer = _Strip.DisplayRectangle.Width - If(_Strip.Items.Contains(_MessagePanel), MessageRoom, 0)
+            ' Each spring panel (the message panel, and any of the form's own) keeps MessageRoom.
+            Dim room As Integer = _Strip.DisplayRectangle.Width
             If _Strip.SizingGrip Then room -= _Strip.GripRectangle.Width
             Dim wanted As Integer = 0
             For Each item As ToolStripItem In _Strip.Items
-                If item Is _MessagePanel OrElse Not item.Available Then Continue For
+                If Not item.Available Then Continue For
+                Dim spring As ToolStripStatusLabel = TryCast(item, ToolStripStatusLabel)
                 Dim w As Integer = item.GetPreferredSize(Size.Empty).Width
-                If longPanels.Contains(item) Then wanted += w Else room -= w + item.Margin.Horizontal
+                If spring IsNot Nothing AndAlso spring.Spring Then
+                    room -= MessageRoom
+                ElseIf longPanels.Contains(item) Then
+                    wanted += TextWidth(item)
+                Else
+                    room -= w + item.Margin.Horizontal
+                End If
             Next
             For Each item As ToolStripItem In longPanels
                 room -= item.Margin.Horizontal
-                item.ToolTipText = item.Text
+                If item.ToolTipText <> item.Text Then item.ToolTipText = item.Text
             Next
+            ' Only changes are set: each one lays the strip out again.
             For Each item As ToolStripItem In longPanels
-                Dim w As Integer = item.GetPreferredSize(Size.Empty).Width
-                item.AutoSize = (wanted <= room)
-                If Not item.AutoSize Then item.Width = Math.Max(24, CInt(CLng(w) * Math.Max(room, 0) \ Math.Max(wanted, 1)))
+                Dim fits As Boolean = (wanted <= room)
+                If item.AutoSize <> fits Then item.AutoSize = fits
+                If fits Then Continue For
+                Dim w As Integer = Math.Max(24, CInt(CLng(TextWidth(item)) * Math.Max(room, 0) \ Math.Max(wanted, 1)))
+                If item.Width <> w Then item.Width = w
             Next
         End Sub
+
+        ''' <summary>The width the panel's whole text needs (a panel of fixed width gives that width as its preferred one).</summary>
+        Private Shared Function TextWidth(ByVal item As ToolStripItem) As Integer
+            Return TextRenderer.MeasureText(item.Text, item.Font).Width + item.Padding.Horizontal
+        End Function
 
         ''' <summary>Shows msg on form's status strip (its manager's message panel, or the strip's first label).</summary>
         Public Shared Sub setStatusMessage(ByVal form As Form, ByVal msg As String)
