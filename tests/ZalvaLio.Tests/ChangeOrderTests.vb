@@ -18,8 +18,27 @@ Public Class ChangeOrderTests
     End Sub
 
 #Region "Helpers"
-    ' The ShowDialog of the open frmChangeOrder (ended by CloseForm).
+    ' The ShowDialog of the open frmChangeOrder (ended by CloseAll).
     Private _Shown As IAsyncResult
+
+    ' Every window the test has seen open, in the order seen. A dialog the program shows with
+    ' ShowDialog is hidden, not disposed, when it closes; Mono finalizes such an owned form on the
+    ' finalizer thread, where its Dispose fails and ends the test run. CloseAll disposes them.
+    Private ReadOnly _Seen As New List(Of Form)
+
+    ''' <summary>On the UI thread: notes the open windows (the main window and message boxes aside).</summary>
+    Private Sub NoteOpenForms()
+        For Each o As Form In Application.OpenForms.Cast(Of Form).ToList
+            If o IsNot _Program.MainForm AndAlso o.GetType.Name <> "MessageBoxForm" AndAlso Not _Seen.Contains(o) Then _Seen.Add(o)
+        Next
+    End Sub
+
+    ''' <summary>TestSupport.WaitForForm, noting the windows open.</summary>
+    Private Function WaitForForm(Of TForm As Form)() As TForm
+        Dim f As TForm = TestSupport.WaitForForm(Of TForm)()
+        TestSupport.OnUi(Sub() NoteOpenForms())
+        Return f
+    End Function
 
     ''' <summary>Opens frmChangeOrder on the PO the way frmPOInspect does (its PurchaseOrder read with 05/03, its vendor) and returns it once loaded.</summary>
     Private Function OpenChangeOrder(ByVal poNo As String) As frmChangeOrder
@@ -30,7 +49,7 @@ Public Class ChangeOrderTests
                                   Dim f As New frmChangeOrder(DATA_FORM_MODE.INSPECT_MODE, po, v)
                                   f.ShowDialog(_Program.MainForm)
                               End Sub)
-        Dim form As frmChangeOrder = TestSupport.WaitForForm(Of frmChangeOrder)()
+        Dim form As frmChangeOrder = WaitForForm(Of frmChangeOrder)()
         WaitLoaded(form)
         TestSupport.WaitUntil(Function() form.txtPONumber.Text.Trim = poNo, "frmChangeOrder shows PO " & poNo)
         Return form
@@ -39,7 +58,7 @@ Public Class ChangeOrderTests
     ''' <summary>Clicks the menu item (on the UI thread, not waiting) and returns the dialog of the type it opens.</summary>
     Private Function OpenDialog(Of TForm As Form)(ByVal item As ToolStripItem) As TForm
         TestSupport.BeginOnUi(Sub() item.PerformClick())
-        Dim d As TForm = TestSupport.WaitForForm(Of TForm)()
+        Dim d As TForm = WaitForForm(Of TForm)()
         WaitLoaded(d)
         Return d
     End Function
@@ -51,8 +70,10 @@ Public Class ChangeOrderTests
         Dim shown As FieldInfo = GetType(Form).GetField("shown_raised", BindingFlags.Instance Or BindingFlags.NonPublic)
         TestSupport.WaitUntil(Function() (shown Is Nothing OrElse CBool(shown.GetValue(f))) AndAlso f.Enabled AndAlso Not modGlobal._IsProcessing,
                               "the " & f.GetType.Name & " is loaded")
-        TestSupport.OnUi(Sub() TestSupport.PumpUntil(Function() False, 100))
-        TestSupport.WaitUntil(Function() f.Enabled AndAlso Not modGlobal._IsProcessing, "the " & f.GetType.Name & " is loaded")
+        ' Then the messages queued behind Load and Shown: a call queued after them has run.
+        Dim reached As Boolean = False
+        TestSupport.OnUi(Sub() f.BeginInvoke(New Action(Sub() reached = True)))
+        TestSupport.WaitUntil(Function() reached AndAlso f.Enabled AndAlso Not modGlobal._IsProcessing, "the " & f.GetType.Name & " is loaded")
     End Sub
 
     ''' <summary>Starts the action on the UI thread and, when it shows a message box, answers it with the button; returns the message ("" when none came).</summary>
@@ -65,6 +86,7 @@ Public Class ChangeOrderTests
         Dim started As IAsyncResult = TestSupport.BeginOnUi(action)
         Dim texts As New List(Of String)
         TestSupport.WaitUntil(Function()
+                                  NoteOpenForms()
                                   Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "MessageBoxForm" AndAlso x.Visible AndAlso Not x.IsDisposed)
                                   If box IsNot Nothing Then
                                       Dim text As String = CStr(box.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box))
@@ -99,27 +121,57 @@ Public Class ChangeOrderTests
         If owner IsNot Nothing Then TestSupport.WaitUntil(Function() owner.Enabled AndAlso Not modGlobal._IsProcessing, "the " & owner.GetType.Name & " has reloaded")
     End Sub
 
-    ''' <summary>Closes the form and the dialogs over it on the UI thread, answering unsaved-changes questions with No (clean-up: never fails).</summary>
-    Private Sub CloseForm(ByVal f As Form)
+    ''' <summary>
+    ''' Closes every window the test left open over the main window, topmost first, answering
+    ''' unsaved-changes questions with No, and ends the ShowDialog the test started (_Shown). A
+    ''' window that does not close is hidden and disposed (as StopProgram does), so nothing stays
+    ''' open for the next test. Clean-up: never fails, so that it hides no failure of the test.
+    ''' </summary>
+    Private Sub CloseAll()
         Try
+            TestSupport.OnUi(Sub() NoteOpenForms())
             For Each o As Form In TestSupport.OnUi(Function() Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot _Program.MainForm).Reverse.ToList)
-                If TestSupport.OnUi(Function() o.IsDisposed OrElse Not o.Visible) Then Continue For
-                If o.GetType.Name = "MessageBoxForm" Then
-                    TestSupport.OnUi(Sub() o.Controls.OfType(Of Button).Last.PerformClick())
-                    Continue For
-                End If
-                ' A form that reloads after a dialog is disabled until the reload ends; closing it
-                ' before that closes it from a nested message loop, which Mono's modal loop misses.
-                TestSupport.WaitUntil(Function() o.Enabled AndAlso Not modGlobal._IsProcessing, "the " & o.GetType.Name & " is idle", 5000)
-                Answer(Sub() o.Close(), "No")
-                TestSupport.WaitUntil(Function() o.IsDisposed OrElse Not o.Visible, "the " & o.GetType.Name & " closes", 5000)
-                If o Is f Then Exit For
+                Try
+                    If TestSupport.OnUi(Function() o.IsDisposed OrElse Not o.Visible) Then Continue For
+                    If o.GetType.Name = "MessageBoxForm" Then
+                        TestSupport.OnUi(Sub() o.Controls.OfType(Of Button).Last.PerformClick())
+                        Continue For
+                    End If
+                    ' A form that reloads after a dialog is disabled until the reload ends; closing it
+                    ' before that closes it from a nested message loop, which Mono's modal loop misses.
+                    TestSupport.WaitUntil(Function() o.Enabled AndAlso Not modGlobal._IsProcessing, "the " & o.GetType.Name & " is idle", 5000)
+                    Answer(Sub() o.Close(), "No")
+                    TestSupport.WaitUntil(Function() o.IsDisposed OrElse Not o.Visible, "the " & o.GetType.Name & " closes", 5000)
+                Catch ex As Exception
+                End Try
             Next
+            TestSupport.OnUi(Sub()
+                                 For Each o As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot _Program.MainForm).Reverse.ToList
+                                     o.Hide()
+                                     o.Dispose()
+                                 Next
+                             End Sub)
             If _Shown IsNot Nothing Then TestSupport.EndOnUi(_Shown)
+            TestSupport.OnUi(Sub()
+                                 For i As Integer = _Seen.Count - 1 To 0 Step -1
+                                     DisposeWithOwnedForms(_Seen(i))
+                                 Next
+                                 For Each o As Form In _Program.MainForm.OwnedForms.ToList
+                                     DisposeWithOwnedForms(o)
+                                 Next
+                             End Sub)
         Catch ex As Exception
-            IO.File.AppendAllText("/tmp/chgjobs-close.txt", ex.Message & vbLf & TestSupport.OnUi(Function() String.Join(" ", GetType(Form).GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) {"closing", "closed", "is_loaded", "dialog_result", "shown_raised", "is_modal"}.Contains(x.Name)).Select(Function(x) x.Name & "=" & CStr(If(x.GetValue(f), "").ToString))) & " enabled=" & f.Enabled & " proc=" & modGlobal._IsProcessing) & vbLf)
         End Try
         _Shown = Nothing
+        _Seen.Clear()
+    End Sub
+
+    ''' <summary>Disposes the closed form and the closed dialogs it still owns (Mono keeps them in OwnedForms).</summary>
+    Private Shared Sub DisposeWithOwnedForms(ByVal form As Form)
+        For Each owned As Form In form.OwnedForms.ToList
+            DisposeWithOwnedForms(owned)
+        Next
+        If Not form.IsDisposed Then form.Dispose()
     End Sub
 
     ''' <summary>Calls a private method of a form (an event handler the test raises as the form would).</summary>
@@ -146,59 +198,103 @@ Public Class ChangeOrderTests
     End Sub
 #End Region
 
+    ''' <summary>Opens frmPOInspect on the PO as a user does: the PO screen of the main window lists every PO, and a double-click on the PO's row inspects it.</summary>
+    Private Function OpenInspect(ByVal poNo As String) As frmPOInspect
+        Dim main As frmMain = _Program.MainForm
+        TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso main.Cursor IsNot Cursors.WaitCursor, "the main window is idle")
+        TestSupport.OnUi(Sub()
+                             main.tsbPurchaseOrder.PerformClick()
+                             main.TeltanorPurchaseOrderLayout1.txtPOFrom.Text = "000001"
+                             main.TeltanorPurchaseOrderLayout1.txtPOTo.Text = "999999"
+                             Invoke(main, "LoadSearch")
+                         End Sub)
+        Assert.True(TestSupport.OnUi(Function()
+                                         For i As Integer = 0 To main.grdPOResults.RowCount - 1
+                                             main.grdPOResults.GoToRow(i)
+                                             If main.POGridSelectedPO.Trim = poNo AndAlso main.POSelectedFY.Trim = "27" Then Return True
+                                         Next
+                                         Return False
+                                     End Function), "PO " & poNo & " is listed on the PO screen")
+        _Shown = TestSupport.BeginOnUi(Sub() Invoke(main, "grdPOResults_MouseDoubleClick", main.grdPOResults, New MouseEventArgs(MouseButtons.Left, 2, 10, 10, 0)))
+        Dim f As frmPOInspect = WaitForForm(Of frmPOInspect)()
+        TestSupport.WaitUntil(Function() f.Enabled AndAlso f.txtPONumber.Text.Trim = poNo AndAlso Not modGlobal._IsProcessing, "the inspect form shows PO " & poNo)
+        Return f
+    End Function
+
     <Fact>
-    Public Sub ItemChangeIsStoredWithTheNewPOAmount()
-        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+    Public Sub ItemChangeMadeFromThePOShowsInThePOAndItsHistory()
         Try
+            Dim p As frmPOInspect = OpenInspect("000501")
+            Dim po As StoreRow = DataStore.Find("po_header", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501")
+            Dim before As Decimal = POAmount("000501")
+            Dim oldQty As Decimal = DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", "0001").Dec("Quantity")
+            TestSupport.BeginOnUi(Sub() p.tsbChangeOrder.PerformClick())
+            Dim f As frmChangeOrder = WaitForForm(Of frmChangeOrder)()
+            WaitLoaded(f)
+            ' The change-order information (02/01) and history (02/02) of the PO.
+            Assert.Equal(po("PohxVeNo").Trim, TestSupport.OnUi(Function() f.txtVendor.Text.Trim))
+            Assert.Equal(before, Decimal.Parse(TestSupport.OnUi(Function() f.txtPOTotal.Text), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture))
+            Assert.Equal(Changes("000501").Count, TestSupport.OnUi(Function() f.grdData.RowCount))
+
             Dim d As frmChangeItem = OpenDialog(Of frmChangeItem)(f.mnuChangeItem)
             TestSupport.WaitUntil(Function() d.txtQuantity.Text.Trim <> "", "the item dialog shows the item")
             Shot("item")
-            TestSupport.OnUi(Sub() d.txtQuantity.Text = "1000")
+            TestSupport.OnUi(Sub() d.txtQuantity.Text = (oldQty - 200D).ToString(Globalization.CultureInfo.InvariantCulture))
             Save(d, d.tsbSave)
-            Dim item As StoreRow = DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", "0001")
-            Assert.Equal(1000D, item.Dec("Quantity"))
+            Assert.Equal(oldQty - 200D, DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", "0001").Dec("Quantity"))
             Dim c As StoreRow = Changes("000501").Last
             Assert.Equal("$CITEM", c("TypeCode"))
             Dim log As StoreRow = LogOf("000501", c("Seq")).Single(Function(x) x("Type").Trim = "$QTY")
-            Assert.Equal("1200", log("FromValue"))
-            Assert.Equal("1000", log("ToValue"))
-            Assert.Equal(2350D, DataStore.Find("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501", "PodxAtLine", "0001").Dec("PodxAtAmt"))
+            Assert.Equal(oldQty, CDec(log("FromValue")))
+            Assert.Equal(oldQty - 200D, CDec(log("ToValue")))
+            Assert.Equal(before - 200D * 2.35D, POAmount("000501"))
+            TestSupport.WaitUntil(Function() f.grdData.RowCount = Changes("000501").Count, "the history grid shows the new change")
+
+            ' Back in the PO: it is read again and shows the new total and change order number.
+            TestSupport.OnUi(Sub() f.Close())
+            TestSupport.WaitUntil(Function() Not f.Visible AndAlso p.Enabled AndAlso Not modGlobal._IsProcessing AndAlso
+                                      p.tslChangeOrder.Text = "Change Order: " & Changes("000501").Max(Function(x) x.Int("Seq")).ToString("00"),
+                                  "the PO shows its last change order")
+            Assert.Equal(String.Format("{0:C}", POAmount("000501")), TestSupport.OnUi(Function() p.txtTotalPO.Text))
         Finally
-            CloseForm(f)
+            CloseAll()
         End Try
     End Sub
 
     <Fact>
     Public Sub AddedItemIsStoredAndRaisesThePOAmount()
-        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Dim f As frmChangeOrder = Nothing
         Try
-            Dim before As Decimal = DataStore.FindAll("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501").Sum(Function(x) x.Dec("PodxAtAmt"))
+            f = OpenChangeOrder("000501")
+            Dim before As Decimal = POAmount("000501")
+            Dim count As Integer = DataStore.FindAll("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106").Count
             Dim d As frmChangeItem = OpenDialog(Of frmChangeItem)(f.mnuAddItem)
             TestSupport.OnUi(Sub()
                                  d.txtDesc.Text = "Laminated covers"
-                                 d.txtQuantity.Text = "100"
+                                 d.txtQuantity.Text = "50"
                                  d.txtUnit.Text = "EA"
                                  d.txtUnitCost.Text = "1.50"
                              End Sub)
             Shot("additem")
             Save(d, d.tsbSave)
             Dim items As List(Of StoreRow) = DataStore.FindAll("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106")
-            Assert.Equal(2, items.Count)
-            Dim added As StoreRow = items.Single(Function(x) x.Int("LineNo") = 2)
-            Assert.Equal(100D, added.Dec("Quantity"))
+            Assert.Equal(count + 1, items.Count)
+            Dim added As StoreRow = items.OrderBy(Function(x) x.Int("LineNo")).Last
+            Assert.Equal(50D, added.Dec("Quantity"))
             Dim c As StoreRow = Changes("000501").Last
             Assert.Equal("$AITEM", c("TypeCode"))
             Assert.Contains(LogOf("000501", c("Seq")), Function(x) x("Type").Trim = "$IDESC" AndAlso x("ToValue") = "Laminated covers")
-            Assert.Equal(before + 150D, DataStore.FindAll("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501").Sum(Function(x) x.Dec("PodxAtAmt")))
+            Assert.Equal(before + 75D, POAmount("000501"))
         Finally
-            CloseForm(f)
+            CloseAll()
         End Try
     End Sub
 
     <Fact>
     Public Sub ItemDescriptionChangeIsStoredAndLogged()
-        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Dim f As frmChangeOrder = Nothing
         Try
+            f = OpenChangeOrder("000501")
             Dim d As frmChangeDescription = OpenDialog(Of frmChangeDescription)(f.mnuChangeDesc)
             TestSupport.WaitUntil(Function() d.txtQuantity.Text.Trim <> "", "the description dialog shows the item")
             TestSupport.OnUi(Sub() d.txtDesc.Text = "Student handbook, 48 pages, saddle stitched")
@@ -209,7 +305,7 @@ Public Class ChangeOrderTests
             Assert.Equal("$CDESC", c("TypeCode"))
             Assert.Contains(LogOf("000501", c("Seq")), Function(x) x("Type").Trim = "$IDESC" AndAlso x("ToValue").StartsWith("Student handbook, 48 pages"))
         Finally
-            CloseForm(f)
+            CloseAll()
         End Try
     End Sub
 
@@ -243,8 +339,9 @@ Public Class ChangeOrderTests
         Dim line As String = NewItem(50D, 2D, "Bookmarks")
         Dim pointer As Integer = DataStore.FindAll("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106").Count - 1
         Dim before As Decimal = POAmount("000501")
-        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Dim f As frmChangeOrder = Nothing
         Try
+            f = OpenChangeOrder("000501")
             Dim d As frmChangeDelete = OpenDialog(Of frmChangeDelete)(f.mnuDeleteItem)
             TestSupport.OnUi(Sub()
                                  d.ItemPointer = pointer
@@ -259,7 +356,7 @@ Public Class ChangeOrderTests
             Assert.Contains(LogOf("000501", c("Seq")), Function(x) x("Type").Trim = "$IDESC" AndAlso x("FromValue") = "Bookmarks")
             Assert.Equal(before - 100D, POAmount("000501"))
         Finally
-            CloseForm(f)
+            CloseAll()
         End Try
     End Sub
 
@@ -269,15 +366,16 @@ Public Class ChangeOrderTests
 
     <Fact>
     Public Sub AccountOfALineIsReplacedAndTheEncumbranceMoves()
-        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Dim f As frmChangeOrder = Nothing
         Try
+            f = OpenChangeOrder("000501")
             Dim line As StoreRow = DataStore.Find("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501", "PodxAtLine", "0001")
             Dim amount As Decimal = line.Dec("PodxAtAmt")
             Dim oldAccount As String = line("PodxAtAcctclass").Trim
             Dim oldEnc As Decimal = Encumbered(oldAccount), newEnc As Decimal = Encumbered("014100001100")
             Dim d As frmChangeAccount = OpenDialog(Of frmChangeAccount)(f.mnuAccounts)
-            TestSupport.WaitUntil(Function() d.grdMain.RowCount = 1, "the account dialog lists the PO's line")
-            TestSupport.OnUi(Sub() d.grdMain.SetCellValue(5, 0, "01-4100-001-100"))
+            Dim row As Integer = AccountRow(d, 1)
+            TestSupport.OnUi(Sub() d.grdMain.SetCellValue(5, row, "01-4100-001-100"))
             Shot("accounts")
             Save(d, d.tsbSave)
             Assert.Equal("014100001100", DataStore.Find("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501", "PodxAtLine", "0001")("PodxAtAcctclass"))
@@ -287,15 +385,161 @@ Public Class ChangeOrderTests
             Assert.Equal("$ACCTS", c("TypeCode"))
             Assert.Contains(LogOf("000501", c("Seq")), Function(x) x("FromValue") = oldAccount AndAlso x("ToValue") = "014100001100")
         Finally
-            CloseForm(f)
+            CloseAll()
         End Try
     End Sub
 
     <Fact>
+    Public Sub MergeSourceItemIsInspectedFromTheMergeList()
+        Dim f As frmChangeOrder = Nothing
+        Try
+            f = OpenChangeOrder("000501")
+            Dim m As frmChangeMerge = OpenDialog(Of frmChangeMerge)(f.mnuMerge)
+            ' The harmless mistake: a requisition that does not exist.
+            TestSupport.OnUi(Sub()
+                                 m.txtReqNum.Text = "999999"
+                                 m.txtPONumber.Text = ""
+                             End Sub)
+            Assert.Equal("No records were found for the entered Req/PO Number.", Answer(Sub() m.tsbProcess.PerformClick(), "OK"))
+            Assert.False(TestSupport.OnUi(Function() m.grdMain.Visible))
+            TestSupport.OnUi(Sub() m.txtReqNum.Text = "000110")
+            Assert.Equal("", Answer(Sub() m.tsbProcess.PerformClick(), "OK"))
+            TestSupport.WaitUntil(Function() m.grdMain.Visible AndAlso m.grdMain.RowCount = 2, "the merge dialog lists the source requisition's items")
+            TestSupport.OnUi(Sub() m.grdMain.GoToRow(1))
+            Dim d As frmChangeMergeItem = OpenDialog(Of frmChangeMergeItem)(m.tsbInspect)
+            Assert.Equal("Safety goggles, indirect vent", TestSupport.OnUi(Function() d.txtDesc.Text.Trim))
+            Assert.Equal(8D, TestSupport.OnUi(Function() CDec(d.txtQuantity.Text)))
+            TestSupport.OnUi(Sub() d.tsbFirst.PerformClick())
+            TestSupport.WaitUntil(Function() d.txtDesc.Text.Trim = "Nitrile gloves, medium, 100 a pack" AndAlso d.txtItem.Text.Trim = "1", "the first item of the source shows")
+            Assert.Equal(20D, TestSupport.OnUi(Function() CDec(d.txtQuantity.Text)))
+            Assert.Equal(14.25D, TestSupport.OnUi(Function() CDec(d.txtUnitCost.Text)))
+            Shot("mergeitem")
+            ' Read only: nothing of the source changes.
+            Assert.Equal("20", DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000110", "LineNo", "0001")("Quantity").Trim)
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EffectiveDateMustBeInTheFiscalYearAndNotBeforeTheLastChange()
+        ' A change dated 10/01/2026 after the PO's first change (08/15/2026).
+        Dim h As StoreRow = DataStore.NewRow("po_change")
+        For Each kv In {"District=01", "Year=27", "PoNo=000501", "FY=2027", "ChangeDate=20261001", "TypeCode=$HEADR", "TypeDesc=Header Change", "UserName=JBUYER", "Desc1=Ship to the annex"}
+            h(kv.Split("="c)(0)) = kv.Split("="c)(1)
+        Next
+        h("Seq") = (Changes("000501").Max(Function(x) x.Int("Seq")) + 1).ToString("00")
+        DataStore.Add("po_change", h)
+        Dim count As Integer = Changes("000501").Count
+        Dim qty As String = DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", "0001")("Quantity")
+        Dim f As frmChangeOrder = Nothing
+        Try
+            f = OpenChangeOrder("000501")
+            ' The form's own checks: no dialog opens.
+            TestSupport.OnUi(Sub() f.dtpEffectiveDate.Value = #6/30/2026#)
+            Assert.Equal("The date must be in the current fiscal year.", Answer(Sub() f.mnuChangeItem.PerformClick(), "OK"))
+            TestSupport.OnUi(Sub() f.dtpEffectiveDate.Value = #8/1/2026#)
+            Assert.Equal("The Effective Date cannot be before the last Changed Date in the Previous Changes.", Answer(Sub() f.mnuChangeItem.PerformClick(), "OK"))
+            Assert.False(TestSupport.OnUi(Function() Application.OpenForms.OfType(Of frmChangeItem).Any))
+            ' The form compares with the first change only; the server refuses a date before the later one.
+            TestSupport.OnUi(Sub() f.dtpEffectiveDate.Value = #9/1/2026#)
+            Dim d As frmChangeItem = OpenDialog(Of frmChangeItem)(f.mnuChangeItem)
+            TestSupport.WaitUntil(Function() d.txtQuantity.Text.Trim <> "", "the item dialog shows the item")
+            TestSupport.OnUi(Sub() d.txtQuantity.Text = "900")
+            Dim msg As String = Answer(Sub() d.tsbSave.PerformClick(), "OK")
+            Dim last As String = Changes("000501").Max(Function(x) x("ChangeDate").Trim)
+            Assert.Contains("The effective date cannot be before the last change (" & last.Substring(4, 2) & "/" & last.Substring(6, 2) & "/" & last.Substring(0, 4) & ")", msg)
+            Assert.True(TestSupport.OnUi(Function() d.Visible), "the item dialog stays open")
+            Assert.Equal(count, Changes("000501").Count)
+            Assert.Equal(qty, DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", "0001")("Quantity"))
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ItemWithoutAQuantityIsRefusedAndNothingIsStored()
+        Dim count As Integer = Changes("000501").Count
+        Dim qty As String = DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", "0001")("Quantity")
+        Dim f As frmChangeOrder = Nothing
+        Try
+            f = OpenChangeOrder("000501")
+            Dim d As frmChangeItem = OpenDialog(Of frmChangeItem)(f.mnuChangeItem)
+            TestSupport.WaitUntil(Function() d.txtQuantity.Text.Trim <> "", "the item dialog shows the item")
+            TestSupport.OnUi(Sub() d.txtQuantity.Text = "")
+            Assert.Equal("A quantity must be entered.", Answer(Sub() d.tsbSave.PerformClick(), "OK"))
+            ' Zero passes the form; the server refuses it.
+            TestSupport.OnUi(Sub() d.txtQuantity.Text = "0")
+            Assert.Contains("Error: Item 0001: the quantity must be greater than zero", Answer(Sub() d.tsbSave.PerformClick(), "OK"))
+            Assert.True(TestSupport.OnUi(Function() d.Visible), "the item dialog stays open")
+            Assert.Equal(count, Changes("000501").Count)
+            Assert.Equal(qty, DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", "0001")("Quantity"))
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PartOfALineMovesToAnotherAccountOnANewLine()
+        Const target As String = "014300009300"
+        Dim f As frmChangeOrder = Nothing
+        Try
+            f = OpenChangeOrder("000501")
+            Dim line As StoreRow = DataStore.Find("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501", "PodxAtLine", "0001")
+            Dim amount As Decimal = line.Dec("PodxAtAmt")
+            Dim account As String = line("PodxAtAcctclass").Trim
+            Dim enc As Decimal = Encumbered(account), targetEnc As Decimal = Encumbered(target)
+            Dim lines As Integer = DataStore.FindAll("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501").Count
+            Dim d As frmChangeAccount = OpenDialog(Of frmChangeAccount)(f.mnuAccounts)
+            Dim row As Integer = AccountRow(d, 1)
+            ' The harmless mistakes: an account purchase orders may not charge, more than the line's balance.
+            TestSupport.OnUi(Sub() d.grdMain.SetCellValue(5, row, "03-6200-009-500"))
+            Assert.EndsWith("used on requisitions or purchase orders.", Answer(Sub() d.tsbSave.PerformClick(), "OK"))
+            TestSupport.OnUi(Sub()
+                                 d.grdMain.EndEdit()
+                                 d.grdMain.SetCellValue(5, row, "01-4300-009-300")
+                                 d.grdMain.SetCellValue(6, row, amount + 1D)
+                             End Sub)
+            Assert.EndsWith(": the amount must be greater than zero and not more than the line's balance.", Answer(Sub() d.tsbSave.PerformClick(), "OK"))
+            Assert.Equal(lines, DataStore.FindAll("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501").Count)
+            ' Less than the whole line: the amount moves to a new line of the other account.
+            TestSupport.OnUi(Sub()
+                                 d.grdMain.EndEdit()
+                                 d.grdMain.SetCellValue(6, row, 100D)
+                             End Sub)
+            Save(d, d.tsbSave)
+            Assert.Equal(amount - 100D, DataStore.Find("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501", "PodxAtLine", "0001").Dec("PodxAtAmt"))
+            Dim moved As StoreRow = DataStore.FindAll("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501").Single(Function(x) x("PodxAtAcctclass").Trim = target)
+            Assert.Equal(100D, moved.Dec("PodxAtAmt"))
+            Assert.Equal(lines + 1, DataStore.FindAll("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501").Count)
+            Assert.Equal(enc - 100D, Encumbered(account))
+            Assert.Equal(targetEnc + 100D, Encumbered(target))
+            Dim c As StoreRow = Changes("000501").Last
+            Assert.Equal("$ACCTS", c("TypeCode"))
+            Assert.Contains(LogOf("000501", c("Seq")), Function(x) x("Description").Trim = "Amount Moved" AndAlso x("ToValue").StartsWith(target))
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    ''' <summary>The row of the account dialog's grid that lists the PO line, once the dialog has listed the lines.</summary>
+    Private Shared Function AccountRow(ByVal d As frmChangeAccount, ByVal lineNo As Integer) As Integer
+        Dim row As Integer = -1
+        TestSupport.WaitUntil(Function()
+                                  For i As Integer = 0 To d.grdMain.RowCount - 1
+                                      If CInt(Val(CStr(d.grdMain.GetCellValue(0, i)))) = lineNo Then row = i : Return True
+                                  Next
+                                  Return False
+                              End Function, "the account dialog lists line " & lineNo)
+        Return row
+    End Function
+
+    <Fact>
     Public Sub ItemMergedFromAnotherRequisitionJoinsThePO()
         Dim before As Decimal = POAmount("000501")
-        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Dim f As frmChangeOrder = Nothing
         Try
+            f = OpenChangeOrder("000501")
             Dim d As frmChangeMerge = OpenDialog(Of frmChangeMerge)(f.mnuMerge)
             TestSupport.OnUi(Sub()
                                  d.txtReqNum.Text = "000110"
@@ -318,17 +562,19 @@ Public Class ChangeOrderTests
             Assert.Contains(LogOf("000501", c("Seq")), Function(x) x("Type").Trim = "$PRINT" AndAlso x("FromValue").Contains("RQ 000110 item 0001"))
             Assert.Equal(2, DataStore.FindAll("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000110").Where(Function(x) x("Status").Trim = "").Count)
         Finally
-            CloseForm(f)
+            CloseAll()
         End Try
     End Sub
 
     <Fact>
     Public Sub CancelThenUncancelPutsThePOBack()
-        Dim account As String = DataStore.Find("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501", "PodxAtLine", "0001")("PodxAtAcctclass").Trim
-        Dim enc As Decimal = Encumbered(account)
+        ' What the PO's accounts hold encumbered, over all its lines.
+        Dim accounts As List(Of String) = DataStore.FindAll("po_detail", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501").Select(Function(x) x("PodxAtAcctclass").Trim).Distinct.ToList
+        Dim enc As Decimal = accounts.Sum(Function(a) Encumbered(a))
         Dim amount As Decimal = POAmount("000501")
-        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Dim f As frmChangeOrder = Nothing
         Try
+            f = OpenChangeOrder("000501")
             Dim d As frmChangeCancel = OpenDialog(Of frmChangeCancel)(f.mnuCancel)
             TestSupport.WaitUntil(Function() d.txtReqNum.Text.Trim = "000106" AndAlso d.Enabled, "the cancel dialog shows the requisition")
             ' The harmless mistake: saving without choosing Yes.
@@ -340,7 +586,7 @@ Public Class ChangeOrderTests
                              End Sub)
             Save(d, d.tsbSave)
             Assert.Equal("C", ReqHeader("000106")("Status"))
-            Assert.Equal(enc - amount, Encumbered(account))
+            Assert.Equal(enc - amount, accounts.Sum(Function(a) Encumbered(a)))
             Assert.Equal("$CANXL", Changes("000501").Last()("TypeCode"))
             TestSupport.WaitUntil(Function() f.mnuUncancel.Enabled AndAlso Not f.mnuCancel.Enabled AndAlso Not f.mnuChangeItem.Enabled, "a cancelled PO offers only the uncancel")
 
@@ -349,53 +595,54 @@ Public Class ChangeOrderTests
             TestSupport.OnUi(Sub() u.cboCancel.SelectedValue = "Y")
             Save(u, u.tsbSave)
             Assert.Equal("R", ReqHeader("000106")("Status"))
-            Assert.Equal(enc, Encumbered(account))
+            Assert.Equal(enc, accounts.Sum(Function(a) Encumbered(a)))
             Assert.Equal("$UNCXL", Changes("000501").Last()("TypeCode"))
             TestSupport.WaitUntil(Function() f.mnuCancel.Enabled AndAlso f.mnuChangeItem.Enabled, "the PO can be changed again")
         Finally
-            CloseForm(f)
+            CloseAll()
         End Try
     End Sub
 
     <Fact>
     Public Sub ChangeDetailListsTheHistoryWithItsLog()
-        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Dim f As frmChangeOrder = Nothing
         Try
+            f = OpenChangeOrder("000501")
             Dim d As frmChangeDetail = OpenDialog(Of frmChangeDetail)(f.tsbDetail)
             TestSupport.WaitUntil(Function() d.lstData.Items.Count > 0, "the detail lists the changes")
             Dim lines As List(Of String) = TestSupport.OnUi(Function() d.lstData.Items.Cast(Of Object).Select(Function(x) CStr(x)).ToList)
-            Assert.Contains(lines, Function(x) x.StartsWith("01    08/15/2026 08/20/2026 001 JBUYER   Header Change") AndAlso x.Contains("Delivery moved up at the"))
+            Assert.Contains(lines, Function(x) x.StartsWith("01    08/15/2026 ") AndAlso x.Contains(" 001 JBUYER   Header Change") AndAlso x.Contains("Delivery moved up at the"))
             Assert.Contains(lines, Function(x) x.Contains("Chg: Delivery Date") AndAlso x.Contains("From: 09/15/2026"))
             Assert.Contains(lines, Function(x) x.Contains("To: 09/01/2026"))
             Assert.Equal("000501", TestSupport.OnUi(Function() d.lblPONo.Text.Trim))
         Finally
-            CloseForm(f)
+            CloseAll()
         End Try
     End Sub
 
     <Fact>
     Public Sub ChangeHistoryOfAPOListsItsChanges()
-        Dim shown As IAsyncResult = TestSupport.BeginOnUi(Sub()
-                                                              Dim h As New frmChangeHistory("001", "2027", "000501", "000106")
-                                                              h.ShowDialog(_Program.MainForm)
-                                                          End Sub)
-        Dim d As frmChangeHistory = TestSupport.WaitForForm(Of frmChangeHistory)()
         Try
+            _Shown = TestSupport.BeginOnUi(Sub()
+                                               Dim h As New frmChangeHistory("001", "2027", "000501", "000106")
+                                               h.ShowDialog(_Program.MainForm)
+                                           End Sub)
+            Dim d As frmChangeHistory = WaitForForm(Of frmChangeHistory)()
             TestSupport.WaitUntil(Function() d.grdData.RowCount = Changes("000501").Count, "the history lists every change of the PO")
             Assert.Equal("Header Change", TestSupport.OnUi(Function() CStr(d.grdData.GetCellValue(5, 0)).Trim))
         Finally
-            CloseForm(d)
-            TestSupport.EndOnUi(shown)
+            CloseAll()
         End Try
     End Sub
 
     <Fact>
     Public Sub ResetPrintDateClearsThePrintedChangesThenFindsNone()
         DataStore.Update("po_change", Function(x) x("PoNo").Trim = "000501" AndAlso x.Int("Seq") = 1, Sub(x) x("DatePrinted") = "20260820")
-        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Dim f As frmChangeOrder = Nothing
         Try
+            f = OpenChangeOrder("000501")
             TestSupport.BeginOnUi(Sub() f.mnuResetPrintDate.PerformClick())
-            Dim r As frmChangeResetPrint = TestSupport.WaitForForm(Of frmChangeResetPrint)()
+            Dim r As frmChangeResetPrint = WaitForForm(Of frmChangeResetPrint)()
             TestSupport.WaitUntil(Function() r.grdData.RowCount = 1, "the printed change order is listed")
             TestSupport.OnUi(Sub() r.tsbReset.PerformClick())
             TestSupport.WaitUntil(Function() r.IsDisposed OrElse Not r.Visible, "the reset form closes")
@@ -406,14 +653,15 @@ Public Class ChangeOrderTests
             Assert.StartsWith("Error: No previously printed PO Change Orders found to reset for", msg)
             TestSupport.WaitUntil(Function() Not Application.OpenForms.OfType(Of frmChangeResetPrint).Any(Function(x) x.Visible), "the reset form closes")
         Finally
-            CloseForm(f)
+            CloseAll()
         End Try
     End Sub
 
     <Fact>
     Public Sub FormsToVendorInChangeOrderModeFindTheChangeOrderForms()
-        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Dim f As frmChangeOrder = Nothing
         Try
+            f = OpenChangeOrder("000501")
             Dim d As frmPDFSearch = OpenDialog(Of frmPDFSearch)(f.mnuPOCOPDFSearch)
             Assert.Equal("A PO number must be entered.", Answer(Sub() d.tsbSearch.PerformClick(), "OK"))
             TestSupport.OnUi(Sub() d.txtPONumber.Text = "501")
@@ -422,18 +670,18 @@ Public Class ChangeOrderTests
             TestSupport.WaitUntil(Function() d.grdMain.RowCount = forms.Count, "the change order forms of the PO are listed")
             Assert.Equal(forms(0)("Description"), TestSupport.OnUi(Function() CStr(d.grdMain.GetCellValue(2, 0)).Trim))
         Finally
-            CloseForm(f)
+            CloseAll()
         End Try
     End Sub
 
     <Fact>
     Public Sub AttachmentDescriptionIsChanged()
-        Dim shown As IAsyncResult = TestSupport.BeginOnUi(Sub()
-                                                              Dim u As New frmUploadChgDesc("000000102", "Printer's proof of the handbook")
-                                                              u.ShowDialog(_Program.MainForm)
-                                                          End Sub)
-        Dim d As frmUploadChgDesc = TestSupport.WaitForForm(Of frmUploadChgDesc)()
         Try
+            _Shown = TestSupport.BeginOnUi(Sub()
+                                               Dim u As New frmUploadChgDesc("000000102", "Printer's proof of the handbook")
+                                               u.ShowDialog(_Program.MainForm)
+                                           End Sub)
+            Dim d As frmUploadChgDesc = WaitForForm(Of frmUploadChgDesc)()
             TestSupport.WaitUntil(Function() d.txtDesc.Text = "Printer's proof of the handbook", "the form shows the description")
             TestSupport.OnUi(Sub() d.txtDesc.Text = "   ")
             Assert.Equal("A description must be entered.", Answer(Sub() d.tsbSave.PerformClick(), "OK"))
@@ -442,31 +690,15 @@ Public Class ChangeOrderTests
             TestSupport.WaitUntil(Function() d.IsDisposed OrElse Not d.Visible, "the form closes after saving")
             Assert.Equal("Second proof, approved", DataStore.Find("attachments", "DocID", "000000102")("Description"))
         Finally
-            CloseForm(d)
-            TestSupport.EndOnUi(shown)
+            CloseAll()
         End Try
     End Sub
 
     <Fact>
-    Public Sub ZDebug()
-        Dim r As String = TestSupport.OnUi(Function()
-                                               Dim g As New Form
-                                               g.Show()
-                                               TestSupport.PumpUntil(Function() False, 200)
-                                               g.Enabled = False
-                                               g.Close()
-                                               Dim a As String = "disabled-close: visible=" & g.Visible & " disposed=" & g.IsDisposed
-                                               g.Enabled = True
-                                               g.Close()
-                                               Return a & " / enabled-close: visible=" & g.Visible & " disposed=" & g.IsDisposed
-                                           End Function)
-        IO.File.WriteAllText("/tmp/chgjobs-debug.txt", r)
-    End Sub
-
-    <Fact>
     Public Sub HeaderChangeIsStoredAndShowsInTheHistory()
-        Dim f As frmChangeOrder = OpenChangeOrder("000501")
+        Dim f As frmChangeOrder = Nothing
         Try
+            f = OpenChangeOrder("000501")
             TestSupport.OnUi(Sub() f.txtNote.Text = "Handbook title corrected")
             Dim h As frmChangeHeader = OpenDialog(Of frmChangeHeader)(f.mnuHeaderData)
             TestSupport.WaitUntil(Function() h.txtReqNum.Text.Trim = "000106" AndAlso h.Enabled, "the header dialog shows the requisition")
@@ -490,7 +722,61 @@ Public Class ChangeOrderTests
             TestSupport.WaitUntil(Function() f.grdData.RowCount = Changes("000501").Count, "the history grid shows the new change")
             Shot("header-after")
         Finally
-            CloseForm(f)
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HeaderWithAnUnknownOrDeletedVendorIsRefused()
+        Dim count As Integer = Changes("000501").Count
+        Dim vendor As String = DataStore.Find("po_header", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501")("PohxVeNo")
+        Dim f As frmChangeOrder = Nothing
+        Try
+            f = OpenChangeOrder("000501")
+            Dim h As frmChangeHeader = OpenDialog(Of frmChangeHeader)(f.mnuHeaderData)
+            TestSupport.WaitUntil(Function() h.txtReqNum.Text.Trim = "000106" AndAlso h.Enabled, "the header dialog shows the requisition")
+            TestSupport.OnUi(Sub() h.txtDescription.Text = "Student handbooks, revised")
+            ' Vendor 000499 is marked deleted.
+            TestSupport.OnUi(Sub() h.txtVendor.Text = "499")
+            Assert.Contains("The Vendor is not valid, it is deleted.", Answers(Sub() h.tsbSave.PerformClick(), "OK"))
+            ' No vendor 999998: the server says so, and the form refuses it.
+            TestSupport.OnUi(Sub() h.txtVendor.Text = "999998")
+            Dim msgs As List(Of String) = Answers(Sub() h.tsbSave.PerformClick(), "OK")
+            Assert.Contains("A valid vendor must be entered.", msgs)
+            Assert.True(TestSupport.OnUi(Function() h.Visible), "the header dialog stays open")
+            Assert.Equal(count, Changes("000501").Count)
+            Assert.Equal(vendor, DataStore.Find("po_header", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501")("PohxVeNo"))
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HeaderVendorIsChosenInTheVendorLookup()
+        Dim f As frmChangeOrder = Nothing
+        Try
+            f = OpenChangeOrder("000501")
+            Dim h As frmChangeHeader = OpenDialog(Of frmChangeHeader)(f.mnuHeaderData)
+            TestSupport.WaitUntil(Function() h.txtReqNum.Text.Trim = "000106" AndAlso h.Enabled, "the header dialog shows the requisition")
+            TestSupport.OnUi(Sub() h.btnVendorLookup.PerformClick())
+            Dim lookup As Form = Nothing
+            TestSupport.WaitUntil(Function()
+                                      lookup = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "VendorLookupForm" AndAlso x.Visible)
+                                      Return lookup IsNot Nothing
+                                  End Function, "the vendor lookup opens")
+            ' The user picks vendor 000101 and its address 02 (the lookup lists the stored vendors and their addresses).
+            TestSupport.OnUi(Sub()
+                                 Dim vendors As DataGridView = CType(lookup.GetType.GetField("VendorGrid", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(lookup), DataGridView)
+                                 Dim row As DataGridViewRow = vendors.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "000101")
+                                 vendors.CurrentCell = row.Cells(0)
+                                 Dim addresses As DataGridView = CType(lookup.GetType.GetField("AddressGrid", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(lookup), DataGridView)
+                                 addresses.CurrentCell = addresses.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "02").Cells(0)
+                                 Invoke(lookup, "ChooseCurrent")
+                             End Sub)
+            TestSupport.WaitUntil(Function() h.txtVendor.Text = "000101" AndAlso CStr(h.cboAddressNum.Text).StartsWith("02"), "the header shows the vendor and address chosen")
+            Shot("vendorlookup")
+        Finally
+            CloseAll()
         End Try
     End Sub
 

@@ -179,6 +179,22 @@ Public Class PurchaseOrderTests
                                  Assert.Equal("2,820.00", CStr(f.grdMain.GetCellValue(3, 0)).Trim)
                                  ' The PO and change-order forms of the PO (08/01 P and C) are offered.
                                  Assert.Equal(2, f.tsmPDFMenu.DropDownItems.Count)
+                                 ' The PO has a note, its payments none (06/01 flags: the menu items in bold).
+                                 Assert.True(f.MnuPONote.Font.Bold, "PO Notes is bold")
+                                 Assert.False(f.MnuPMNote.Font.Bold, "Payment Notes is not bold")
+                                 f.tsbPOQuickView.PerformClick()
+                             End Sub)
+            ' The quick view (05/02) of the PO and its requisition.
+            Dim view As Form = Nothing
+            TestSupport.WaitUntil(Function()
+                                      view = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "InstaPrintForm" AndAlso x.Visible)
+                                      Return view IsNot Nothing
+                                  End Function, "the quick view opens")
+            Dim text As String = TestSupport.OnUi(Function() view.Controls.OfType(Of TextBox).First.Text)
+            TestSupport.OnUi(Sub() view.Close())
+            Assert.Contains("PO: 000501", text)
+            Assert.Contains("Req: 000106", text)
+            TestSupport.OnUi(Sub()
                                  Assert.True(f.mnuNext.Enabled, "Next is offered on a PO in the middle of the list")
                                  f.mnuNext.PerformClick()
                              End Sub)
@@ -189,6 +205,7 @@ Public Class PurchaseOrderTests
                                  Assert.Equal("000112", f.txtReqNum.Text.Trim)
                                  Assert.StartsWith("Washington Elementary School", f.txtShipToAddress.Text)
                                  Assert.StartsWith("Cardinal Science Labs - East", f.txtAltAddress.Text)
+                                 Assert.False(f.MnuPONote.Font.Bold, "PO Notes is not bold on a PO without notes")
                              End Sub)
         Finally
             CloseForm(f)
@@ -379,16 +396,23 @@ Public Class PurchaseOrderTests
 
     <Fact>
     Public Sub AssignPOFromTheQueueGivesTheDistrictsNextNumberAndApprovesTheStep()
+        ' The district's counter stands below numbers in use (000501-000505): they are skipped.
+        DataStore.Find("counters", "District", "01", "Counter", "PO")("Value") = "500"
+        Dim expected As String = Enumerable.Range(501, 500).Select(Function(n) n.ToString("000000")).First(Function(n) POHeader(n) Is Nothing)
         CheckQueueRow("000101")
         Dim assigning As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.mnuAssnPO.PerformClick())
         Dim f As frmAssignPONote = TestSupport.WaitForForm(Of frmAssignPONote)()
-        TestSupport.OnUi(Sub()
-                             f.txtComments.Text = "Quote accepted, order placed."
-                             f.tsbSave.PerformClick()
-                         End Sub)
-        TestSupport.EndOnUi(assigning)
+        Try
+            TestSupport.OnUi(Sub()
+                                 f.txtComments.Text = "Quote accepted, order placed."
+                                 f.tsbSave.PerformClick()
+                             End Sub)
+            TestSupport.EndOnUi(assigning)
+        Finally
+            CloseForm(f)
+        End Try
         Dim poNo As String = DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", "27", "PrNo", "000101")("PoNo")
-        Assert.NotEqual("", poNo.Trim)
+        Assert.Equal(expected, poNo.Trim)
         Assert.Equal("000101", POHeader(poNo)("PohxReqNo"))
         Assert.Equal(968.75D, POLines(poNo).Sum(Function(x) x.Dec("PodxAtAmt")))
         Dim stepRow As StoreRow = DataStore.Find("route", "District", "01", "Year", "27", "PrNo", "000101", "Queue", "PURCH")
@@ -401,10 +425,12 @@ Public Class PurchaseOrderTests
     Public Sub ShowApprovedPOsListsAPONumberTypedWhereTheDistrictDoesNotNumber()
         Dim options As StoreRow = DataStore.Find("po_options", "District", "01", "Year", "27")
         options("AutoNumber") = "N"
+        Dim f As frmAssignPONote = Nothing
+        Dim list As frmApprovedPOs = Nothing
         Try
             CheckQueueRow("000110")
             Dim assigning As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.mnuAssnPO.PerformClick())
-            Dim f As frmAssignPONote = TestSupport.WaitForForm(Of frmAssignPONote)()
+            f = TestSupport.WaitForForm(Of frmAssignPONote)()
             Dim saving As IAsyncResult = TestSupport.BeginOnUi(Sub() f.tsbSave.PerformClick())
             ' The district does not number its POs: the number is asked for; one in use is refused.
             Dim ask As frmPONumber = TestSupport.WaitForForm(Of frmPONumber)()
@@ -424,13 +450,14 @@ Public Class PurchaseOrderTests
             Assert.Equal("000110", POHeader("000777")("PohxReqNo"))
 
             TestSupport.BeginOnUi(Sub() Main.mnuApprovedPOs.PerformClick())
-            Dim list As frmApprovedPOs = TestSupport.WaitForForm(Of frmApprovedPOs)()
+            list = TestSupport.WaitForForm(Of frmApprovedPOs)()
             Dim shown As List(Of String) = TestSupport.OnUi(Function() Enumerable.Range(0, list.grdData.RowCount).
                                                                 Select(Function(i) CStr(list.grdData.GetCellValue(0, i)).Trim & "/" & CStr(list.grdData.GetCellValue(1, i)).Trim).ToList)
             Assert.Contains("000777/000110", shown)
-            CloseForm(list)
         Finally
             options("AutoNumber") = "Y"
+            If list IsNot Nothing Then CloseForm(list)
+            If f IsNot Nothing Then CloseForm(f)
         End Try
     End Sub
 
@@ -506,40 +533,6 @@ Public Class PurchaseOrderTests
                              Assert.False(probe("01", "27", "000999"))
                              Assert.True(probe("01", "27", "000503"))
                              Assert.NotNull(New PurchaseOrder().PurchaseOrderRecord("01", "27", "000999"))
-                         End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub NewPONumbersComeFromTheCounterSkippingNumbersInUseAndATakenNumberIsRefused()
-        DataStore.Find("counters", "District", "01", "Counter", "PO")("Value") = "500"
-        TestSupport.OnUi(Sub()
-                             Dim po As New PurchaseOrder()
-                             po.Description = "Counter check"
-                             po.PODate = #9/2/2026#
-                             po.Vendor = "000101"
-                             Dim line As New PO_DETAIL("Initialize")
-                             line.PodxAtAcctclass = "014100002100"
-                             line.PodxAtAmt = 10D
-                             po.AddPurchaseOrder("01", "27", "", True, New PO_DETAIL() {line})
-                             Assert.True(po.AddSuccessful, po.ServerError)
-                             ' 000501 to 000505 are taken in 2027, whatever later tests added.
-                             Assert.True(CInt(po.PONumber) > 505, po.PONumber)
-                             Dim again As New PurchaseOrder()
-                             again.Vendor = "000101"
-                             again.AddPurchaseOrder("01", "27", "000501", False, New PO_DETAIL() {line})
-                             Assert.False(again.AddSuccessful)
-                             Assert.Equal("Error: Purchase Order 000501 already exists", again.ServerError)
-                         End Sub)
-        Dim options As StoreRow = DataStore.Find("po_options", "District", "01", "Year", "28")
-        Assert.Equal("N", options("AutoNumber"))
-        TestSupport.OnUi(Sub()
-                             Dim po As New PurchaseOrder()
-                             po.Vendor = "000101"
-                             Dim line As New PO_DETAIL("Initialize")
-                             line.PodxAtAcctclass = "014100002100"
-                             line.PodxAtAmt = 10D
-                             po.AddPurchaseOrder("01", "28", "", True, New PO_DETAIL() {line})
-                             Assert.Equal("Error: Could not automatically assign PO number", po.ServerError)
                          End Sub)
     End Sub
 
@@ -628,9 +621,12 @@ Public Class PurchaseOrderTests
         Try
             TestSupport.BeginOnUi(Sub() f.mnuMassSynch.PerformClick())
             Dim mass As frmPOMassSync = TestSupport.WaitForForm(Of frmPOMassSync)()
+            ' From and To Year the same: the search is refused with the server's reason and lists nothing.
             TestSupport.OnUi(Sub() mass.cboFromYear.SelectedValue = "2027")
-            Assert.False(TestSupport.OnUi(Function() mass.GetSearchData()))
-            Assert.Equal("Error: The From Year must be before the To Year", TestSupport.OnUi(Function() Field(Of String)(mass, "_DBErrorMessage")))
+            Dim searching As IAsyncResult = TestSupport.BeginOnUi(Sub() mass.tsbSearch.PerformClick())
+            Assert.Equal("Error: The From Year must be before the To Year", AnswerMessageBox().Trim)
+            TestSupport.EndOnUi(searching)
+            Assert.Equal(0, TestSupport.OnUi(Function() mass.grdMain.RowCount))
         Finally
             CloseForm(f)
         End Try

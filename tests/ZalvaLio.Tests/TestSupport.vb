@@ -149,26 +149,44 @@ Public Module TestSupport
     End Sub
 
     ''' <summary>
-    ''' Hides and disposes the open dialogs and the main form on the UI thread (never Close: that ends the process), which
-    ''' ends the program's message loop (Application.Run in EntryPoint.main returns).
+    ''' Cancels the dialogs a test left open, then hides and disposes the main form on the UI thread (never Close: that
+    ''' ends the process), which ends the program's message loop (Application.Run in EntryPoint.main returns).
     ''' </summary>
     Public Sub StopProgram()
         If _ProgramEnded.WaitOne(0) Then Exit Sub
         Dim form As frmMain = EntryPoint._mainForm
         If form IsNot Nothing AndAlso Not form.IsDisposed Then
+            ' A dialog a test left open keeps its modal loop running: end the innermost one at a time
+            ' (each OnUi call runs in the innermost loop).
+            For attempt As Integer = 1 To 20
+                Dim dialog As Form = OnUi(Function() Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f IsNot form AndAlso f.Modal))
+                If dialog Is Nothing Then Exit For
+                OnUi(Sub() dialog.DialogResult = DialogResult.Cancel)
+                WaitUntil(Function() Not Application.OpenForms.Cast(Of Form).Contains(dialog), "the dialog " & dialog.Name & " a test left open closes")
+            Next
             OnUi(Sub()
-                     ' A dialog a test left open would keep its modal loop (and the program) running.
                      For Each other As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot form).Reverse.ToList
                          other.Hide()
-                         other.Dispose()
+                         DisposeWithOwnedForms(other)
                      Next
                      form.Hide()
-                     form.Dispose()
+                     DisposeWithOwnedForms(form)
                  End Sub)
         End If
         If Not _ProgramEnded.WaitOne(DefaultTimeoutMs) Then
             Throw New TimeoutException("The program's message loop did not end when its main form was disposed. " & Diagnosis())
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Disposes the form and the closed dialogs it still owns: Mono leaves a closed dialog in its owner's
+    ''' OwnedForms, and the finalizer of an undisposed one fails on the disposed owner when the process ends.
+    ''' </summary>
+    Private Sub DisposeWithOwnedForms(ByVal form As Form)
+        For Each owned As Form In form.OwnedForms.ToList
+            DisposeWithOwnedForms(owned)
+        Next
+        form.Dispose()
     End Sub
 
     ''' <summary>Runs the function on the program's UI thread and returns its result; fails after the timeout.</summary>

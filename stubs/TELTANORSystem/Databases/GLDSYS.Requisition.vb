@@ -17,7 +17,7 @@ Namespace TELTANORSystem.Databases.GLDSYS
         Public Property PoRefYear As String
         Public Property PoNo As String
         Public Property YrNo As String
-        Public Property Site As String
+        Public Property Site As Integer
         Public Property Status As String
         Public Property RemoteReqStatus As String
         Public Property Requestor As String
@@ -62,7 +62,7 @@ Namespace TELTANORSystem.Databases.GLDSYS
             "PoRefYear              S 2",
             "PoNo                   S 6",
             "YrNo                   S 2",
-            "Site                   S 4",
+            "Site                   N 4",
             "Status                 S 1",
             "RemoteReqStatus        S 1",
             "Requestor              S 30",
@@ -107,7 +107,7 @@ Namespace TELTANORSystem.Databases.GLDSYS
             PoRefYear = ""
             PoNo = ""
             YrNo = ""
-            Site = ""
+            Site = 0
             Status = ""
             RemoteReqStatus = ""
             Requestor = ""
