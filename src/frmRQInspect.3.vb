@@ -364,7 +364,6 @@ Partial Public Class frmRQInspect
 	End Sub
 
 	Private Sub mnuItems_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuItems.Click, tsbItems.Click
-		System.Console.Error.WriteLine("DBG items click cursor=" & Me.Cursor.ToString)
 		If Me.Cursor = Cursors.WaitCursor Then Exit Sub
 		Try
 			Me.Cursor = Cursors.WaitCursor

@@ -257,10 +257,8 @@ Partial Public Class frmRQInspect
             End If
             '*** Display item screen
 
-            System.Console.Error.WriteLine("DBG show item")
             _frmRQItem.ShowDialog(Me)
         Catch excp As Exception
-            System.Console.Error.WriteLine("DBG " & excp.ToString)
 
         End Try
 

@@ -193,8 +193,12 @@ Public Class ChangeOrderTests
         Return DataStore.FindAll("po_change_log", "District", "01", "Year", "27", "PoNo", poNo, "Seq", seq)
     End Function
 
+    ''' <summary>A screenshot of the display for a reader (/tmp/chgjobs-NAME.png); none where imagemagick's import is missing.</summary>
     Private Shared Sub Shot(ByVal name As String)
-        Shell("import -window root /tmp/chgjobs-" & name & ".png", AppWinStyle.Hide, True)
+        Try
+            Shell("import -window root /tmp/chgjobs-" & name & ".png", AppWinStyle.Hide, True)
+        Catch ex As Exception
+        End Try
     End Sub
 #End Region
 

@@ -10,20 +10,72 @@ Imports TELTANORSystem.TELTANORNetBase
 Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
 
 Public Class RequisitionTests
-    Implements IClassFixture(Of ProgramFixture)
+    Implements IClassFixture(Of ProgramFixture), IDisposable
 
     Private ReadOnly _Program As ProgramFixture
 
     Public Sub New(ByVal program As ProgramFixture)
         _Program = program
-        ' Each test starts on the user's own queue of the current year.
         TestSupport.OnUi(Sub()
+                             ' The PO type and buyer tables are the process's (modGlobal): after some classes that
+                             ' ran before (seen after MainWindowTests and ChangeOrderTests) the PO type table holds
+                             ' only the blank row and type 01 even though the program was started anew, and a new
+                             ' requisition's PO type combo is then empty. Filled again from the master file read.
+                             For Each table As DataTable In {modGlobal._dtM_PO_Type, modGlobal._dtM_Buyer_Master}
+                                 table.DefaultView.Sort = ""
+                                 table.Reset()
+                             Next
+                             Invoke(Main, "LoadMFIntoDataSet")
+                             ' Each test starts on the user's own queue of the current year.
                              Main.tsbQueueMgt.PerformClick()
                              Main.tsbRefresh.PerformClick()
                          End Sub)
     End Sub
 
+    ''' <summary>
+    ''' After each test, also one that failed half way: ends the dialogs and message boxes it left open
+    ''' (innermost first; a message box is answered No, so a form asking to save closes unsaved) and
+    ''' disposes the closed ones, so that the next test (and the next class) starts on the main window alone.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Dim sw As Stopwatch = Stopwatch.StartNew
+        Do
+            Dim top As Form = TestSupport.OnUi(Function() Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f IsNot Main AndAlso f.Visible))
+            If top Is Nothing Then Exit Do
+            If sw.ElapsedMilliseconds > TestSupport.DefaultTimeoutMs Then Throw New TimeoutException("The test left " & top.GetType.Name & " """ & top.Text & """ open.")
+            ' Begun, not waited for: closing a form may ask first (a message box of its own modal loop).
+            TestSupport.BeginOnUi(Sub()
+                                      If top.GetType.Name = "MessageBoxForm" Then
+                                          top.DialogResult = DialogResult.No
+                                      ElseIf top.Modal Then
+                                          top.DialogResult = DialogResult.Cancel
+                                      Else
+                                          top.Close()
+                                      End If
+                                  End Sub)
+            Dim sw2 As Stopwatch = Stopwatch.StartNew
+            While sw2.ElapsedMilliseconds < 2000 AndAlso TestSupport.OnUi(Function() top.Visible AndAlso Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f IsNot Main AndAlso f.Visible) Is top)
+                Threading.Thread.Sleep(20)
+            End While
+        Loop
+        TestSupport.OnUi(Sub()
+                             For Each closed As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot Main AndAlso Not f.Visible).Reverse.ToList
+                                 closed.Dispose()
+                             Next
+                             DisposeOwnedForms(Main)
+                         End Sub)
+        TestSupport.WaitUntil(Function() Main.Cursor IsNot Cursors.WaitCursor AndAlso Not modGlobal._IsProcessing, "the main window is idle")
+    End Sub
+
 #Region "Helpers"
+    ''' <summary>Disposes the closed dialogs the form owns, theirs first (Mono keeps them in OwnedForms; the finalizer fails on them).</summary>
+    Private Shared Sub DisposeOwnedForms(ByVal form As Form)
+        For Each owned As Form In form.OwnedForms.ToList
+            DisposeOwnedForms(owned)
+            If Not owned.IsDisposed Then owned.Dispose()
+        Next
+    End Sub
+
     Private ReadOnly Property Main As frmMain
         Get
             Return _Program.MainForm
@@ -104,7 +156,10 @@ Public Class RequisitionTests
     ''' fails on an owned form once the test domain unloads).
     ''' </summary>
     Private Shared Sub DisposeClosed(ByVal dialog As Form)
-        TestSupport.OnUi(Sub() If Not dialog.IsDisposed Then dialog.Dispose())
+        TestSupport.OnUi(Sub()
+                             DisposeOwnedForms(dialog)
+                             If Not dialog.IsDisposed Then dialog.Dispose()
+                         End Sub)
     End Sub
 
     ''' <summary>Closes the inspect form and waits for the Inspect that opened it to end.</summary>
@@ -635,6 +690,245 @@ Public Class RequisitionTests
         End Try
         Assert.Equal({"02", "004417"}, {Header("000106")("WarehouseNo").Trim, Header("000106")("SoNo").Trim})
     End Sub
+    <Fact>
+    Public Sub BudgetActionShowsTheStoredActionAndStoresTheNewOneOnceItHasAReason()
+        ' A copy of 000103 with its budget action (approved, po_req_action.tsv).
+        NewRequisition("000307", "000103", "")
+        Dim seeded As StoreRow = DataStore.NewRow("po_req_action")
+        For Each column As String In {"RefDist", "RefYear", "Kind", "Flag", "ActionDate", "Text", "UserName"}
+            seeded(column) = DataStore.Find("po_req_action", "RefYear", "27", "PrNo", "000103", "Kind", "BU")(column)
+        Next
+        seeded("PrNo") = "000307"
+        DataStore.Add("po_req_action", seeded)
+        UseProfile(2)
+        Try
+            Dim showing As IAsyncResult = Nothing
+            Dim form As frmRQInspect = OpenFromSearch("000307", showing)
+            Dim updating As IAsyncResult = TestSupport.BeginOnUi(Sub() form.mnuBudgetAction.PerformClick())
+            Dim dialog As frmRQBudgetUpdate = TestSupport.WaitForForm(Of frmRQBudgetUpdate)()
+            TestSupport.WaitUntil(Function() dialog.Enabled AndAlso Not modGlobal._IsProcessing, "the budget action dialog has read the stored action")
+            ' The budget action stored for 000103 (po_req_action.tsv).
+            Assert.Equal({"A", "Technology bond funds", "BOFFICE"}, TestSupport.OnUi(Function() {CStr(dialog.cboBudgetAction.SelectedValue), dialog.txtActionReason.Text.Trim, dialog.txtApprovalPerson.Text.Trim}))
+            TestSupport.BeginOnUi(Sub()
+                                      dialog.cboBudgetAction.SelectedValue = "U"
+                                      dialog.txtActionReason.Text = ""
+                                      dialog.btnOK.PerformClick()
+                                  End Sub)
+            Assert.Equal("The Budget Action Reason must have an entry.", AnswerMessageBox())
+            TestSupport.BeginOnUi(Sub()
+                                      dialog.txtActionReason.Text = "Bond funds spent"
+                                      dialog.btnOK.PerformClick()
+                                  End Sub)
+            Assert.Equal("Budget Action Update Successful.", AnswerMessageBox())
+            TestSupport.EndOnUi(updating)
+            CloseInspect(form, showing)
+        Finally
+            UseProfile(1)
+        End Try
+        Dim a As StoreRow = DataStore.Find("po_req_action", "RefYear", "27", "PrNo", "000307", "Kind", "BU")
+        Assert.Equal({"U", "20260903", "Bond funds spent", "BOFFICE"}, {a("Flag"), a("ActionDate"), a("Text"), a("UserName")})
+        Assert.Equal("U", Header("000307")("HoldBudFlag").Trim)
+    End Sub
+
+    <Fact>
+    Public Sub CopyOnTheInspectFormAddsTheCopyUnderTheNextNumber()
+        ' Copy needs a routing group of the user's: the remote administrator's profile (3) routes.
+        UseProfile(3)
+        Dim added As String
+        Try
+            Dim showing As IAsyncResult = Nothing
+            Dim form As frmRQInspect = OpenFromSearch("000102", showing)
+            Assert.True(TestSupport.OnUi(Function() form.mnuCopy.Enabled))
+            TestSupport.OnUi(Sub() form.mnuCopy.PerformClick())
+            TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing, "the copy is made")
+            Assert.Equal("*New*", TestSupport.OnUi(Function() form.txtReqNum.Text))
+            Assert.Equal(DATA_FORM_MODE.ADD_MODE, TestSupport.OnUi(Function() form.Mode))
+            Dim saving As IAsyncResult = TestSupport.BeginOnUi(Sub() form.tsbSave.PerformClick())
+            added = AnswerMessageBox()
+            TestSupport.EndOnUi(saving)
+            CloseInspect(form, showing)
+        Finally
+            UseProfile(1)
+        End Try
+
+        ' "Requisition Number nnnnnn has been added." (a remote entry user's, without PO)
+        Assert.Matches("^Requisition Number \d{6} has been added\.$", added)
+        Dim prNo As String = Mid(added, 20, 6)
+        Assert.Equal(CInt(prNo), DataStore.Find("counters", "District", "01", "Counter", "REQ").Int("Value"))
+        Dim h As StoreRow = Header(prNo)
+        Assert.Equal({"000102", Header("000102")("BoardDesc").Trim}, {h("CreatedFromReqNo").Trim, h("BoardDesc").Trim})
+        Assert.Equal(DataStore.FindAll("po_req_item", "RefYear", "27", "PrNo", "000102").Count, DataStore.FindAll("po_req_item", "RefYear", "27", "PrNo", prNo).Count)
+    End Sub
+
+    <Fact>
+    Public Sub CopyRequisitionEditFirstOpensTheCopyInTheAddFormUnsaved()
+        Dim counter As Integer = DataStore.Find("counters", "District", "01", "Counter", "REQ").Int("Value")
+        Dim copying As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.mnuCopyReq.PerformClick())
+        Dim copy As frmCopyReq = TestSupport.WaitForForm(Of frmCopyReq)()
+        TestSupport.OnUi(Sub()
+                             copy.txtReqNum.Text = "000105"
+                             copy.tsbProcess.PerformClick()
+                         End Sub)
+        TestSupport.BeginOnUi(Sub() copy.tsbReturn.PerformClick())
+        Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
+        TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form shows the copy")
+        Assert.Equal("Football helmets and pads", TestSupport.OnUi(Function() form.txtDescription.Text.Trim))
+        Assert.Equal(DATA_FORM_MODE.ADD_MODE, TestSupport.OnUi(Function() form.Mode))
+        CloseInspect(form, copying)
+        ' Nothing is stored until the copy is saved.
+        Assert.Equal(counter, DataStore.Find("counters", "District", "01", "Counter", "REQ").Int("Value"))
+    End Sub
+
+    <Fact>
+    Public Sub ItemPreviewListsTheItemsAndFiltersThemByDescription()
+        Dim showing As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenFromSearch("000101", showing)
+        TestSupport.OnUi(Sub() form.mnuItemPreview.PerformClick())
+        Dim preview As frmRQItemPreview = TestSupport.WaitForForm(Of frmRQItemPreview)()
+        Assert.Equal(2, TestSupport.OnUi(Function() preview.grdMain.RowCount))
+        TestSupport.OnUi(Sub() preview.txtDesc.Text = "crayons")
+        Assert.Equal(1, TestSupport.OnUi(Function() preview.grdMain.RowCount))
+        TestSupport.OnUi(Sub() preview.btnClear.PerformClick())
+        Assert.Equal(2, TestSupport.OnUi(Function() preview.grdMain.RowCount))
+        TestSupport.OnUi(Sub() preview.tsbClose.PerformClick())
+        DisposeClosed(preview)
+        CloseInspect(form, showing)
+    End Sub
+
+    <Fact>
+    Public Sub ARemoteUserMayEnterOnlyTheSitesOfItsSiteTable()
+        ' The remote administrator's profile (3); JBUYER's site table (usersec PXSITE): 0001, 0002, 0003.
+        UseProfile(3)
+        Try
+            Dim showing As IAsyncResult = Nothing
+            Dim form As frmRQInspect = OpenFromSearch("000102", showing)
+            TestSupport.OnUi(Sub() form.tsbChange.PerformClick())
+            Dim refused As New System.ComponentModel.CancelEventArgs
+            TestSupport.BeginOnUi(Sub()
+                                      form.txtSite.Text = "7"
+                                      Invoke(form, "txtSite_Validating", form.txtSite, refused)
+                                  End Sub)
+            Assert.Equal("This site is invalid for you.", AnswerMessageBox())
+            TestSupport.WaitUntil(Function() form.Enabled, "the site check ends")
+            Assert.True(refused.Cancel)
+            Dim taken As New System.ComponentModel.CancelEventArgs
+            TestSupport.OnUi(Sub()
+                                 form.txtSite.Text = "2"
+                                 Invoke(form, "txtSite_Validating", form.txtSite, taken)
+                             End Sub)
+            Assert.False(taken.Cancel)
+            Assert.Equal({"0002", "0002"}, TestSupport.OnUi(Function() {form.txtSite.Text, CStr(form.cboSite.SelectedValue)}))
+            CloseInspect(form, showing)
+        Finally
+            UseProfile(1)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub APONumberGivenByHandOnANewRequisitionMustBeFree()
+        Dim adding As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.tsbAdd.PerformClick())
+        Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
+        TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form is ready")
+        ' The district numbers its POs; the override lets the user give one (PO 000501 is taken).
+        Dim e As New System.ComponentModel.CancelEventArgs
+        TestSupport.BeginOnUi(Sub()
+                                  form.chkPOOverride.Checked = True
+                                  form.txtPONumber.Text = "501"
+                                  Invoke(form, "txtPONumber_Validating", form.txtPONumber, e)
+                              End Sub)
+        Assert.Equal("The entered PO Number is not valid.", AnswerMessageBox())
+        TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing, "the PO check ends")
+        Assert.True(e.Cancel)
+        Dim free As New System.ComponentModel.CancelEventArgs
+        TestSupport.OnUi(Sub()
+                             form.txtPONumber.Text = "999"
+                             Invoke(form, "txtPONumber_Validating", form.txtPONumber, free)
+                         End Sub)
+        Assert.False(free.Cancel)
+        Assert.Equal("000999", TestSupport.OnUi(Function() form.txtPONumber.Text))
+        CloseInspect(form, adding)
+    End Sub
+
+    <Fact>
+    Public Sub RQNotesOpenOnTheRequisitionsStoredNotes()
+        Dim showing As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenFromSearch("000102", showing)
+        Dim noting As IAsyncResult = TestSupport.BeginOnUi(Sub() form.MnuRQNote.PerformClick())
+        Dim notes As frmNotes = TestSupport.WaitForForm(Of frmNotes)()
+        ' One note of PSMITH's on 000102 (d_notepad.tsv).
+        TestSupport.WaitUntil(Function() notes.grdNotes.RowCount = 1 AndAlso Not modGlobal._IsProcessing, "the notes of 000102 are listed")
+        TestSupport.OnUi(Sub() notes.tsbClose.PerformClick())
+        TestSupport.EndOnUi(noting)
+        DisposeClosed(notes)
+        CloseInspect(form, showing)
+    End Sub
+
+    <Fact>
+    Public Sub AnItemAddedThenCancelledOnTheItemFormIsDroppedAgain()
+        NewRequisition("000308", "000101", "")
+        Dim showing As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenFromSearch("000308", showing)
+        Dim req As Requisition = TestSupport.OnUi(Function() Field(Of Requisition)(form, "CurrentReq"))
+        TestSupport.OnUi(Sub() form.tsbChange.PerformClick())
+        Dim items As IAsyncResult = TestSupport.BeginOnUi(Sub() form.tsbItems.PerformClick())
+        Dim item As frmRQItem = TestSupport.WaitForForm(Of frmRQItem)()
+        TestSupport.WaitUntil(Function() item.Enabled AndAlso Not modGlobal._IsProcessing, "the item form is ready")
+        Assert.Equal(2, req.ItemCount)
+        TestSupport.OnUi(Sub() item.tsbAdd.PerformClick())
+        Assert.Equal(3, TestSupport.OnUi(Function() req.ItemCount))
+        TestSupport.OnUi(Sub() item.tsbCancel.PerformClick())
+        Assert.Equal(2, TestSupport.OnUi(Function() req.ItemCount))
+        ' Closed without saving (a question to save is answered No).
+        TestSupport.BeginOnUi(Sub() item.tsbMain.PerformClick())
+        Do
+            TestSupport.WaitUntil(Function() items.IsCompleted OrElse Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible),
+                                  "the item form closes or asks")
+            If items.IsCompleted Then Exit Do
+            AnswerMessageBox(DialogResult.No)
+        Loop
+        TestSupport.EndOnUi(items)
+        DisposeClosed(item)
+        CloseInspect(form, showing)
+        Assert.Equal({"0001", "0002"}, DataStore.FindAll("po_req_item", "RefYear", "27", "PrNo", "000308").Select(Function(r) r("LineNo").Trim).OrderBy(Function(x) x).ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub PDFMenuListsThePOsFormsAndOpensTheChosenOne()
+        ' 000106 is on PO 000501, which has its PO form and a change order form (po_forms.tsv).
+        Dim showing As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenFromSearch("000106", showing)
+        Assert.Equal({"tsbPDFMenu_P0", "tsbPDFMenu_C0"}, TestSupport.OnUi(Function() form.tsbPDFMenu.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Name).ToArray))
+        TestSupport.BeginOnUi(Sub() form.tsbPDFMenu.DropDownItems(0).PerformClick())
+        TestSupport.WaitUntil(Function() Application.OpenForms.Cast(Of Form).Any(Function(x) x.GetType.Name = "PDFViewerForm" AndAlso x.Visible), "the PO form opens in the viewer")
+        Assert.Equal("1", DataStore.Find("po_forms", "DocID", "000000201")("TimesViewed"))
+        TestSupport.OnUi(Sub()
+                             For Each v As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "PDFViewerForm").ToList
+                                 v.Close()
+                             Next
+                         End Sub)
+        CloseInspect(form, showing)
+    End Sub
+
+    <Fact>
+    Public Sub StatusShowsTheRouteOfTheRequisitionOnTheInspectForm()
+        ' Status needs routing: the remote administrator's profile (3).
+        UseProfile(3)
+        Try
+            Dim showing As IAsyncResult = Nothing
+            Dim form As frmRQInspect = OpenFromSearch("000102", showing)
+            Dim status As IAsyncResult = TestSupport.BeginOnUi(Sub() form.mnuStatus.PerformClick())
+            Dim show As frmShow = TestSupport.WaitForForm(Of frmShow)()
+            TestSupport.WaitUntil(Function() show.lstData.Items.Count > 0 AndAlso Not modGlobal._IsProcessing, "the route of 000102 is listed")
+            Assert.Contains(TestSupport.OnUi(Function() show.lstData.Items.Cast(Of Object).Select(Function(x) show.lstData.GetItemText(x)).ToList), Function(line) line.Contains("PURCH"))
+            TestSupport.OnUi(Sub() show.Close())
+            TestSupport.EndOnUi(status)
+            DisposeClosed(show)
+            CloseInspect(form, showing)
+        Finally
+            UseProfile(1)
+        End Try
+    End Sub
+
 #End Region
 
 #Region "Options actions of the other profiles"

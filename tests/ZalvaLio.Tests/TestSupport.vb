@@ -110,6 +110,9 @@ Public Module TestSupport
         Dim previous As frmMain = EntryPoint._mainForm
         modGlobal.booM_PO_Type = False
         modGlobal.booM_Buyer_Master = False
+        ' A process runs the program once: its master tables start with no columns (frmMain.LoadMFIntoDataSet adds them).
+        modGlobal._dtM_PO_Type.Reset()
+        modGlobal._dtM_Buyer_Master.Reset()
         _StartFailure = Nothing
         If _UiThread Is Nothing Then
             _UiThread = New Thread(AddressOf RunProgramWhenAsked)
@@ -162,7 +165,10 @@ Public Module TestSupport
                 Dim dialog As Form = OnUi(Function() Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f IsNot form AndAlso f.Modal))
                 If dialog Is Nothing Then Exit For
                 OnUi(Sub() dialog.DialogResult = DialogResult.Cancel)
-                WaitUntil(Function() Not Application.OpenForms.Cast(Of Form).Contains(dialog), "the dialog " & dialog.Name & " a test left open closes")
+                ' Until it has gone, or asks something in a box of its own on closing (the next round answers that).
+                WaitUntil(Function() Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f IsNot form AndAlso f.Modal) IsNot dialog,
+                          "the dialog " & dialog.Name & " a test left open closes")
+                Thread.Sleep(300)   ' its modal loop returns a little after the dialog has gone (Mono)
             Next
             OnUi(Sub()
                      For Each other As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot form).Reverse.ToList
