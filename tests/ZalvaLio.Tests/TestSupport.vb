@@ -175,6 +175,11 @@ Public Module TestSupport
                          other.Hide()
                          DisposeWithOwnedForms(other)
                      Next
+                     ' A closed dialog whose owner the program disposed is in no one's OwnedForms any more.
+                     For Each seen As Form In Enumerable.Reverse(_FormsSeen).Where(Function(f) f IsNot form AndAlso Not f.IsDisposed).ToList
+                         seen.Dispose()
+                     Next
+                     _FormsSeen.Clear()
                      form.Hide()
                      DisposeWithOwnedForms(form)
                  End Sub)
@@ -182,6 +187,15 @@ Public Module TestSupport
         If Not _ProgramEnded.WaitOne(DefaultTimeoutMs) Then
             Throw New TimeoutException("The program's message loop did not end when its main form was disposed. " & Diagnosis())
         End If
+    End Sub
+
+    ''' <summary>The program's windows seen open by OnUi; StopProgram disposes those the program left undisposed.</summary>
+    Private ReadOnly _FormsSeen As New List(Of Form)
+
+    Private Sub RememberOpenForms()
+        For Each open As Form In Application.OpenForms
+            If Not _FormsSeen.Contains(open) Then _FormsSeen.Add(open)
+        Next
     End Sub
 
     ''' <summary>
@@ -199,7 +213,12 @@ Public Module TestSupport
     Public Function OnUi(Of T)(ByVal f As Func(Of T), Optional ByVal timeoutMs As Integer = DefaultTimeoutMs) As T
         Dim form As frmMain = EntryPoint._mainForm
         If form Is Nothing Then Throw New InvalidOperationException("The program is not started (TestSupport.StartProgram).")
-        Dim call_ As IAsyncResult = form.BeginInvoke(f)
+        Dim call_ As IAsyncResult = form.BeginInvoke(New Func(Of T)(Function()
+                                                                         RememberOpenForms()
+                                                                         Dim result As T = f()
+                                                                         RememberOpenForms()
+                                                                         Return result
+                                                                     End Function))
         If Not call_.AsyncWaitHandle.WaitOne(timeoutMs) Then
             Throw New TimeoutException("The program's UI thread did not finish the call within " & timeoutMs & " ms. " & Diagnosis())
         End If

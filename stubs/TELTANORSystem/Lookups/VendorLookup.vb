@@ -30,7 +30,7 @@ Namespace TELTANORSystem.TELTANORNetBase
         ''' <summary>After the vendor, the user picks one of its addresses (00 is the vendor's own).</summary>
         Public Shared Property ReturnVendorAddress As Boolean
 
-        ''' <summary>The vendor number chosen ("" until one is chosen).</summary>
+        ''' <summary>The district (2) and vendor number (6) chosen ("" until one is chosen).</summary>
         Public Shared ReadOnly Property VendorReturned As String
             Get
                 Return _VendorReturned
@@ -176,7 +176,7 @@ Namespace TELTANORSystem.TELTANORNetBase
             If _AskAddress AndAlso AddressGrid.CurrentRow IsNot Nothing AndAlso AddressGrid.CurrentRow.Index >= 0 Then
                 addressNo = CStr(AddressGrid.CurrentRow.Cells(0).Value)
             End If
-            VendorLookupWrapper.Choose(vendorNo, addressNo)
+            VendorLookupWrapper.Choose(_District & vendorNo, addressNo)
             Close()
         End Sub
     End Class
