@@ -429,7 +429,8 @@ Public Class RoutingTests
         Dim shown As List(Of String) = TestSupport.OnUi(Function() modGlobal._LWSearchResults.Select(Function(r) r.ReqNumber.Trim).OrderBy(Function(n) n).ToList)
         Assert.NotEmpty(expected)
         Assert.Equal(expected, shown)
-        Assert.Equal(expected.Count, TestSupport.OnUi(Function() Main.grdReqResults.RowCount))
+        ' The main window fills its grid once the dialog's ShowDialog has returned.
+        TestSupport.WaitUntil(Function() Main.grdReqResults.RowCount = expected.Count, "the main grid shows the " & expected.Count & " requisitions found")
     End Sub
 
     <Fact>
