@@ -893,6 +893,79 @@ Public Class RequisitionTests
     End Sub
 
     <Fact>
+    Public Sub ItemFormMovesToTheNextItemAndSavesItsDiscountAndDescription()
+        NewRequisition("000309", "000101", "")
+        Dim showing As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenFromSearch("000309", showing)
+        Try
+            TestSupport.OnUi(Sub() form.tsbChange.PerformClick())
+            Dim items As IAsyncResult = TestSupport.BeginOnUi(Sub() form.tsbItems.PerformClick())
+            Dim item As frmRQItem = TestSupport.WaitForForm(Of frmRQItem)()
+            Try
+                ' Its Load waits for the fixed asset ranges (12/06) before it lists the items.
+                TestSupport.WaitUntil(Function() item.grdItems.RowCount = 2 AndAlso item.Enabled AndAlso Not modGlobal._IsProcessing, "the item form lists the items")
+                ' Next: the second item, 25 BX at 18.75, with its two description lines.
+                TestSupport.OnUi(Sub() item.tsbNext.PerformClick())
+                Assert.Contains("500 sheets a box", TestSupport.OnUi(Function() item.txtDesc.Text))
+                ' Toggle Discount, 20 percent (the amount follows when the field is left), and a new second line.
+                TestSupport.OnUi(Sub()
+                                     item.mnuEditDiscount.PerformClick()
+                                     item.cboDiscountFlag.SelectedValue = "P"
+                                     item.txtDiscountPercent.ClipText = "20"
+                                     Invoke(item, "txtDiscountPercent_Validated", item.txtDiscountPercent, EventArgs.Empty)
+                                     item.txtDesc.Text = "Construction paper, 9 x 12, assorted colors" & vbCrLf & "250 sheets a box"
+                                 End Sub)
+                Assert.Equal("375.00", TestSupport.OnUi(Function() item.txtTotalCost.Text.Trim))
+                ' Save Item/Main/Save: the item, then the requisition.
+                TestSupport.BeginOnUi(Sub() item.tsbCommitUpdate.PerformClick())
+                TestSupport.WaitUntil(Function() items.IsCompleted OrElse Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible),
+                                      "the item form closes or says why not")
+                If Not items.IsCompleted Then Assert.Fail(AnswerMessageBox())
+                TestSupport.EndOnUi(items)
+            Finally
+                ' Left open after a failure, the item form is closed by the class's Dispose.
+                If items.IsCompleted Then DisposeClosed(item)
+            End Try
+            TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso form.Enabled, "the save ends")
+        Finally
+            If TestSupport.OnUi(Function() Not Application.OpenForms.OfType(Of frmRQItem).Any(Function(f) f.Visible)) Then CloseInspect(form, showing)
+        End Try
+
+        Dim stored As StoreRow = DataStore.Find("po_req_item", "RefYear", "27", "PrNo", "000309", "LineNo", "0002")
+        Assert.Equal({"P", "20", "93.75"}, {stored("DiscountFlag").Trim, stored.Dec("DiscountPct").ToString("0.##"), stored.Dec("DiscountAmt").ToString("0.00")})
+        Assert.Equal("N", DataStore.Find("po_req_item", "RefYear", "27", "PrNo", "000309", "LineNo", "0001")("DiscountFlag").Trim)
+        Assert.Equal({"Construction paper, 9 x 12, assorted colors", "250 sheets a box"},
+                     DataStore.FindAll("po_req_desc", "RefYear", "27", "PrNo", "000309").Where(Function(r) r.Int("LineNo") = 2).
+                         OrderBy(Function(r) r("Seq")).Select(Function(r) r("Desc").Trim).ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub POQuickViewOnTheInspectFormShowsTheRequisitionWithItsPO()
+        ' 000106 is on PO 000501.
+        Dim showing As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenFromSearch("000106", showing)
+        Try
+            TestSupport.OnUi(Sub() form.tsbPOQuickView.PerformClick())
+            Dim view As Form = Nothing
+            TestSupport.WaitUntil(Function()
+                                      view = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "InstaPrintForm" AndAlso x.Visible)
+                                      Return view IsNot Nothing
+                                  End Function, "the quick view opens")
+            Dim text As String
+            Try
+                text = TestSupport.OnUi(Function() view.Controls.OfType(Of TextBox).First.Text)
+            Finally
+                TestSupport.OnUi(Sub() view.Close())
+            End Try
+            Assert.Contains("PO: 000501", text)
+            Assert.Contains("Req: 000106", text)
+            Assert.Contains("Student handbook 2026-27", text)
+        Finally
+            CloseInspect(form, showing)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PDFMenuListsThePOsFormsAndOpensTheChosenOne()
         ' 000106 is on PO 000501, which has its PO form and a change order form (po_forms.tsv).
         Dim showing As IAsyncResult = Nothing

@@ -180,6 +180,10 @@ Public Module TestSupport
                          seen.Dispose()
                      Next
                      _FormsSeen.Clear()
+                     ' Mono's libgdiplus is not thread-safe: let the finalizers of what the program dropped run now, while
+                     ' this thread waits, rather than beside its drawing later.
+                     GC.Collect()
+                     GC.WaitForPendingFinalizers()
                      form.Hide()
                      DisposeWithOwnedForms(form)
                  End Sub)
