@@ -166,21 +166,6 @@ Public Class ChangeOrderTests
         _Seen.Clear()
     End Sub
 
-    ''' <summary>Disposes the closed form and the closed dialogs it still owns (Mono keeps them in OwnedForms).</summary>
-    Private Shared Sub DisposeWithOwnedForms(ByVal form As Form)
-        For Each owned As Form In form.OwnedForms.ToList
-            DisposeWithOwnedForms(owned)
-        Next
-        If Not form.IsDisposed Then form.Dispose()
-    End Sub
-
-    ''' <summary>Calls a private method of a form (an event handler the test raises as the form would).</summary>
-    Private Shared Function Invoke(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
-        Dim m As MethodInfo = target.GetType.GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
-            First(Function(x) x.Name = name AndAlso x.GetParameters.Length = args.Length)
-        Return m.Invoke(target, args)
-    End Function
-
     Private Shared Function ReqHeader(ByVal prNo As String) As StoreRow
         Return DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", "27", "PrNo", prNo)
     End Function

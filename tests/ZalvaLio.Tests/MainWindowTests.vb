@@ -55,24 +55,6 @@ Public Class MainWindowTests
                          End Sub)
     End Sub
 
-    ''' <summary>
-    ''' Waits for the program's message box, answers it and returns its text (the message boxes are
-    ''' forms of their own under Mono).
-    ''' </summary>
-    Private Function AnswerMessageBox(ByVal answer As DialogResult) As String
-        Dim box As Form = Nothing
-        TestSupport.WaitUntil(Function()
-                                  box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible)
-                                  Return box IsNot Nothing
-                              End Function, "a message box opens")
-        Return TestSupport.OnUi(Function()
-                                    Dim field As FieldInfo = box.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                    Dim text As String = If(field Is Nothing, box.Text, CStr(field.GetValue(box)))
-                                    box.DialogResult = answer
-                                    Return text
-                                End Function)
-    End Function
-
     ''' <summary>The message the main window shows in its status strip.</summary>
     Private Function StatusMessage() As String
         Return TestSupport.OnUi(Function() Main.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).

@@ -25,37 +25,6 @@ Public Class PurchaseOrderTests
         End Get
     End Property
 
-    ''' <summary>Reads a private field of a form (the tests see Friend members only).</summary>
-    Private Shared Function Field(Of T)(ByVal target As Object, ByVal name As String) As T
-        Dim f As FieldInfo = target.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-        Return CType(f.GetValue(target), T)
-    End Function
-
-    ''' <summary>Calls a private method of a form.</summary>
-    Private Shared Function Invoke(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
-        Dim m As MethodInfo = target.GetType.GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
-            First(Function(x) x.Name = name AndAlso x.GetParameters.Length = args.Length)
-        Return m.Invoke(target, args)
-    End Function
-
-    ''' <summary>Waits for the program's message box, answers it and returns its text.</summary>
-    Private Function AnswerMessageBox(Optional ByVal answer As DialogResult = DialogResult.OK) As String
-        Dim box As Form = Nothing
-        TestSupport.WaitUntil(Function()
-                                  box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible)
-                                  Return box IsNot Nothing
-                              End Function, "a message box opens")
-        Dim text As String = TestSupport.OnUi(Function()
-                                                  Dim fi As FieldInfo = box.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                                  Return If(fi Is Nothing, box.Text, CStr(fi.GetValue(box)))
-                                              End Function)
-        TestSupport.WaitUntil(Function()
-                                  If box.Visible Then box.DialogResult = answer
-                                  Return Not box.Visible
-                              End Function, "the message box """ & text & """ closes")
-        Return text
-    End Function
-
     ''' <summary>Waits until no request is out and the form (if given) is enabled again.</summary>
     Private Sub WaitIdle(Optional ByVal f As Form = Nothing)
         TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso (f Is Nothing OrElse f.Enabled), "the program is idle")

@@ -82,42 +82,6 @@ Public Class RequisitionTests
         End Get
     End Property
 
-    ''' <summary>Reads a private field of a form or object.</summary>
-    Private Shared Function Field(Of T)(ByVal target As Object, ByVal name As String) As T
-        Dim f As FieldInfo = target.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-        Return CType(f.GetValue(target), T)
-    End Function
-
-    ''' <summary>Calls a private method of a form or object.</summary>
-    Private Shared Function Invoke(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
-        Dim m As MethodInfo = target.GetType.GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
-            First(Function(x) x.Name = name AndAlso x.GetParameters.Length = args.Length)
-        Return m.Invoke(target, args)
-    End Function
-
-    ''' <summary>
-    ''' Waits for the program's message box, answers it and returns its text (the message boxes are
-    ''' forms of their own under Mono).
-    ''' </summary>
-    Private Function AnswerMessageBox(Optional ByVal answer As DialogResult = DialogResult.OK) As String
-        Dim box As Form = Nothing
-        TestSupport.WaitUntil(Function()
-                                  box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible)
-                                  Return box IsNot Nothing
-                              End Function, "a message box opens")
-        Dim text As String = TestSupport.OnUi(Function()
-                                                  Dim field As FieldInfo = box.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                                  Return If(field Is Nothing, box.Text, CStr(field.GetValue(box)))
-                                              End Function)
-        ' The answer is given again until the box is gone: one given before its modal loop has
-        ' started is reset by the loop.
-        TestSupport.WaitUntil(Function()
-                                  If box.Visible Then box.DialogResult = answer
-                                  Return Not box.Visible
-                              End Function, "the message box """ & text & """ closes")
-        Return text
-    End Function
-
     Private Shared Function Header(ByVal prNo As String, Optional ByVal year As String = "27") As StoreRow
         Return DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", year, "PrNo", prNo)
     End Function

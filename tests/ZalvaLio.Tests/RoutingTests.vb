@@ -47,16 +47,6 @@ Public Class RoutingTests
     End Property
 
 #Region "Helpers"
-    Private Shared Function Invoke(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
-        Dim m As MethodInfo = target.GetType.GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
-            First(Function(x) x.Name = name AndAlso x.GetParameters.Length = args.Length)
-        Return m.Invoke(target, args)
-    End Function
-
-    Private Shared Function Field(Of T)(ByVal target As Object, ByVal name As String) As T
-        Return CType(target.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(target), T)
-    End Function
-
     ''' <summary>The requisitions of the queue grid (on the UI thread).</summary>
     Private Function QueueRows() As List(Of String)
         Return Enumerable.Range(0, Main.grdQueueResults.RowCount).Select(Function(i) CStr(Main.grdQueueResults.GetCellValue(2, i)).Trim).ToList
@@ -110,21 +100,6 @@ Public Class RoutingTests
         TestSupport.OnUi(Sub() f.Close())
         WaitClosed(f)
     End Sub
-
-    ''' <summary>Waits for the program's message box, answers it and returns its text.</summary>
-    Private Function AnswerMessageBox(Optional ByVal answer As DialogResult = DialogResult.OK) As String
-        Dim box As Form = Nothing
-        TestSupport.WaitUntil(Function()
-                                  box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible)
-                                  Return box IsNot Nothing
-                              End Function, "a message box opens")
-        Return TestSupport.OnUi(Function()
-                                    Dim fi As FieldInfo = box.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                    Dim text As String = If(fi Is Nothing, box.Text, CStr(fi.GetValue(box)))
-                                    box.DialogResult = answer
-                                    Return text
-                                End Function)
-    End Function
 
     ''' <summary>The route rows of a requisition of district 01, year 27, in step order.</summary>
     Private Shared Function Route(ByVal prNo As String) As List(Of StoreRow)

@@ -23,6 +23,7 @@
 ' - Never Close the main form: its FormClosing ends the process (End). StopProgram disposes it.
 
 Imports System.IO
+Imports System.Reflection
 Imports System.Threading
 Imports TELTANORSystem.AppServer
 
@@ -206,11 +207,11 @@ Public Module TestSupport
     ''' Disposes the form and the closed dialogs it still owns: Mono leaves a closed dialog in its owner's
     ''' OwnedForms, and the finalizer of an undisposed one fails on the disposed owner when the process ends.
     ''' </summary>
-    Private Sub DisposeWithOwnedForms(ByVal form As Form)
+    Public Sub DisposeWithOwnedForms(ByVal form As Form)
         For Each owned As Form In form.OwnedForms.ToList
             DisposeWithOwnedForms(owned)
         Next
-        form.Dispose()
+        If Not form.IsDisposed Then form.Dispose()
     End Sub
 
     ''' <summary>Runs the function on the program's UI thread and returns its result; fails after the timeout.</summary>
@@ -290,6 +291,42 @@ Public Module TestSupport
                       Return found IsNot Nothing
                   End Function, "a " & GetType(TForm).Name & " opens", timeoutMs)
         Return found
+    End Function
+
+    ''' <summary>
+    ''' On the test thread: waits for the program's message box, answers it and returns its text (the message
+    ''' boxes are forms of their own under Mono).
+    ''' </summary>
+    Public Function AnswerMessageBox(Optional ByVal answer As DialogResult = DialogResult.OK) As String
+        Dim box As Form = Nothing
+        WaitUntil(Function()
+                      box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible)
+                      Return box IsNot Nothing
+                  End Function, "a message box opens")
+        Dim text As String = OnUi(Function()
+                                      Dim field As FieldInfo = box.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                      Return If(field Is Nothing, box.Text, CStr(field.GetValue(box)))
+                                  End Function)
+        ' The answer is given again until the box is gone: one given before its modal loop has
+        ' started is reset by the loop.
+        WaitUntil(Function()
+                      If box.Visible Then box.DialogResult = answer
+                      Return Not box.Visible
+                  End Function, "the message box """ & text & """ closes")
+        Return text
+    End Function
+
+    ''' <summary>Reads a private field of a form or object (the tests see Friend members only).</summary>
+    Public Function Field(Of T)(ByVal target As Object, ByVal name As String) As T
+        Dim f As FieldInfo = target.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+        Return CType(f.GetValue(target), T)
+    End Function
+
+    ''' <summary>Calls a private method of a form or object (an event handler the test raises as the form would).</summary>
+    Public Function Invoke(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Dim m As MethodInfo = target.GetType.GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
+            First(Function(x) x.Name = name AndAlso x.GetParameters.Length = args.Length)
+        Return m.Invoke(target, args)
     End Function
 
     ''' <summary>The open windows and the last server command, for a failure message.</summary>
