@@ -62,20 +62,14 @@ Public Class RequisitionTests
                              For Each closed As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot Main AndAlso Not f.Visible).Reverse.ToList
                                  closed.Dispose()
                              Next
-                             DisposeOwnedForms(Main)
+                             For Each owned As Form In Main.OwnedForms.ToList
+                                 TestSupport.DisposeWithOwnedForms(owned)
+                             Next
                          End Sub)
         TestSupport.WaitUntil(Function() Main.Cursor IsNot Cursors.WaitCursor AndAlso Not modGlobal._IsProcessing, "the main window is idle")
     End Sub
 
 #Region "Helpers"
-    ''' <summary>Disposes the closed dialogs the form owns, theirs first (Mono keeps them in OwnedForms; the finalizer fails on them).</summary>
-    Private Shared Sub DisposeOwnedForms(ByVal form As Form)
-        For Each owned As Form In form.OwnedForms.ToList
-            DisposeOwnedForms(owned)
-            If Not owned.IsDisposed Then owned.Dispose()
-        Next
-    End Sub
-
     Private ReadOnly Property Main As frmMain
         Get
             Return _Program.MainForm
@@ -120,10 +114,7 @@ Public Class RequisitionTests
     ''' fails on an owned form once the test domain unloads).
     ''' </summary>
     Private Shared Sub DisposeClosed(ByVal dialog As Form)
-        TestSupport.OnUi(Sub()
-                             DisposeOwnedForms(dialog)
-                             If Not dialog.IsDisposed Then dialog.Dispose()
-                         End Sub)
+        TestSupport.OnUi(Sub() TestSupport.DisposeWithOwnedForms(dialog))
     End Sub
 
     ''' <summary>Closes the inspect form and waits for the Inspect that opened it to end.</summary>
