@@ -527,6 +527,35 @@ Namespace TELTANORSystem.GUI.Controls
             End Get
         End Property
 
+        ''' <summary>
+        ''' The ValueMember value of the selected row; "" while the bound list has no rows. Codes come padded
+        ''' or trimmed: a value selects the row whose value is the same, or else the same once both are
+        ''' trimmed ("" selects a blank row " "); a value that no row has selects nothing.
+        ''' </summary>
+        Public Shadows Property SelectedValue As Object
+            Get
+                If DataManager IsNot Nothing AndAlso Items.Count = 0 Then Return ""
+                Return MyBase.SelectedValue
+            End Get
+            Set(ByVal value As Object)
+                If DataManager Is Nothing OrElse String.IsNullOrEmpty(ValueMember) Then
+                    MyBase.SelectedValue = value
+                    Return
+                End If
+                Dim wanted As String = If(value, "").ToString
+                Dim found As Integer = -1
+                For i As Integer = 0 To Items.Count - 1
+                    Dim v As String = If(FilterItemOnProperty(Items(i), ValueMember), "").ToString
+                    If v = wanted Then
+                        found = i
+                        Exit For
+                    End If
+                    If found < 0 AndAlso v.Trim = wanted.Trim Then found = i
+                Next
+                SelectedIndex = found
+            End Set
+        End Property
+
         Private Sub FitDropDown()
             Dim w As Integer = Width
             For Each item As Object In Items
