@@ -409,6 +409,25 @@ Public Class RoutingTests
     End Sub
 
     <Fact>
+    Public Sub ListWaiting_SearchesOnTheQueueChosenAlone()
+        Dim f As frmListWaiting = OpenDialog(Of frmListWaiting)(Sub() Main.mnuListWaiting.PerformClick())
+        TestSupport.OnUi(Sub()
+                             f.cboMyReqs.SelectedValue = "N"
+                             f.cboSite.SelectedValue = ""
+                             f.cboQueue.SelectedValue = "PURCH"
+                             f.cboWaiting.SelectedValue = "A"
+                             f.tsbSearch.PerformClick()
+                         End Sub)
+        WaitClosed(f)
+        Dim sent As ServerRequest = TestSupport.OnUi(Function() AppServer.Log.Last(Function(r) r.Command = "05" AndAlso r.CmdOption = "19"))
+        Assert.Equal({"", "PURCH", "", "A"}, {sent.Crit(45, 16), sent.Crit(61, 12), sent.Crit(73, 16), sent.Crit(765, 1)})
+        Dim expected As List(Of String) = DataStore.FindAll("po_req_header", Function(h) h("PrRefYear") = "27" AndAlso Waiting(h("PrNo"))?("Queue") = "PURCH").
+                                              Select(Function(h) h("PrNo")).OrderBy(Function(n) n).ToList
+        Assert.NotEmpty(expected)
+        Assert.Equal(expected, TestSupport.OnUi(Function() modGlobal._LWSearchResults.Select(Function(r) r.ReqNumber.Trim).OrderBy(Function(n) n).ToList))
+    End Sub
+
+    <Fact>
     Public Sub ListWaiting_FindingNothing_SaysSoAndStaysOpen()
         Dim f As frmListWaiting = OpenDialog(Of frmListWaiting)(Sub() Main.mnuListWaiting.PerformClick())
         ' JBUYER's own requisitions are all at other sites than 0001.
