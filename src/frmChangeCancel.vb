@@ -148,10 +148,7 @@ Partial Public Class frmChangeCancel
     ''' </summary>
     Private _USERSEC_PXSITE As UserSecurityManager.USERSEC_PXSITE
     Private _USERSEC_POCO As UserSecurityManager.USERSEC_POCO
-    ''' <summary>
-    ''' Nothing until assigned, like the other DataTable fields.
-    ''' </summary>
-    Private _dtSite As DataTable
+    Private _dtSite As New DataTable("SiteTypeDataSet")
     Private _dtSiteColumnAdded As Boolean
     Private _booREQBlockedBySite As Boolean
 
