@@ -438,6 +438,26 @@ Public Class RequisitionTests
         Assert.Equal(312.38D, line.Dec("PodxAtAmt"))
         Assert.Equal(prNo, DataStore.Find("po_header", "PohxYear", "27", "PohxNo", poNo)("PohxReqNo").Trim)
     End Sub
+
+    <Fact>
+    Public Sub AddWithNoPOTypeChosenIsSavedWithoutOne()
+        Dim adding As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.tsbAdd.PerformClick())
+        Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
+        TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form is ready")
+        Assert.True(TestSupport.OnUi(Function() form.cboPOType.Visible))
+        TestSupport.BeginOnUi(Sub()
+                                  form.txtVendor.Text = "000115"
+                                  Invoke(form, "txtVendor_Validated", form.txtVendor, EventArgs.Empty)
+                                  form.txtDescription.Text = "Lab glassware, type to follow"
+                                  form.grdMain.SetCellValue(2, 0, "014100002100")
+                                  form.grdMain.SetCellValue(3, 0, "100")
+                                  form.tsbSave.PerformClick()
+                              End Sub)
+        Dim added As String = AnswerMessageBox()
+        CloseInspect(form, adding)
+        Assert.Matches("^Requisition Number \d{6} and PO Number \d{6} have been added\.$", added)
+        Assert.Equal("", Header(Mid(added, 20, 6))("PoType").Trim)
+    End Sub
 #End Region
 
 #Region "Copy Requisition"
