@@ -385,7 +385,15 @@ Namespace TELTANORSystem.AppServer
             End If
             lines.Add(QuickViewLine("01", "01", 0, "Description: " & If(po IsNot Nothing, po("PohxDesc"), h("BoardDesc")).Trim))
             lines.Add(QuickViewLine("01", "01", 0, "Vendor: " & Fixed.Zero(vendorNo, 6) & " " & If(vendor Is Nothing, "", vendor("Name").Trim)))
-            If vendor IsNot Nothing Then
+            ' The address chosen (PohxVeAddrNo, or RemoteVeAddrNo before a PO): an additional one, else the vendor's own (00).
+            Dim addrNo As String = If(po IsNot Nothing, po("PohxVeAddrNo"), h("RemoteVeAddrNo"))
+            Dim other As StoreRow = DataStore.Find("vendor_address", Function(x) Same(x("District"), district) AndAlso Same(x("VendorNo"), vendorNo) AndAlso Same(x("AddressNo"), addrNo))
+            If other IsNot Nothing Then
+                For Each a As String In {other("Name"), other("Address1"), other("Address2"), other("Address3"),
+                                         (other("City").Trim & " " & other("State").Trim & " " & other("Zip").Trim)}
+                    If a.Trim <> "" Then lines.Add(QuickViewLine("01", "01", 0, "        " & a.Trim))
+                Next
+            ElseIf vendor IsNot Nothing Then
                 For Each a As String In {vendor("Addr1"), vendor("Addr2"), vendor("Addr3"),
                                          (vendor("City").Trim & " " & vendor("State").Trim & " " & vendor("Zip").Trim)}
                     If a.Trim <> "" Then lines.Add(QuickViewLine("01", "01", 0, "        " & a.Trim))

@@ -682,6 +682,8 @@ Namespace TELTANORSystem.AppServer
                     ph.PohxNo = poNo
                     Dim po As StoreRow = POHandlers.POHeaderRow(key.District, key.Year, poNo)
                     If po Is Nothing Then
+                        ' A new PO takes the requisition's description, as an assigned one does (POHandlers.WritePO).
+                        If ph.PohxDesc.Trim = "" Then ph.PohxDesc = h("BoardDesc").Trim
                         DataStore.Add("po_header", NewRecordRow("po_header", ph))
                     Else
                         RecordToRow(ph, po)

@@ -8,7 +8,8 @@
 '   po_req_header  RefDist, PrRefYear, PrNo, PoNo, Site, RemoteReqStatus, RemoteVeNo, DateAdded,
 '                  DatePrinted, and QueueCode (queue the requisition waits in), CompleteStatus
 '   po_req_item    RefDist, RefYear, PrNo, LineNo, Quantity, Price, DiscountAmt
-'   po_header      PohxDist, PohxYear, PohxNo, PohxReqNo, PohxDate, PohxDateEnt, PohxDatePaid, PohxVeNo
+'   po_header      PohxDist, PohxYear, PohxNo, PohxReqNo, PohxDate, PohxDateEnt, PohxDatePaid, PohxVeNo (the vendor
+'                  of a requisition that has a PO)
 '   po_detail      PohxDist, PohxYear, PohxNo, PodxAtLine, PodxAtAmt
 '   d_notepad      NtglDist, NtglYear, NtglType (RQ, PO or PM), NtglRefNo (requisition or PO number)
 '   attachments    District, Year, ReqNo, PONo, Deleted (Y: deleted, not counted)
@@ -259,18 +260,19 @@ Namespace TELTANORSystem.GUI.Libraries.POReqLookup
                 Dim poNo As String = h("PoNo").Trim
                 If Not InRange(reqNo, txtReqFrom, txtReqTo) Then Continue For
                 If (txtPOFrom.Text.Trim <> "" OrElse txtPOTo.Text.Trim <> "") AndAlso Not InRange(poNo, txtPOFrom, txtPOTo) Then Continue For
-                If Not VendorMatches(h("RemoteVeNo")) Then Continue For
+                ' Once the requisition has a PO, the PO header holds its vendor (and the PO's date).
+                Dim po As StoreRow = If(Num(poNo) > 0, DataStore.Find("po_header", Function(x) Same(x("PohxDist"), district) AndAlso Same(x("PohxYear"), year) AndAlso Same(x("PohxNo"), poNo)), Nothing)
+                Dim vendorNo As String = If(po Is Nothing, h("RemoteVeNo"), po("PohxVeNo"))
+                If Not VendorMatches(vendorNo) Then Continue For
                 Dim entered As Date? = StoredDate(h("DateAdded"))
                 If Not AdvancedMatches(year, h("Site"), entered) Then Continue For
 
                 Dim r As New Structures.SearchLayout With {
                     .District = h("RefDist").Trim, .FiscalYear = year, .ReqNumber = reqNo, .PONumber = poNo,
                     .DateEntered = ShowDate(entered), .DatePrinted = ShowDate(StoredDate(h("DatePrinted"))),
-                    .VendorNo = h("RemoteVeNo").Trim, .VendorName = VendorName(district, h("RemoteVeNo")),
+                    .VendorNo = vendorNo.Trim, .VendorName = VendorName(district, vendorNo),
                     .SiteNo = h("Site").Trim, .SiteDesc = SiteName(district, h("Site")),
                     .RemoteReq = h("RemoteReqStatus").Trim, .ReqQueueCode = h("QueueCode").Trim, .CompleteStatus = h("CompleteStatus").Trim}
-                ' The PO's date, when the requisition has become one.
-                Dim po As StoreRow = If(Num(poNo) > 0, DataStore.Find("po_header", Function(x) Same(x("PohxDist"), district) AndAlso Same(x("PohxYear"), year) AndAlso Same(x("PohxNo"), poNo)), Nothing)
                 r.PODate = ShowDate(If(po Is Nothing, Nothing, StoredDate(po("PohxDate"))))
                 Dim items As List(Of StoreRow) = DataStore.FindAll("po_req_item", Function(x) Same(x("RefDist"), district) AndAlso Same(x("RefYear"), year) AndAlso Same(x("PrNo"), reqNo))
                 Dim total As Decimal = 0D
