@@ -394,6 +394,7 @@ Public Class RequisitionTests
         TestSupport.OnUi(Sub()
                              form.txtVendor.Text = "000115"
                              Invoke(form, "txtVendor_Validated", form.txtVendor, EventArgs.Empty)
+                             form.cboAddressNum.SelectedIndex = 1 ' its address 01, 770 Lakeshore Drive
                              form.txtDescription.Text = "Lab glassware for chemistry"
                              form.cboPOType.SelectedValue = "01"
                              form.cboCommodity.SelectedValue = "SCIENCE"
@@ -437,6 +438,26 @@ Public Class RequisitionTests
         Assert.Equal("014100002100", line("PodxAtAcctclass").Trim)
         Assert.Equal(312.38D, line.Dec("PodxAtAmt"))
         Assert.Equal(prNo, DataStore.Find("po_header", "PohxYear", "27", "PohxNo", poNo)("PohxReqNo").Trim)
+
+        ' The search shows the vendor, which the PO header holds; the quick view the PO's description and address.
+        TestSupport.OnUi(Sub()
+                             Main.tsbRequisition.PerformClick()
+                             Main.TeltanorRequisitionLayout1.txtReqFrom.Text = prNo
+                             Main.TeltanorRequisitionLayout1.txtReqTo.Text = prNo
+                             Invoke(Main, "LoadSearch")
+                             Main.grdReqResults.GoToRow(0)
+                             Main.mnuPOQuickView.PerformClick()
+                         End Sub)
+        Assert.Equal({"000115", "Cardinal Science Labs"}, TestSupport.OnUi(Function() {CStr(Main.grdReqResults.GetCellValue(4, 0)).Trim, CStr(Main.grdReqResults.GetCellValue(5, 0)).Trim}))
+        Dim view As Form = Nothing
+        TestSupport.WaitUntil(Function()
+                                  view = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "InstaPrintForm" AndAlso x.Visible)
+                                  Return view IsNot Nothing
+                              End Function, "the quick view opens")
+        Dim text As String = TestSupport.OnUi(Function() view.Controls.OfType(Of TextBox).First.Text)
+        TestSupport.OnUi(Sub() view.Close())
+        Assert.Contains("Description: Lab glassware for chemistry", text)
+        Assert.Contains("770 Lakeshore Drive", text)
     End Sub
 #End Region
 
@@ -604,46 +625,32 @@ Public Class RequisitionTests
     End Sub
     <Fact>
     Public Sub LinkToStoresGivesTheRequisitionTheStoresOrderOfTheChosenWarehouse()
-        ' Stores processing and the stores link switched on for the user (PXENCM/PXENCD column 19),
-        ' and a stock number on the item of 000106 (which has PO 000501).
-        Dim flags = Sub(value As String)
-                        DataStore.Update("usersec", Function(r) r("SecId") = "PXENCM" OrElse r("SecId") = "PXENCD",
-                                         Sub(r) r("Value") = r("Value").PadRight(19).Remove(18, 1).Insert(18, value))
-                        TestSupport.OnUi(Sub()
-                                             modGlobal._USERSEC_PXENCM.Initialize()
-                                             modGlobal._USERSEC_PXENCD.Initialize()
-                                         End Sub)
-                    End Sub
-        flags("Y")
-        Try
-            DataStore.Update("po_req_item", Function(r) r("PrNo").Trim = "000106", Sub(r) r("SkNo") = "100234")
-            Dim showing As IAsyncResult = Nothing
-            Dim form As frmRQInspect = OpenFromSearch("000106", showing)
-            Assert.True(TestSupport.OnUi(Function() form.mnuLinkStores.Enabled))
-            Dim linking As IAsyncResult = TestSupport.BeginOnUi(Sub() form.mnuLinkStores.PerformClick())
-            Dim warehouse As frmWarehouse = TestSupport.WaitForForm(Of frmWarehouse)()
-            ' Warehouse 02 does not number its orders: the user gives one.
-            TestSupport.BeginOnUi(Sub()
-                                      warehouse.cboWarehouse.SelectedValue = "02"
-                                      warehouse.btnOK.PerformClick()
-                                  End Sub)
-            Dim number As frmStoresNumber = TestSupport.WaitForForm(Of frmStoresNumber)()
-            TestSupport.BeginOnUi(Sub()
-                                      number.txtStores.Text = "4417"
-                                      number.btnOK.PerformClick()
-                                  End Sub)
-            Assert.Equal("Stores Order Number: 004417 was added.", AnswerMessageBox())
-            TestSupport.EndOnUi(linking)
-            TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso form.Enabled, "the requisition is read again")
-            Assert.Equal("004417", TestSupport.OnUi(Function() form.txtStores.Text.Trim))
-            Assert.False(TestSupport.OnUi(Function() form.mnuLinkStores.Enabled))
-            DisposeClosed(warehouse)
-            DisposeClosed(number)
-            CloseInspect(form, showing)
-        Finally
-            flags("N")
-        End Try
-        Assert.Equal({"02", "004417"}, {Header("000106")("WarehouseNo").Trim, Header("000106")("SoNo").Trim})
+        ' The user has stores processing and the stores link (PXENCM/PXENCD column 19); the item of
+        ' 000113 (year 26, PO 000505) has a stock number.
+        Dim showing As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenFromSearch("000113", showing)
+        Assert.True(TestSupport.OnUi(Function() form.mnuLinkStores.Enabled))
+        Dim linking As IAsyncResult = TestSupport.BeginOnUi(Sub() form.mnuLinkStores.PerformClick())
+        Dim warehouse As frmWarehouse = TestSupport.WaitForForm(Of frmWarehouse)()
+        ' Warehouse 05 does not number its orders: the user gives one.
+        TestSupport.BeginOnUi(Sub()
+                                  warehouse.cboWarehouse.SelectedValue = "05"
+                                  warehouse.btnOK.PerformClick()
+                              End Sub)
+        Dim number As frmStoresNumber = TestSupport.WaitForForm(Of frmStoresNumber)()
+        TestSupport.BeginOnUi(Sub()
+                                  number.txtStores.Text = "4417"
+                                  number.btnOK.PerformClick()
+                              End Sub)
+        Assert.Equal("Stores Order Number: 004417 was added.", AnswerMessageBox())
+        TestSupport.EndOnUi(linking)
+        TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso form.Enabled, "the requisition is read again")
+        Assert.Equal("004417", TestSupport.OnUi(Function() form.txtStores.Text.Trim))
+        Assert.False(TestSupport.OnUi(Function() form.mnuLinkStores.Enabled))
+        DisposeClosed(warehouse)
+        DisposeClosed(number)
+        CloseInspect(form, showing)
+        Assert.Equal({"05", "004417"}, {Header("000113", "26")("WarehouseNo").Trim, Header("000113", "26")("SoNo").Trim})
     End Sub
     <Fact>
     Public Sub BudgetActionShowsTheStoredActionAndStoresTheNewOneOnceItHasAReason()
@@ -1084,15 +1091,10 @@ Public Class RequisitionTests
 
     <Fact>
     Public Sub HoldUnapproveStoresThePurchasingActionOfAReleasedRequisition()
-        ' A requisition entered by purchasing (not remote) and released.
-        NewRequisition("000304", "000102", "BUYREV:W")
-        DataStore.Update("po_req_header", Function(r) r("PrNo").Trim = "000304", Sub(r)
-                                                                                 r("Status") = ""
-                                                                                 r("ReleasedFlag") = "Y"
-                                                                             End Sub)
-        TestSupport.OnUi(Sub() Main.tsbRefresh.PerformClick())
+        ' 000106 was entered by purchasing (not remote) and released.
         Dim showing As IAsyncResult = Nothing
-        Dim form As frmRQInspect = OpenFromQueue("000304", showing)
+        Dim form As frmRQInspect = OpenFromSearch("000106", showing)
+        Assert.Equal("Y", TestSupport.OnUi(Function() CStr(form.cboReleased.SelectedValue)))
         Dim holding As IAsyncResult = TestSupport.BeginOnUi(Sub() form.mnuHoldUnapprove.PerformClick())
         Dim dialog As frmRQHoldUnapprove = TestSupport.WaitForForm(Of frmRQHoldUnapprove)()
         TestSupport.WaitUntil(Function() dialog.Enabled AndAlso Not modGlobal._IsProcessing, "the hold/unapprove dialog has read the stored action")
@@ -1108,8 +1110,8 @@ Public Class RequisitionTests
         DisposeClosed(dialog)
         CloseInspect(form, showing)
 
-        Assert.Equal("U", Header("000304")("FinApprovedFlag").Trim)
-        Assert.Equal("Vendor quote expired", DataStore.Find("po_req_action", "RefYear", "27", "PrNo", "000304", "Kind", "PU")("Text").Trim)
+        Assert.Equal("U", Header("000106")("FinApprovedFlag").Trim)
+        Assert.Equal("Vendor quote expired", DataStore.Find("po_req_action", "RefYear", "27", "PrNo", "000106", "Kind", "PU")("Text").Trim)
     End Sub
 #End Region
 
