@@ -307,6 +307,16 @@ Partial Public Class frmRQInspect
 
     End Sub
 
+    ''' <summary>
+    ''' Mono's Close validates every box, also those never entered, where Windows validates only the
+    ''' one with the focus: the vendor box reloaded its addresses (the form counted as changed and
+    ''' offered to save again) and the site box refused a site outside the user's table (the form
+    ''' would not close). A box is validated as it is left, and a save checks them all.
+    ''' </summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return True
+    End Function
+
     Private Sub frmRQInspect_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         If Mode <> DATA_FORM_MODE.READ_ONLY_MODE Then
             If _IsDirty Then

@@ -119,16 +119,14 @@ Public Class RequisitionTests
 
     ''' <summary>Closes the inspect form and waits for the Inspect that opened it to end.</summary>
     Private Sub CloseInspect(ByVal form As frmRQInspect, ByVal showing As IAsyncResult)
-        ' Closing validates the fields, and under Mono every field's validation runs: the vendor's
-        ' reloads its addresses, which marks the form changed; the question is answered No.
-        ' (A requisition deleted meanwhile has no vendor, one of a deleted vendor is told so.)
+        ' A form whose fields the test changed unsaved asks first; the question is answered No.
         TestSupport.BeginOnUi(Sub() form.Close())
         Do
             TestSupport.WaitUntil(Function() showing.IsCompleted OrElse Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible),
                                   "the inspect form closes or asks")
             If showing.IsCompleted Then Exit Do
             Dim text As String = AnswerMessageBox(DialogResult.No)
-            Assert.True(text.StartsWith("You have unsaved changes") OrElse text.StartsWith("Vendor 000000") OrElse text = "The Vendor is not valid, it is deleted.", text)
+            Assert.StartsWith("You have unsaved changes", text)
         Loop
         TestSupport.EndOnUi(showing)
         DisposeClosed(form)
@@ -1194,6 +1192,56 @@ Public Class RequisitionTests
             DataStore.Update("diyrpoxd", Function(r) r("District").Trim = "01" AndAlso r("Year").Trim = "27", Sub(r) r("AddEnabled") = "Y")
         End Try
     End Sub
+#End Region
+
+#Region "Closing after a save"
+    <Fact>
+    Public Sub SaveOnTheAddFormAddsOneRequisitionAndTheNextBlankOneClosesUnasked()
+        Dim adding As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.tsbAdd.PerformClick())
+        Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
+        TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form is ready")
+        TestSupport.OnUi(Sub()
+                             form.txtVendor.Text = "000115"
+                             Invoke(form, "txtVendor_Validated", form.txtVendor, EventArgs.Empty)
+                             form.txtDescription.Text = "Microscope slides"
+                             form.cboPOType.SelectedValue = "01"
+                             form.cboCommodity.SelectedValue = "SCIENCE"
+                             modGlobal.SetDateControl(form.dtpDelDate, #1/15/2027#)
+                             form.grdMain.SetCellValue(2, 0, "014100002100")
+                             form.grdMain.SetCellValue(3, 0, "100")
+                         End Sub)
+        TestSupport.BeginOnUi(Sub() form.tsbSave.PerformClick())
+        Dim added As String = AnswerMessageBox()
+        ' The form is blank again for the next requisition, which nobody has changed: Close asks nothing.
+        TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*" AndAlso form.txtDescription.Text = "", "the add form is blank again")
+        Assert.True(ClosesUnasked(form, adding), "Close asked on the blank add form")
+        Assert.Matches("^Requisition Number \d{6} and PO Number \d{6} have been added\.$", added)
+        Assert.Equal(CInt(Mid(added, 20, 6)), DataStore.Find("counters", "District", "01", "Counter", "REQ").Int("Value"))
+    End Sub
+
+    <Fact>
+    Public Sub SaveAndReturnStoresTheChangeAndClosesUnasked()
+        NewRequisition("000320", "000102", "PURCH:W")
+        Dim showing As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenFromSearch("000320", showing)
+        TestSupport.OnUi(Sub()
+                             form.tsbChange.PerformClick()
+                             form.txtDescription.Text = "Reading books, spring order"
+                         End Sub)
+        Assert.True(ClosesUnasked(form, showing, Sub() form.tsbSaveAndReturn.PerformClick()), "Save and Return asked on closing")
+        Assert.Equal("Reading books, spring order", Header("000320")("BoardDesc").Trim)
+    End Sub
+
+    ''' <summary>Closes the inspect form (Close, or the given action); False when it asked something instead (the box is left open).</summary>
+    Private Function ClosesUnasked(ByVal form As frmRQInspect, ByVal showing As IAsyncResult, Optional ByVal closing As Action = Nothing) As Boolean
+        TestSupport.BeginOnUi(If(closing, Sub() form.Close()))
+        TestSupport.WaitUntil(Function() showing.IsCompleted OrElse Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible),
+                              "the inspect form closes or asks")
+        If Not showing.IsCompleted Then Return False
+        TestSupport.EndOnUi(showing)
+        DisposeClosed(form)
+        Return True
+    End Function
 #End Region
 
 End Class
