@@ -117,20 +117,26 @@ Public Class RequisitionTests
         TestSupport.OnUi(Sub() TestSupport.DisposeWithOwnedForms(dialog))
     End Sub
 
-    ''' <summary>Closes the inspect form and waits for the Inspect that opened it to end.</summary>
-    Private Sub CloseInspect(ByVal form As frmRQInspect, ByVal showing As IAsyncResult)
+    ''' <summary>
+    ''' Closes the inspect form (Close, or the given action that closes it) and waits for the Inspect
+    ''' that opened it to end; returns how many questions it asked on the way.
+    ''' </summary>
+    Private Function CloseInspect(ByVal form As frmRQInspect, ByVal showing As IAsyncResult, Optional ByVal closing As Action = Nothing) As Integer
         ' A form whose fields the test changed unsaved asks first; the question is answered No.
-        TestSupport.BeginOnUi(Sub() form.Close())
+        Dim asked As Integer = 0
+        TestSupport.BeginOnUi(If(closing, Sub() form.Close()))
         Do
             TestSupport.WaitUntil(Function() showing.IsCompleted OrElse Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible),
                                   "the inspect form closes or asks")
             If showing.IsCompleted Then Exit Do
             Dim text As String = AnswerMessageBox(DialogResult.No)
             Assert.StartsWith("You have unsaved changes", text)
+            asked += 1
         Loop
         TestSupport.EndOnUi(showing)
         DisposeClosed(form)
-    End Sub
+        Return asked
+    End Function
 
     ''' <summary>
     ''' A requisition of the test's own: a copy of a seed requisition's stored records under a new
@@ -1214,7 +1220,7 @@ Public Class RequisitionTests
         Dim added As String = AnswerMessageBox()
         ' The form is blank again for the next requisition, which nobody has changed: Close asks nothing.
         TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*" AndAlso form.txtDescription.Text = "", "the add form is blank again")
-        Assert.True(ClosesUnasked(form, adding), "Close asked on the blank add form")
+        Assert.Equal(0, CloseInspect(form, adding))
         Assert.Matches("^Requisition Number \d{6} and PO Number \d{6} have been added\.$", added)
         Assert.Equal(CInt(Mid(added, 20, 6)), DataStore.Find("counters", "District", "01", "Counter", "REQ").Int("Value"))
     End Sub
@@ -1228,20 +1234,9 @@ Public Class RequisitionTests
                              form.tsbChange.PerformClick()
                              form.txtDescription.Text = "Reading books, spring order"
                          End Sub)
-        Assert.True(ClosesUnasked(form, showing, Sub() form.tsbSaveAndReturn.PerformClick()), "Save and Return asked on closing")
+        Assert.Equal(0, CloseInspect(form, showing, Sub() form.tsbSaveAndReturn.PerformClick()))
         Assert.Equal("Reading books, spring order", Header("000320")("BoardDesc").Trim)
     End Sub
-
-    ''' <summary>Closes the inspect form (Close, or the given action); False when it asked something instead (the box is left open).</summary>
-    Private Function ClosesUnasked(ByVal form As frmRQInspect, ByVal showing As IAsyncResult, Optional ByVal closing As Action = Nothing) As Boolean
-        TestSupport.BeginOnUi(If(closing, Sub() form.Close()))
-        TestSupport.WaitUntil(Function() showing.IsCompleted OrElse Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible),
-                              "the inspect form closes or asks")
-        If Not showing.IsCompleted Then Return False
-        TestSupport.EndOnUi(showing)
-        DisposeClosed(form)
-        Return True
-    End Function
 #End Region
 
 End Class
