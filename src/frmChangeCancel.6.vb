@@ -356,6 +356,8 @@ ValidSite:
 
     Private Sub VendorAddresses()
 
+        ' The vendor these addresses are for: txtVendor_Validated reloads them when the box differs.
+        _VendorFieldValue = txtVendor.Text
         VendorRecord()
 
         'Clear Vendor Adresses if there is no _Vendor.No

@@ -333,6 +333,8 @@ Partial Public Class frmChangeHeader
     ''' </summary>
     Private Sub VendorAddresses()
 
+        ' The vendor these addresses are for: txtVendor_Validated reloads them when the box differs.
+        _VendorFieldValue = txtVendor.Text
         VendorRecord()
 
         ' A vendor with no number is treated as not found, and both address boxes are left blank.

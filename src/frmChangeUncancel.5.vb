@@ -337,6 +337,8 @@ Partial Public Class frmChangeUncancel
     '' PARAMETERS: NONE
     '' RETURNS: NONE
     Private Sub VendorAddresses()
+        ' The vendor these addresses are for: txtVendor_Validated reloads them when the box differs.
+        _VendorFieldValue = txtVendor.Text
         VendorRecord()
 
         With _Vendor

@@ -147,6 +147,9 @@ Partial Public Class frmPOCopy
         ClearScreen()
         grdMain.ClearGrid()
         _booREQBlockedBySite = False
+        ' Nothing filled in so far (designer, drop-downs, clearing) is the user's: a refused
+        ' requisition below leaves the form read-only with nothing to save.
+        _IsDirty = False
 
         ' Set when an earlier display added a placeholder group to _dtRouting, so the list is
         ' rebuilt before this requisition is matched against it.

@@ -1019,8 +1019,12 @@ Partial Public Class frmPOCopy
         EnableDisableFields()
     End Sub
 
+    ''' <summary>
+    ''' The combo is read-only here: it moves with the clearing and display, the ship browse and the
+    ''' ship box's validation when the form closes, none of which Save stores, so it leaves the
+    ''' unsaved-changes flag alone.
+    ''' </summary>
     Private Sub cboShipLoc_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboShipLoc.SelectedIndexChanged
-        _IsDirty = True
         Try
             If cboShipLoc.Text.Trim <> "" Then
                 txtShipNum.Text = cboShipLoc.SelectedValue.ToString

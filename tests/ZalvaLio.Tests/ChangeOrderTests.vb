@@ -107,14 +107,12 @@ Public Class ChangeOrderTests
     End Function
 
     ''' <summary>
-    ''' Clicks the dialog's save item and waits until the dialog closes. Under Mono closing validates
-    ''' every field, so the vendor field reloads its addresses and the dialog asks about unsaved
-    ''' changes once more after a save that succeeded: that question is answered No. Any other
-    ''' message fails the test.
+    ''' Clicks the dialog's save item and waits until the dialog closes. A message (such as a
+    ''' question about unsaved changes after the save) fails the test.
     ''' </summary>
     Private Sub Save(ByVal dialog As Form, ByVal saveItem As ToolStripItem)
         Dim msg As String = Answer(Sub() saveItem.PerformClick(), "No")
-        Assert.True(msg = "" OrElse msg.StartsWith("You have unsaved changes"), "saving shows: " & msg)
+        Assert.True(msg = "", "saving shows: " & msg)
         TestSupport.WaitUntil(Function() dialog.IsDisposed OrElse Not dialog.Visible, "the " & dialog.GetType.Name & " closes after saving (it showed """ & msg & """, status """ &
                               TestSupport.OnUi(Function() String.Join(" ", dialog.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Select(Function(i) i.Text))) & """)")
         Dim owner As Form = dialog.Owner
@@ -710,6 +708,22 @@ Public Class ChangeOrderTests
             Assert.Equal("Printing of student handbooks", log("FromValue"))
             TestSupport.WaitUntil(Function() f.grdData.RowCount = Changes("000501").Count, "the history grid shows the new change")
             Shot("header-after")
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HeaderDialogClosedUntouchedAsksNothing()
+        Dim count As Integer = Changes("000501").Count
+        Dim f As frmChangeOrder = Nothing
+        Try
+            f = OpenChangeOrder("000501")
+            Dim h As frmChangeHeader = OpenDialog(Of frmChangeHeader)(f.mnuHeaderData)
+            TestSupport.WaitUntil(Function() h.txtReqNum.Text.Trim = "000106" AndAlso h.Enabled, "the header dialog shows the requisition")
+            Assert.Equal("", Answer(Sub() h.tsbClose.PerformClick(), "Yes"))
+            TestSupport.WaitUntil(Function() h.IsDisposed OrElse Not h.Visible, "the header dialog closes")
+            Assert.Equal(count, Changes("000501").Count)
         Finally
             CloseAll()
         End Try
