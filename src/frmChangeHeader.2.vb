@@ -18,8 +18,9 @@ Partial Public Class frmChangeHeader
     End Function
 
     ''' <summary>
-    ''' Setting the mode also sets it on CurrentCO, refreshes the status strips and field states,
-    ''' and clears the remembered quick view PO and requisition numbers.
+    ''' Setting the mode refreshes the status strips and field states, and clears the remembered
+    ''' quick view PO and requisition numbers. It is the form's own mode: the change order stays in
+    ''' the mode frmChangeOrder keeps it in, as in the other change dialogs.
     ''' </summary>
     Public Property Mode() As TELTANOREnumerations.DATA_FORM_MODE
         Get
@@ -27,7 +28,6 @@ Partial Public Class frmChangeHeader
         End Get
         Set(ByVal Value As TELTANOREnumerations.DATA_FORM_MODE)
             _Mode = Value
-            CurrentCO.Mode = _Mode
             setUpStatusStrips()
             EnableDisableFields()
             _LastPOQuickViewPONum = ""

@@ -53,8 +53,8 @@ Partial Public Class frmChangeUncancel
         End If
     End Function
     ''' <summary>
-    ''' Setting the mode also pushes it into CurrentCO and refreshes the status strips and field
-    ''' enabling. Callers get all of this from a single assignment.
+    ''' Setting the mode refreshes the status strips and field enabling. It is the form's own mode:
+    ''' the change order stays in the mode frmChangeOrder keeps it in, as in the other change dialogs.
     ''' </summary>
     Public Property Mode() As TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE
         Get
@@ -62,7 +62,6 @@ Partial Public Class frmChangeUncancel
         End Get
         Set(ByVal Value As TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE)
             _Mode = Value
-            CurrentCO.Mode = _Mode
             setUpStatusStrips()
             EnableDisableFields()
             _LastPOQuickViewPONum = "" 'reset for each new mode
@@ -94,8 +93,8 @@ Partial Public Class frmChangeUncancel
         ' The date picker style is set and dates cleared before any data is loaded into them.
         ChangeDatePickerStyle(Me, TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDatePickerStyle.DropDown)
         ClearDates(Me)
-        ' The passed change order must be assigned before Mode is set. The Mode setter writes into
-        ' CurrentCO, and setting Mode first would stamp only the default instance.
+        ' The passed change order must be assigned before Mode is set: the Mode setter's status
+        ' strips and field enabling read CurrentCO.
         CurrentCO = PassChangeOrder
         Mode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.acAdd 'this is always an Add mode type form
         ' These security objects must be initialized here. Load reads _USERSEC_POCO at once, and

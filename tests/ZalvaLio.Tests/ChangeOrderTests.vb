@@ -682,13 +682,14 @@ Public Class ChangeOrderTests
     End Sub
 
     <Fact>
-    Public Sub HeaderChangeIsStoredAndShowsInTheHistory()
+    Public Sub HeaderChangeThenItemChangeInOneWindowAreStored()
         Dim f As frmChangeOrder = Nothing
         Try
             f = OpenChangeOrder("000501")
             TestSupport.OnUi(Sub() f.txtNote.Text = "Handbook title corrected")
             Dim h As frmChangeHeader = OpenDialog(Of frmChangeHeader)(f.mnuHeaderData)
             TestSupport.WaitUntil(Function() h.txtReqNum.Text.Trim = "000106" AndAlso h.Enabled, "the header dialog shows the requisition")
+            Assert.Equal("000501", TestSupport.OnUi(Function() h.txtPONumber.Text.Trim))
             ' The PO's vendor (000499) is no longer used, so the change moves the PO to vendor 000101 too.
             TestSupport.OnUi(Sub()
                                  h.txtDescription.Text = "Student handbooks, two colors"
@@ -708,6 +709,15 @@ Public Class ChangeOrderTests
             Assert.Equal("Printing of student handbooks", log("FromValue"))
             TestSupport.WaitUntil(Function() f.grdData.RowCount = Changes("000501").Count, "the history grid shows the new change")
             Shot("header-after")
+
+            ' The next change in the same window: the item change is sent and stored too.
+            Dim qty As Decimal = DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", "0001").Dec("Quantity") - 100D
+            Dim d As frmChangeItem = OpenDialog(Of frmChangeItem)(f.mnuChangeItem)
+            TestSupport.WaitUntil(Function() d.txtQuantity.Text.Trim <> "", "the item dialog shows the item")
+            TestSupport.OnUi(Sub() d.txtQuantity.Text = qty.ToString(Globalization.CultureInfo.InvariantCulture))
+            Save(d, d.tsbSave)
+            Assert.Equal(qty, DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", "0001").Dec("Quantity"))
+            Assert.Equal("$CITEM", Changes("000501").Last()("TypeCode"))
         Finally
             CloseAll()
         End Try
