@@ -840,6 +840,9 @@ Partial Public Class frmMain 'These functions were relocated to Partial Class
                 Mid(strTemp, 5, 10) = POGridSelectedReq.Trim.PadLeft(10, CChar("0"))
                 'PO
                 Mid(strTemp, 15, 10) = POGridSelectedPO.Trim.PadLeft(10, CChar("0"))
+                'Store the last PO/Req Number so the user does not pass thru the routine
+                _LastPOQuickViewPONum = POGridSelectedPO
+                _LastPOQuickViewReqNum = POGridSelectedReq
             End If
             If MainMode = LayoutMode.Requisition Then
                 'District
@@ -850,6 +853,8 @@ Partial Public Class frmMain 'These functions were relocated to Partial Class
                 Mid(strTemp, 5, 10) = ReqGridSelectedReq.Trim.PadLeft(10, CChar("0"))
                 'PO
                 Mid(strTemp, 15, 10) = ReqGridSelectedPO.Trim.PadLeft(10, CChar("0"))
+                _LastPOQuickViewPONum = ReqGridSelectedPO
+                _LastPOQuickViewReqNum = ReqGridSelectedReq
             End If
             If MainMode = LayoutMode.Queue Then
                 'District
@@ -860,10 +865,9 @@ Partial Public Class frmMain 'These functions were relocated to Partial Class
                 Mid(strTemp, 5, 10) = QueueSelectedReq.Trim.PadLeft(10, CChar("0"))
                 'PO
                 Mid(strTemp, 15, 10) = ""
+                _LastPOQuickViewPONum = ""
+                _LastPOQuickViewReqNum = QueueSelectedReq
             End If
-            'Store the last PO/Req Number so the user does not pass thru the routine
-            _LastPOQuickViewPONum = POGridSelectedPO
-            _LastPOQuickViewReqNum = POGridSelectedReq
         Catch ex As Exception
             'Ignore errors - just in case
         End Try
