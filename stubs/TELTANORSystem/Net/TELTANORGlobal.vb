@@ -197,7 +197,7 @@ Namespace TELTANORSystem.TELTANORNetBase
             Return ico
         End Function
 
-        ''' <summary>A fully transparent icon of the given size, built as an in-memory .ico (32-bit BMP entry).</summary>
+        ''' <summary>A blank but visible icon of the given size (a light square with a thin dark border), built as an in-memory .ico (32-bit BMP entry).</summary>
         Private Function BlankIcon(ByVal size As Integer) As Icon
             Dim ms As New MemoryStream()
             Dim w As New BinaryWriter(ms)
@@ -211,12 +211,14 @@ Namespace TELTANORSystem.TELTANORNetBase
             ' BITMAPINFOHEADER (height doubled for XOR + AND)
             w.Write(40) : w.Write(size) : w.Write(size * 2) : w.Write(CShort(1)) : w.Write(CShort(32))
             w.Write(0) : w.Write(size * size * 4) : w.Write(0) : w.Write(0) : w.Write(0) : w.Write(0)
-            w.Write(New Byte(size * size * 4 - 1) {})
-            Dim mask(maskStride * size - 1) As Byte
-            For i As Integer = 0 To mask.Length - 1
-                mask(i) = &HFF
+            ' BGRA pixels: a light square with a thin dark border, opaque (the AND mask stays 0)
+            For y As Integer = 0 To size - 1
+                For x As Integer = 0 To size - 1
+                    Dim shade As Byte = If(x = 0 OrElse y = 0 OrElse x = size - 1 OrElse y = size - 1, CByte(&H60), CByte(&HF4))
+                    w.Write(shade) : w.Write(shade) : w.Write(shade) : w.Write(CByte(&HFF))
+                Next
             Next
-            w.Write(mask)
+            w.Write(New Byte(maskStride * size - 1) {})
             w.Flush()
             ms.Position = 0
             Return New Icon(ms)
