@@ -365,7 +365,7 @@ Namespace TELTANORSystem.GUI.Controls
 #End Region
 
 #Region "Content"
-        ''' <summary>What may be typed: any text, digits, letters and digits, letters, money, a date.</summary>
+        ''' <summary>What may be typed: any text, digits, letters with digits and punctuation, letters, money, a date.</summary>
         Public Property ContentSpec As TELTANORTextSpec = TELTANORTextSpec.All
 
         ''' <summary>Whether a minus sign may be typed (numeric and money content).</summary>
@@ -427,7 +427,7 @@ Namespace TELTANORSystem.GUI.Controls
                 Case TELTANORTextSpec.Numeric
                     Return Char.IsDigit(c) OrElse (c = "-"c AndAlso AllowNegativeNumbers AndAlso SelectionStart = 0)
                 Case TELTANORTextSpec.AlphaNumeric
-                    Return Char.IsLetterOrDigit(c) OrElse c = " "c
+                    Return Char.IsLetterOrDigit(c) OrElse c = " "c OrElse Char.IsPunctuation(c)
                 Case TELTANORTextSpec.Alphabetic
                     Return Char.IsLetter(c) OrElse c = " "c
                 Case TELTANORTextSpec.Uppercase_Phrase
