@@ -501,14 +501,27 @@ Namespace TELTANORSystem.GUI.Controls
 
         ''' <summary>
         ''' Under Mono the grid only repaints the cell here: it never sets IsCurrentCellDirty nor raises
-        ''' CurrentCellDirtyStateChanged, so the grid raises Dirty itself the first time an edit makes the cell dirty.
+        ''' CurrentCellDirtyStateChanged, so the grid raises Dirty and CurrentCellDirtyStateChanged itself the first
+        ''' time an edit makes the cell dirty.
         ''' </summary>
         Public Overrides Sub NotifyCurrentCellDirty(ByVal dirty As Boolean)
             Dim wasDirty As Boolean = IsCurrentCellDirty OrElse _EditDirty
             MyBase.NotifyCurrentCellDirty(dirty)
             If IsCurrentCellDirty = dirty Then Return
             _EditDirty = dirty
-            If dirty AndAlso Not wasDirty Then RaiseEvent Dirty("Cell " & GetCurrentColumn() & " of row " & GetCurrentRow() & " changed")
+            If dirty AndAlso Not wasDirty Then
+                RaiseEvent Dirty("Cell " & GetCurrentColumn() & " of row " & GetCurrentRow() & " changed")
+                OnCurrentCellDirtyStateChanged(EventArgs.Empty)
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' Under Mono a click on a check box cell only changes the value it holds in edit mode; as on Windows,
+        ''' the cell is made dirty, so that a CurrentCellDirtyStateChanged handler can commit it with EndEdit.
+        ''' </summary>
+        Protected Overrides Sub OnCellContentClick(ByVal e As DataGridViewCellEventArgs)
+            MyBase.OnCellContentClick(e)
+            If TypeOf CurrentCell Is DataGridViewCheckBoxCell AndAlso CurrentCell.IsInEditMode Then NotifyCurrentCellDirty(True)
         End Sub
 
         Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
