@@ -405,6 +405,20 @@ Namespace TELTANORSystem.GUI.Controls
             End Set
         End Property
 
+        ''' <summary>
+        ''' The text, with CR LF line ends in a multi-line box as on Windows (Mono's box ends a line typed
+        ''' with Enter in a bare LF); text set with CR LF reads back the same.
+        ''' </summary>
+        Public Overrides Property Text As String
+            Get
+                If Not Multiline Then Return MyBase.Text
+                Return MyBase.Text.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
+            End Get
+            Set(value As String)
+                MyBase.Text = value
+            End Set
+        End Property
+
         ''' <summary>Pasted text loses its tab characters.</summary>
         Public Property StripTabsFromClipboardText As Boolean
 
