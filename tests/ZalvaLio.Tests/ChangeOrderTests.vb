@@ -536,10 +536,16 @@ Public Class ChangeOrderTests
                              End Sub)
             Assert.Equal("", Answer(Sub() d.tsbProcess.PerformClick(), "OK"))
             TestSupport.WaitUntil(Function() d.grdMain.Visible AndAlso d.grdMain.RowCount = 2, "the merge dialog lists the source requisition's items")
+            ' The user ticks the first item's Select box with the mouse: Save is offered.
             TestSupport.OnUi(Sub()
-                                 d.grdMain.SetCellValue(0, 0, True)
-                                 d.cboDelete.SelectedValue = "N"
+                                 Dim r As Rectangle = d.grdMain.GetCellDisplayRectangle(0, 0, False)
+                                 Dim click As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
+                                 For Each handler As String In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+                                     Invoke(d.grdMain, handler, click)
+                                 Next
                              End Sub)
+            Assert.True(TestSupport.OnUi(Function() d.tsbSave.Enabled), "ticking one item enables Save")
+            TestSupport.OnUi(Sub() d.cboDelete.SelectedValue = "N")
             Shot("merge")
             Save(d, d.tsbSave)
             Dim items As List(Of StoreRow) = DataStore.FindAll("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106")
@@ -696,13 +702,19 @@ Public Class ChangeOrderTests
                                  h.txtDescription.Text = "Student handbooks, two colors"
                                  h.txtVendor.Text = "101"
                                  Invoke(h, "txtVendor_Validated", h.txtVendor, EventArgs.Empty)
+                                 ' The terms typed as "/2" are the district's PXTRM2 text.
+                                 h.txtTerms.Text = ""
+                                 TypeKeys(h.txtTerms, "/2")
                              End Sub)
+            Dim terms As String = DataStore.Find("program_options", "District", "01", "Program", "PXTRM2")("Data")
+            TestSupport.WaitUntil(Function() h.txtTerms.Text.Trim = terms, "the terms box shows the PXTRM2 text")
             Shot("header")
             Save(h, h.tsbSave)
             Dim po As StoreRow = DataStore.Find("po_header", "PohxDist", "01", "PohxYear", "27", "PohxNo", "000501")
             Assert.Equal("Student handbooks, two colors", ReqHeader("000106")("BoardDesc"))
             Assert.Equal("Student handbooks, two colors", po("PohxDesc"))
             Assert.Equal("000101", po("PohxVeNo"))
+            Assert.Equal(terms, DataStore.Find("po_req_addtl", "RefDist", "01", "GlplRefYear", "27", "GlplNo", "000106")("GlplTerms"))
             Dim c As StoreRow = Changes("000501").Last
             Assert.Equal("$HEADR", c("TypeCode"))
             Assert.Equal("Handbook title corrected", c("Desc1"))

@@ -169,7 +169,7 @@ Public Class RoutingTests
         CheckQueueRow("000104")
         Dim f As frmReqNotes = OpenDialog(Of frmReqNotes)(Sub() Main.mnuApproveWithNote.PerformClick())
         TestSupport.OnUi(Sub()
-                             f.txtComments.Text = "Custodial stock checked against the inventory."
+                             TypeKeys(f.txtComments, "Custodial stock checked" & vbCr & "against the inventory.")
                              f.tsbSave.PerformClick()
                          End Sub)
         WaitClosed(f)
@@ -177,7 +177,8 @@ Public Class RoutingTests
         Dim steps As List(Of StoreRow) = Route("000104")
         Assert.Equal("A", steps(0)("Status"))
         Assert.Equal("JBUYER", steps(0)("ActionUser"))
-        Assert.Equal("Custodial stock checked against the inventory.", steps(0)("Comment"))
+        ' The note keeps its two lines.
+        Assert.Equal("Custodial stock checked" & vbLf & "against the inventory.", steps(0)("Comment"))
         Assert.Equal("PURCH", Waiting("000104")("Queue"))
         Assert.Equal("PURCH", Header("000104")("QueueCode"))
         ' The queue was read again: the requisition now waits in the user's Purchasing queue.

@@ -329,6 +329,14 @@ Public Module TestSupport
         Return m.Invoke(target, args)
     End Function
 
+    ''' <summary>On the UI thread: types the text into the box key by key, as the keyboard does (a WM_CHAR for each character; vbCr is Enter).</summary>
+    Public Sub TypeKeys(ByVal box As Control, ByVal text As String)
+        box.Focus()
+        For Each c As Char In text
+            Invoke(box, "WndProc", Message.Create(box.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero))
+        Next
+    End Sub
+
     ''' <summary>The open windows and the last server command, for a failure message.</summary>
     Private Function Diagnosis() As String
         Dim text As String = ""
