@@ -365,7 +365,7 @@ Namespace TELTANORSystem.GUI.Controls
 #End Region
 
 #Region "Content"
-        ''' <summary>What may be typed: any text, digits, letters and digits, letters, money, a date.</summary>
+        ''' <summary>What may be typed: any text, digits, letters with digits and punctuation, letters, money, a date.</summary>
         Public Property ContentSpec As TELTANORTextSpec = TELTANORTextSpec.All
 
         ''' <summary>Whether a minus sign may be typed (numeric and money content).</summary>
@@ -405,6 +405,20 @@ Namespace TELTANORSystem.GUI.Controls
             End Set
         End Property
 
+        ''' <summary>
+        ''' The text, with CR LF line ends in a multi-line box as on Windows (Mono's box ends a line typed
+        ''' with Enter in a bare LF); text set with CR LF reads back the same.
+        ''' </summary>
+        Public Overrides Property Text As String
+            Get
+                If Not Multiline Then Return MyBase.Text
+                Return MyBase.Text.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
+            End Get
+            Set(value As String)
+                MyBase.Text = value
+            End Set
+        End Property
+
         ''' <summary>Pasted text loses its tab characters.</summary>
         Public Property StripTabsFromClipboardText As Boolean
 
@@ -427,7 +441,7 @@ Namespace TELTANORSystem.GUI.Controls
                 Case TELTANORTextSpec.Numeric
                     Return Char.IsDigit(c) OrElse (c = "-"c AndAlso AllowNegativeNumbers AndAlso SelectionStart = 0)
                 Case TELTANORTextSpec.AlphaNumeric
-                    Return Char.IsLetterOrDigit(c) OrElse c = " "c
+                    Return Char.IsLetterOrDigit(c) OrElse c = " "c OrElse Char.IsPunctuation(c)
                 Case TELTANORTextSpec.Alphabetic
                     Return Char.IsLetter(c) OrElse c = " "c
                 Case TELTANORTextSpec.Uppercase_Phrase
