@@ -117,6 +117,15 @@ Public Class RequisitionTests
         TestSupport.OnUi(Sub() TestSupport.DisposeWithOwnedForms(dialog))
     End Sub
 
+    ''' <summary>The add form that the main window's Add opens, once it is ready and its budget check is set up.</summary>
+    Private Function OpenAddForm(ByRef adding As IAsyncResult) As frmRQInspect
+        adding = TestSupport.BeginOnUi(Sub() Main.tsbAdd.PerformClick())
+        Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
+        TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*" AndAlso
+                                  Field(Of Requisition)(form, "CurrentReq").BugetCheckingInitized, "the add form is ready")
+        Return form
+    End Function
+
     ''' <summary>
     ''' Closes the inspect form (Close, or the given action that closes it) and waits for the Inspect
     ''' that opened it to end; returns how many questions it asked on the way.
@@ -349,9 +358,8 @@ Public Class RequisitionTests
         CloseInspect(form, showing)
         Try
             Assert.Equal("Y", DataStore.Find("settings", "UserName", "JBUYER", "Key", "TaxDefault")("Value").Trim)
-            Dim adding As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.tsbAdd.PerformClick())
-            form = TestSupport.WaitForForm(Of frmRQInspect)()
-            TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form is ready")
+            Dim adding As IAsyncResult = Nothing
+            form = OpenAddForm(adding)
             Assert.Equal("Y", TestSupport.OnUi(Function() CStr(form.cboTaxSetting.SelectedValue)))
             Assert.True(TestSupport.OnUi(Function() form.mnuAllTax.Checked AndAlso Not form.mnuMixedTax.Checked))
             ' Mixed again, as at the start.
@@ -384,9 +392,8 @@ Public Class RequisitionTests
 #Region "Add"
     <Fact>
     Public Sub AddStoresANewRequisitionWithItsItemAndItsPOUnderTheNextNumbers()
-        Dim adding As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.tsbAdd.PerformClick())
-        Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
-        TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form is ready")
+        Dim adding As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenAddForm(adding)
 
         ' An unknown vendor is refused, a known one brings its addresses.
         TestSupport.BeginOnUi(Sub()
@@ -464,25 +471,6 @@ Public Class RequisitionTests
         Assert.Contains("770 Lakeshore Drive", text)
     End Sub
 
-    <Fact>
-    Public Sub AddWithNoPOTypeChosenIsSavedWithoutOne()
-        Dim adding As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.tsbAdd.PerformClick())
-        Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
-        TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form is ready")
-        Assert.True(TestSupport.OnUi(Function() form.cboPOType.Visible))
-        TestSupport.BeginOnUi(Sub()
-                                  form.txtVendor.Text = "000115"
-                                  Invoke(form, "txtVendor_Validated", form.txtVendor, EventArgs.Empty)
-                                  form.txtDescription.Text = "Lab glassware, type to follow"
-                                  form.grdMain.SetCellValue(2, 0, "014100002100")
-                                  form.grdMain.SetCellValue(3, 0, "100")
-                                  form.tsbSave.PerformClick()
-                              End Sub)
-        Dim added As String = AnswerMessageBox()
-        CloseInspect(form, adding)
-        Assert.Matches("^Requisition Number \d{6} and PO Number \d{6} have been added\.$", added)
-        Assert.Equal("", Header(Mid(added, 20, 6))("PoType").Trim)
-    End Sub
 #End Region
 
 #Region "Copy Requisition"
@@ -812,9 +800,8 @@ Public Class RequisitionTests
 
     <Fact>
     Public Sub APONumberGivenByHandOnANewRequisitionMustBeFree()
-        Dim adding As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.tsbAdd.PerformClick())
-        Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
-        TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form is ready")
+        Dim adding As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenAddForm(adding)
         ' The district numbers its POs; the override lets the user give one (PO 000501 is taken).
         Dim e As New System.ComponentModel.CancelEventArgs
         TestSupport.BeginOnUi(Sub()
@@ -1225,14 +1212,14 @@ Public Class RequisitionTests
 #Region "Closing after a save"
     <Fact>
     Public Sub SaveOnTheAddFormAddsOneRequisitionAndTheNextBlankOneClosesUnasked()
-        Dim adding As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.tsbAdd.PerformClick())
-        Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
-        TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form is ready")
+        Dim adding As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenAddForm(adding)
+        ' No PO type is chosen from its list: the requisition is saved without one.
+        Assert.True(TestSupport.OnUi(Function() form.cboPOType.Visible))
         TestSupport.OnUi(Sub()
                              form.txtVendor.Text = "000115"
                              Invoke(form, "txtVendor_Validated", form.txtVendor, EventArgs.Empty)
                              form.txtDescription.Text = "Microscope slides"
-                             form.cboPOType.SelectedValue = "01"
                              form.cboCommodity.SelectedValue = "SCIENCE"
                              modGlobal.SetDateControl(form.dtpDelDate, #1/15/2027#)
                              form.grdMain.SetCellValue(2, 0, "014100002100")
@@ -1245,6 +1232,7 @@ Public Class RequisitionTests
         Assert.Equal(0, CloseInspect(form, adding))
         Assert.Matches("^Requisition Number \d{6} and PO Number \d{6} have been added\.$", added)
         Assert.Equal(CInt(Mid(added, 20, 6)), DataStore.Find("counters", "District", "01", "Counter", "REQ").Int("Value"))
+        Assert.Equal("", Header(Mid(added, 20, 6))("PoType").Trim)
     End Sub
 
     <Fact>
