@@ -102,8 +102,8 @@ Public Class frmRQHoldUnapprove
                 ' locks date, reason and person when the action is "Y".
                 cboAction.SelectedValue = .PurchasingActionFlag
                 SetDateControl(dtpDate, .PurchasingDate)
-                txtReason.Text = .PurchasingReason
-                txtPerson.Text = .PurchasingUser
+                txtReason.Text = .PurchasingReason.Trim
+                txtPerson.Text = .PurchasingUser.Trim
             End With
         Catch ex As Exception
 
