@@ -1112,8 +1112,11 @@ Public Class RequisitionTests
         TestSupport.BeginOnUi(Sub()
                                   dialog.cboAction.SelectedValue = "U"
                                   modGlobal.SetDateControl(dialog.dtpDate, #12/1/2026#)
-                                  dialog.txtReason.Text = "Vendor quote expired"
-                                  dialog.txtPerson.Text = "JBUYER"
+                                  ' The caret where a click puts it (focus alone would select the boxes' text).
+                                  dialog.txtReason.Select(0, 0)
+                                  dialog.txtPerson.Select(0, 0)
+                                  TestSupport.TypeKeys(dialog.txtReason, "Vendor quote expired")
+                                  TestSupport.TypeKeys(dialog.txtPerson, "JBUYER")
                                   dialog.btnOK.PerformClick()
                               End Sub)
         Assert.Equal("Hold/Unapprove Successful.", AnswerMessageBox())
