@@ -88,8 +88,8 @@ Public Class frmRQBAUpdate
                 ' editable before the stored values are filled in.
                 cboBoardAction.SelectedValue = .BoardActionFlag
                 SetDateControl(dtpBADate, .BoardActionDate)
-                txtAgendaItem.Text = .BoardAgendaItem
-                txtApprovalPerson.Text = .BoardApprovalUser
+                txtAgendaItem.Text = .BoardAgendaItem.Trim
+                txtApprovalPerson.Text = .BoardApprovalUser.Trim
             End With
         Catch ex As Exception
         End Try

@@ -120,8 +120,8 @@ Public Class frmRQBudgetUpdate
                 ' requisition.
                 cboBudgetAction.SelectedValue = .BudgetActionFlag
                 modGlobal.SetDateControl(dtpBADate, .BudgetActionDate)
-                txtActionReason.Text = .BudgetActionReason
-                txtApprovalPerson.Text = .BudgetApprovalUser
+                txtActionReason.Text = .BudgetActionReason.Trim
+                txtApprovalPerson.Text = .BudgetApprovalUser.Trim
             End With
         Catch ex As Exception
             'Just leave it....

@@ -1084,8 +1084,11 @@ Public Class RequisitionTests
             TestSupport.WaitUntil(Function() dialog.Enabled, "the board action dialog is enabled again")
             TestSupport.BeginOnUi(Sub()
                                       modGlobal.SetDateControl(dialog.dtpBADate, #11/12/2026#)
-                                      dialog.txtAgendaItem.Text = "B-114"
-                                      dialog.txtApprovalPerson.Text = "BOARD"
+                                      ' The caret where a click puts it (focus alone would select the boxes' text).
+                                      dialog.txtAgendaItem.Select(0, 0)
+                                      dialog.txtApprovalPerson.Select(0, 0)
+                                      TestSupport.TypeKeys(dialog.txtAgendaItem, "B-114")
+                                      TestSupport.TypeKeys(dialog.txtApprovalPerson, "BOARD")
                                       dialog.btnOK.PerformClick()
                                   End Sub)
             Assert.Equal("Board Action Update Successful.", AnswerMessageBox())
