@@ -271,19 +271,6 @@ Public Class MainWindowTests
 #End Region
 
 #Region "Quick view, grid output, inspect, settings"
-    Private Function QuickViewText() As String
-        Dim f As Form = Nothing
-        TestSupport.WaitUntil(Function()
-                                  f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "InstaPrintForm" AndAlso x.Visible)
-                                  Return f IsNot Nothing
-                              End Function, "the quick view opens")
-        Return TestSupport.OnUi(Function()
-                                    Dim text As String = f.Controls.OfType(Of TextBox).First.Text
-                                    f.Close()
-                                    Return text
-                                End Function)
-    End Function
-
     <Fact>
     Public Sub POQuickViewShowsTheSelectedRequisitionOrPO()
         CheckQueueRows("000101")

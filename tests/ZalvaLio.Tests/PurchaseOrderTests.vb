@@ -154,13 +154,7 @@ Public Class PurchaseOrderTests
                                  f.tsbPOQuickView.PerformClick()
                              End Sub)
             ' The quick view (05/02) of the PO and its requisition.
-            Dim view As Form = Nothing
-            TestSupport.WaitUntil(Function()
-                                      view = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "InstaPrintForm" AndAlso x.Visible)
-                                      Return view IsNot Nothing
-                                  End Function, "the quick view opens")
-            Dim text As String = TestSupport.OnUi(Function() view.Controls.OfType(Of TextBox).First.Text)
-            TestSupport.OnUi(Sub() view.Close())
+            Dim text As String = QuickViewText()
             Assert.Contains("PO: 000501", text)
             Assert.Contains("Req: 000106", text)
             TestSupport.OnUi(Sub()

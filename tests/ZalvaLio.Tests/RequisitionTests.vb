@@ -460,13 +460,7 @@ Public Class RequisitionTests
                              Main.mnuPOQuickView.PerformClick()
                          End Sub)
         Assert.Equal({"000115", "Cardinal Science Labs"}, TestSupport.OnUi(Function() {CStr(Main.grdReqResults.GetCellValue(4, 0)).Trim, CStr(Main.grdReqResults.GetCellValue(5, 0)).Trim}))
-        Dim view As Form = Nothing
-        TestSupport.WaitUntil(Function()
-                                  view = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "InstaPrintForm" AndAlso x.Visible)
-                                  Return view IsNot Nothing
-                              End Function, "the quick view opens")
-        Dim text As String = TestSupport.OnUi(Function() view.Controls.OfType(Of TextBox).First.Text)
-        TestSupport.OnUi(Sub() view.Close())
+        Dim text As String = QuickViewText()
         Assert.Contains("Description: Lab glassware for chemistry", text)
         Assert.Contains("770 Lakeshore Drive", text)
     End Sub
@@ -919,17 +913,7 @@ Public Class RequisitionTests
         Dim form As frmRQInspect = OpenFromSearch("000106", showing)
         Try
             TestSupport.OnUi(Sub() form.tsbPOQuickView.PerformClick())
-            Dim view As Form = Nothing
-            TestSupport.WaitUntil(Function()
-                                      view = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "InstaPrintForm" AndAlso x.Visible)
-                                      Return view IsNot Nothing
-                                  End Function, "the quick view opens")
-            Dim text As String
-            Try
-                text = TestSupport.OnUi(Function() view.Controls.OfType(Of TextBox).First.Text)
-            Finally
-                TestSupport.OnUi(Sub() view.Close())
-            End Try
+            Dim text As String = QuickViewText()
             Assert.Contains("PO: 000501", text)
             Assert.Contains("Req: 000106", text)
             Assert.Contains("Student handbook 2026-27", text)
