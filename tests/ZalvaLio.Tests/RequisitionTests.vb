@@ -1068,9 +1068,6 @@ Public Class RequisitionTests
             TestSupport.WaitUntil(Function() dialog.Enabled, "the board action dialog is enabled again")
             TestSupport.BeginOnUi(Sub()
                                       modGlobal.SetDateControl(dialog.dtpBADate, #11/12/2026#)
-                                      ' The caret where a click puts it (focus alone would select the boxes' text).
-                                      dialog.txtAgendaItem.Select(0, 0)
-                                      dialog.txtApprovalPerson.Select(0, 0)
                                       TestSupport.TypeKeys(dialog.txtAgendaItem, "B-114")
                                       TestSupport.TypeKeys(dialog.txtApprovalPerson, "BOARD")
                                       dialog.btnOK.PerformClick()
@@ -1099,9 +1096,6 @@ Public Class RequisitionTests
         TestSupport.BeginOnUi(Sub()
                                   dialog.cboAction.SelectedValue = "U"
                                   modGlobal.SetDateControl(dialog.dtpDate, #12/1/2026#)
-                                  ' The caret where a click puts it (focus alone would select the boxes' text).
-                                  dialog.txtReason.Select(0, 0)
-                                  dialog.txtPerson.Select(0, 0)
                                   TestSupport.TypeKeys(dialog.txtReason, "Vendor quote expired")
                                   TestSupport.TypeKeys(dialog.txtPerson, "JBUYER")
                                   dialog.btnOK.PerformClick()

@@ -332,20 +332,24 @@ Public Module TestSupport
     ''' <summary>The text of the PO quick view once it opens; the view is closed again.</summary>
     Public Function QuickViewText() As String
         Dim f As Form = Nothing
-        TestSupport.WaitUntil(Function()
-                                  f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "InstaPrintForm" AndAlso x.Visible)
-                                  Return f IsNot Nothing
-                              End Function, "the quick view opens")
-        Return TestSupport.OnUi(Function()
-                                    Dim text As String = f.Controls.OfType(Of TextBox).First.Text
-                                    f.Close()
-                                    Return text
-                                End Function)
+        WaitUntil(Function()
+                      f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "InstaPrintForm" AndAlso x.Visible)
+                      Return f IsNot Nothing
+                  End Function, "the quick view opens")
+        Return OnUi(Function()
+                        Dim text As String = f.Controls.OfType(Of TextBox).First.Text
+                        f.Close()
+                        Return text
+                    End Function)
     End Function
 
-    ''' <summary>On the UI thread: types the text into the box key by key, as the keyboard does (a WM_CHAR for each character; vbCr is Enter).</summary>
+    ''' <summary>
+    ''' On the UI thread: types the text into the box key by key, as the keyboard does after a click at the box's
+    ''' start (a WM_CHAR for each character; vbCr is Enter). Focus alone would select the box's text.
+    ''' </summary>
     Public Sub TypeKeys(ByVal box As Control, ByVal text As String)
         box.Focus()
+        If TypeOf box Is TextBoxBase Then DirectCast(box, TextBoxBase).Select(0, 0)
         For Each c As Char In text
             Invoke(box, "WndProc", Message.Create(box.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero))
         Next
