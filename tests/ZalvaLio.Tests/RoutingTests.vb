@@ -464,9 +464,20 @@ Public Class RoutingTests
 
     <Fact>
     Public Sub Notes_OpenedViewOnly_CannotBeSaved_AndEntryModesCan()
-        Dim viewOnly As frmNotes = OpenDialog(Of frmNotes)(Sub() Call New frmNotes(DATA_FORM_MODE.FORM_VIEW_ONLY, "PO", "000501", "27", "01").ShowDialog(Main), Function(x) x.grdNotes.RowCount > 0)
+        ' After the stored note of 000501: a two-line note, then a one-line note (a blank line ends each).
+        Dim seq As Integer = 2
+        For Each text As String In {"Unload at the back door.", "Call the office first.", "", "Invoice after delivery.", ""}
+            Dim line As StoreRow = DataStore.Find("d_notepad", "NtglType", "PO", "NtglRefNo", "000501", "NtglSeqNo", "00000002").Copy
+            seq += 1
+            line("NtglSeqNo") = seq.ToString("00000000")
+            line("NtglText") = text
+            DataStore.Add("d_notepad", line)
+        Next
+        Dim viewOnly As frmNotes = OpenDialog(Of frmNotes)(Sub() Call New frmNotes(DATA_FORM_MODE.FORM_VIEW_ONLY, "PO", "000501", "27", "01").ShowDialog(Main), Function(x) x.grdNotes.RowCount = 3)
         Assert.False(TestSupport.OnUi(Function() viewOnly.tsbSave.Enabled OrElse viewOnly.txtNote.Enabled))
         Assert.Equal("Vendor to deliver in two boxes per classroom.", TestSupport.OnUi(Function() CStr(viewOnly.grdNotes.GetCellValue(3, 0)).Trim))
+        ' Each row keeps the height set for it: the two-line note stays taller than the one-line note after it.
+        Assert.True(TestSupport.OnUi(Function() viewOnly.grdNotes.Rows(1).Height > viewOnly.grdNotes.Rows(2).Height), "both lines of the two-line note show")
         CloseForm(viewOnly)
         ' frmPOInspect opens them with ACTIVE_MODE (an add mode) for a user who may add notes.
         Dim entry As frmNotes = OpenDialog(Of frmNotes)(Sub() Call New frmNotes(DATA_FORM_MODE.ACTIVE_MODE, "PM", "000501", "27", "01").ShowDialog(Main))

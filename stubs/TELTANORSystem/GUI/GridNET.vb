@@ -165,7 +165,7 @@ Namespace TELTANORSystem.GUI.Controls
             End Set
         End Property
 
-        ''' <summary>Height of every row (and of the rows added later).</summary>
+        ''' <summary>Height of the rows added from now on (rows already there keep theirs).</summary>
         Public Property RowHeight As Integer
             Get
                 Return _RowHeight
@@ -173,9 +173,6 @@ Namespace TELTANORSystem.GUI.Controls
             Set(value As Integer)
                 _RowHeight = Math.Max(2, value)
                 RowTemplate.Height = _RowHeight
-                For Each r As DataGridViewRow In Rows
-                    r.Height = _RowHeight
-                Next
             End Set
         End Property
 
