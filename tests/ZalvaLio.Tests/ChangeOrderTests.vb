@@ -345,6 +345,19 @@ Public Class ChangeOrderTests
         Finally
             CloseAll()
         End Try
+        ' The requisition search and its PO quick view leave the deleted item out of the amount, as the PO does.
+        Dim main As frmMain = _Program.MainForm
+        TestSupport.OnUi(Sub()
+                             main.tsbRequisition.PerformClick()
+                             main.TeltanorRequisitionLayout1.txtReqFrom.Text = "000106"
+                             main.TeltanorRequisitionLayout1.txtReqTo.Text = "000106"
+                             Invoke(main, "LoadSearch")
+                             main.grdReqResults.GoToRow(0)
+                             main.mnuPOQuickView.PerformClick()
+                         End Sub)
+        Dim amount As String = POAmount("000501").ToString("#,##0.00", Globalization.CultureInfo.InvariantCulture)
+        Assert.Equal(amount, TestSupport.OnUi(Function() CStr(main.grdReqResults.GetCellValue(6, 0)).Trim))
+        Assert.Contains("Amount: " & amount, TestSupport.QuickViewText())
     End Sub
 
     Private Shared Function Encumbered(ByVal account As String) As Decimal

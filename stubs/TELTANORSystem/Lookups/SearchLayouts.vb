@@ -7,7 +7,7 @@
 ' Store tables read (columns by the record field names, dates as YYYYMMDD, blank or 0 = none):
 '   po_req_header  RefDist, PrRefYear, PrNo, PoNo, Site, RemoteReqStatus, RemoteVeNo, DateAdded,
 '                  DatePrinted, and QueueCode (queue the requisition waits in), CompleteStatus
-'   po_req_item    RefDist, RefYear, PrNo, LineNo, Quantity, Price, DiscountAmt
+'   po_req_item    RefDist, RefYear, PrNo, LineNo, Quantity, Price, DiscountAmt, Status (D: cancelled, not counted)
 '   po_header      PohxDist, PohxYear, PohxNo, PohxReqNo, PohxDate, PohxDateEnt, PohxDatePaid, PohxVeNo (the vendor
 '                  of a requisition that has a PO)
 '   po_detail      PohxDist, PohxYear, PohxNo, PodxAtLine, PodxAtAmt
@@ -277,7 +277,7 @@ Namespace TELTANORSystem.GUI.Libraries.POReqLookup
                 Dim items As List(Of StoreRow) = DataStore.FindAll("po_req_item", Function(x) Same(x("RefDist"), district) AndAlso Same(x("RefYear"), year) AndAlso Same(x("PrNo"), reqNo))
                 Dim total As Decimal = 0D
                 For Each i As StoreRow In items
-                    total += i.Dec("Quantity") * i.Dec("Price") - i.Dec("DiscountAmt")
+                    If i("Status").Trim.ToUpper <> ChgHandlers.DeletedItem Then total += i.Dec("Quantity") * i.Dec("Price") - i.Dec("DiscountAmt")
                 Next
                 r.Amount = Money(total)
                 r.NoLines = items.Count.ToString(Inv)
