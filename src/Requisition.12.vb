@@ -273,11 +273,12 @@ Partial Public Class Requisition
             Next
         End If
 
-        ' A draft, or a requisition that needs no accounts, whose first account is blank goes
+        ' A draft, or a requisition that needs no accounts, whose first account (of its RQE
+        ' lines, or of its PO lines, which hold a purchasing user's accounts) is blank goes
         ' without account lines.
         Dim DoNotAddAccounts As Boolean = False
         If AsDraft OrElse Not MustHaveAccounts Then
-            If IsNothing(_RQERecord) OrElse _RQERecord(0).RqeAcctclass.Trim = "" Then
+            If (IsNothing(_RQERecord) OrElse _RQERecord(0).RqeAcctclass.Trim = "") AndAlso (IsNothing(_PODRecord) OrElse _PODRecord(0).PodxAtAcctclass.Trim = "") Then
                 DoNotAddAccounts = True
             End If
         End If

@@ -729,22 +729,42 @@ Public Class RequisitionTests
     End Sub
 
     <Fact>
-    Public Sub CopyRequisitionEditFirstOpensTheCopyInTheAddFormUnsaved()
+    Public Sub CopyRequisitionEditFirstOpensTheCopyInTheAddFormUnsavedAndSaveStoresTheAccountsTyped()
+        ' A copy of 000104 (no accounts, waiting at BUYREV, which approves without them).
+        NewRequisition("000310", "000104", "BUYREV:W,PURCH:P")
         Dim counter As Integer = DataStore.Find("counters", "District", "01", "Counter", "REQ").Int("Value")
         Dim copying As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.mnuCopyReq.PerformClick())
         Dim copy As frmCopyReq = TestSupport.WaitForForm(Of frmCopyReq)()
         TestSupport.OnUi(Sub()
-                             copy.txtReqNum.Text = "000105"
+                             copy.txtReqNum.Text = "000310"
                              copy.tsbProcess.PerformClick()
                          End Sub)
         TestSupport.BeginOnUi(Sub() copy.tsbReturn.PerformClick())
         Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
         TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form shows the copy")
-        Assert.Equal("Football helmets and pads", TestSupport.OnUi(Function() form.txtDescription.Text.Trim))
+        Assert.Equal("Custodial supplies restock", TestSupport.OnUi(Function() form.txtDescription.Text.Trim))
         Assert.Equal(DATA_FORM_MODE.ADD_MODE, TestSupport.OnUi(Function() form.Mode))
-        CloseInspect(form, copying)
         ' Nothing is stored until the copy is saved.
         Assert.Equal(counter, DataStore.Find("counters", "District", "01", "Counter", "REQ").Int("Value"))
+
+        ' Two account lines typed (60 % and 40 %) and a site chosen; the save stores the account lines.
+        TestSupport.OnUi(Sub()
+                             form.grdMain.SetCellValue(2, 0, "01-4300-009-300")
+                             form.grdMain.SetCellValue(3, 0, "60.00")
+                             form.tsbAddRow.PerformClick()
+                             form.grdMain.SetCellValue(2, 1, "01-5600-009-300")
+                             form.grdMain.SetCellValue(3, 1, "40.00")
+                             form.cboSite.SelectedValue = "0001"
+                         End Sub)
+        Dim saving As IAsyncResult = TestSupport.BeginOnUi(Sub() form.tsbSave.PerformClick())
+        Dim added As String = AnswerMessageBox()
+        TestSupport.EndOnUi(saving)
+        CloseInspect(form, copying)
+        Dim prNo As String = Mid(added, 20, 6)
+        Assert.Equal("000310", Header(prNo)("CreatedFromReqNo").Trim)
+        ' The requisition's split of its accounts (LineNo 0000), beside the items' shares of them.
+        Assert.Equal({"0001:60", "0002:40"}, DataStore.FindAll("po_req_acct", "RefYear", "27", "PrNo", prNo).
+                                                 Where(Function(r) r.Int("LineNo") = 0).Select(Function(r) r("AcctLine").Trim & ":" & r.Dec("Percent").ToString("0")))
     End Sub
 
     <Fact>
