@@ -871,9 +871,9 @@ Public Class RequisitionTests
             Try
                 ' Its Load waits for the fixed asset ranges (12/06) before it lists the items.
                 TestSupport.WaitUntil(Function() item.grdItems.RowCount = 2 AndAlso item.Enabled AndAlso Not modGlobal._IsProcessing, "the item form lists the items")
-                ' Next: the second item, 25 BX at 18.75, with its two description lines.
+                ' Next: the second item, 25 BX at 18.75, with its two description lines as stored, no blank line between.
                 TestSupport.OnUi(Sub() item.tsbNext.PerformClick())
-                Assert.Contains("500 sheets a box", TestSupport.OnUi(Function() item.txtDesc.Text))
+                Assert.Equal("Construction paper, 9 x 12, assorted colors" & vbCrLf & "500 sheets a box", TestSupport.OnUi(Function() item.txtDesc.Text))
                 ' Toggle Discount, 20 percent (the amount follows when the field is left), and a new second line.
                 TestSupport.OnUi(Sub()
                                      item.mnuEditDiscount.PerformClick()

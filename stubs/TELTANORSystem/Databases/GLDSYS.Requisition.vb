@@ -529,8 +529,11 @@ Namespace TELTANORSystem.Databases.GLDSYS
             Return Layout.Size
         End Function
 
+        ''' <summary>The record from its text; the line comes back as written, without the padding of its fixed width.</summary>
         Public Function FromString(ByVal text As String, ByVal dataType As String) As PO_REQ_DESC
-            Return DirectCast(Layout.Read(text), PO_REQ_DESC)
+            Dim r As PO_REQ_DESC = DirectCast(Layout.Read(text), PO_REQ_DESC)
+            r.Desc = r.Desc.TrimEnd(" "c)
+            Return r
         End Function
 
         Public Function AsString(ByVal dataType As String) As String
