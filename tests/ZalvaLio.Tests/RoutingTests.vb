@@ -211,6 +211,12 @@ Public Class RoutingTests
                              End Sub)
             TestSupport.WaitUntil(Function() Not QueueRows().Contains("000110"), "000110 leaves the queue")
             Assert.Equal("000777", Header("000110")("PoNo"))
+            ' Show names who assigned the PO, not MGARCIA, whose referred step sorts after it.
+            Dim approved As New Requisition
+            TestSupport.OnUi(Sub() approved.RequisitionRecord("01", "27", "000110", "000000"))
+            Dim f As frmShow = OpenDialog(Of frmShow)(Sub() Call New frmShow("frmRQInspect", approved).ShowDialog(Main), Function(x) x.lstData.Items.Count > 0)
+            Assert.Equal("JBUYER", TestSupport.OnUi(Function() f.lblAssignedBy.Text.Trim))
+            CloseForm(f)
         Finally
             DataStore.Update("po_options", Function(o) o("Year") = "27", Sub(o) o("AutoNumber") = "Y")
             ' 000110 waits at PURCH again for the other tests.
@@ -426,6 +432,28 @@ Public Class RoutingTests
                                               Select(Function(h) h("PrNo")).OrderBy(Function(n) n).ToList
         Assert.NotEmpty(expected)
         Assert.Equal(expected, TestSupport.OnUi(Function() modGlobal._LWSearchResults.Select(Function(r) r.ReqNumber.Trim).OrderBy(Function(n) n).ToList))
+    End Sub
+
+    <Fact>
+    Public Sub ListWaiting_All_TakesTheVendorOfARequisitionWithAPOFromThePO()
+        ' As a requisition added with its PO: the vendor is on the PO header alone.
+        DataStore.Update("po_req_header", Function(h) h("PrNo") = "000106" AndAlso h("PrRefYear") = "27", Sub(h) h("RemoteVeNo") = "000000")
+        DataStore.Update("po_header", Function(p) p("PohxNo") = "000501" AndAlso p("PohxYear") = "27", Sub(p) p("PohxVeNo") = "000101")
+        Try
+            Dim f As frmListWaiting = OpenDialog(Of frmListWaiting)(Sub() Main.mnuListWaiting.PerformClick())
+            TestSupport.OnUi(Sub()
+                                 f.cboMyReqs.SelectedValue = "N"
+                                 f.txtVenNum.Text = "000101"
+                                 f.cboWaiting.SelectedValue = "A"
+                                 f.tsbSearch.PerformClick()
+                             End Sub)
+            WaitClosed(f)
+            Dim found As List(Of String) = TestSupport.OnUi(Function() modGlobal._LWSearchResults.Where(Function(r) r.ReqNumber.Trim = "000106").Select(Function(r) r.VendorName.Trim).ToList)
+            Assert.Equal({"Acme School Supply"}, found)
+        Finally
+            DataStore.Update("po_req_header", Function(h) h("PrNo") = "000106" AndAlso h("PrRefYear") = "27", Sub(h) h("RemoteVeNo") = "000499")
+            DataStore.Update("po_header", Function(p) p("PohxNo") = "000501" AndAlso p("PohxYear") = "27", Sub(p) p("PohxVeNo") = "000499")
+        End Try
     End Sub
 
     <Fact>

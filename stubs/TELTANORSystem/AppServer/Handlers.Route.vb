@@ -672,7 +672,8 @@ Namespace TELTANORSystem.AppServer
             Dim groupText As String = If(groups.ContainsKey(group), String.Join(" > ", groups(group)), "")
             Dim assignedBy As String = ""
             If h("PoNo").Trim <> "" Then
-                Dim lastApproved As StoreRow = route.LastOrDefault(Function(x) x("Status").Trim.ToUpper = "A")
+                ' The PO is assigned by the approval that ends the route: never a referred step, which goes back to its own.
+                Dim lastApproved As StoreRow = route.LastOrDefault(Function(x) x("Status").Trim.ToUpper = "A" AndAlso x("Referred").Trim.ToUpper <> "Y")
                 If lastApproved IsNot Nothing Then assignedBy = lastApproved("ActionUser").Trim
             End If
             Dim head As String = Fixed.Left(h("BoardDesc"), 30) & Fixed.Left(h("PoNo").Trim, 6) & Fixed.Left(MainHandlers.ShowDate(h("DatePrinted")), 10) &
@@ -775,7 +776,10 @@ Namespace TELTANORSystem.AppServer
                 If fromDate <> "" AndAlso fromDate <> "00000000" AndAlso String.CompareOrdinal(added, fromDate) < 0 Then Continue For
                 If toDate <> "" AndAlso toDate <> "99999999" AndAlso String.CompareOrdinal(added, toDate) > 0 Then Continue For
                 If cutoff <> "" AndAlso cutoff <> "99999999" AndAlso waiting IsNot Nothing AndAlso String.CompareOrdinal(waiting("WaitDate").Trim, cutoff) > 0 Then Continue For
-                If vendorNo <> "" AndAlso vendorNo <> "000000" AndAlso Not Same(h("RemoteVeNo"), vendorNo) Then Continue For
+                ' Once the requisition has a PO, the PO header holds its vendor.
+                Dim po As StoreRow = If(h("PoNo").Trim = "", Nothing, POHandlers.POHeaderRow(district, year, h("PoNo")))
+                Dim reqVendor As String = If(po Is Nothing, h("RemoteVeNo"), po("PohxVeNo"))
+                If vendorNo <> "" AndAlso vendorNo <> "000000" AndAlso Not Same(reqVendor, vendorNo) Then Continue For
                 If poType <> "" AndAlso Not Same(h("PoType"), poType) Then Continue For
                 If originator <> "" AndAlso Not Same(h("AuditId"), originator) Then Continue For
                 Dim q As StoreRow = If(waiting Is Nothing, Nothing, QueueRow(district, waiting("Queue")))
@@ -787,7 +791,7 @@ Namespace TELTANORSystem.AppServer
                     If Not accounts.All(Function(a) reqAccounts.Any(Function(ra) ra.StartsWith(a, StringComparison.OrdinalIgnoreCase))) Then Continue For
                 End If
 
-                Dim vendor As StoreRow = DataStore.Find("vendor", Function(x) Same(x("District"), district) AndAlso Same(x("No"), h("RemoteVeNo")))
+                Dim vendor As StoreRow = DataStore.Find("vendor", Function(x) Same(x("District"), district) AndAlso Same(x("No"), reqVendor))
                 Dim hasRQNote As Boolean = DataStore.Find("d_notepad", Function(x) Same(x("NtglDist"), district) AndAlso Same(x("NtglYear"), year) AndAlso
                                                               x("NtglType").Trim.ToUpper = "RQ" AndAlso Same(x("NtglRefNo"), prNo)) IsNot Nothing
                 Dim hasAttachment As Boolean = DataStore.Find("attachments", Function(x) Same(x("District"), district) AndAlso Same(x("Year"), year) AndAlso
