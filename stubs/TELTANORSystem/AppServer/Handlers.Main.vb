@@ -358,12 +358,12 @@ Namespace TELTANORSystem.AppServer
             If Same(poNo, "0") Then poNo = ""
 
             Dim po As StoreRow = Nothing
-            If poNo <> "" Then po = DataStore.Find("po_header", Function(x) Same(x("PohxDist"), district) AndAlso Same(x("PohxYear"), year) AndAlso Same(x("PohxNo"), poNo))
+            If poNo <> "" Then po = POHandlers.POHeaderRow(district, year, poNo)
             If prNo = "" AndAlso po IsNot Nothing AndAlso Not Same(po("PohxReqNo"), "0") AndAlso po("PohxReqNo").Trim <> "" Then prNo = po("PohxReqNo")
             Dim h As StoreRow = Nothing
             If prNo <> "" Then h = DataStore.Find("po_req_header", Function(x) Same(x("RefDist"), district) AndAlso Same(x("PrRefYear"), year) AndAlso Same(x("PrNo"), prNo))
             If po Is Nothing AndAlso h IsNot Nothing AndAlso h("PoNo").Trim <> "" AndAlso Not Same(h("PoNo"), "0") Then
-                po = DataStore.Find("po_header", Function(x) Same(x("PohxDist"), district) AndAlso Same(x("PohxYear"), year) AndAlso Same(x("PohxNo"), h("PoNo")))
+                po = POHandlers.POHeaderRow(district, year, h("PoNo"))
             End If
             If po Is Nothing AndAlso h Is Nothing Then
                 reply.SendRecords(New List(Of String), QuickViewRecordSize)

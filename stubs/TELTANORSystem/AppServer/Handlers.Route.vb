@@ -172,7 +172,7 @@ Namespace TELTANORSystem.AppServer
                     Return ""
                 End If
                 poNo = Fixed.Zero(manualPO, 6)
-                If DataStore.Find("po_header", Function(x) Same(x("PohxDist"), district) AndAlso Same(x("PohxYear"), year) AndAlso Same(x("PohxNo"), poNo)) IsNot Nothing Then
+                If POHandlers.POHeaderRow(district, year, poNo) IsNot Nothing Then
                     errorText = "Error: Manually selected PO Number is already in use (" & poNo & ")"
                     Return ""
                 End If
@@ -1049,7 +1049,7 @@ Namespace TELTANORSystem.AppServer
                 Case "REQ"
                     If Header(u.District, year, u.Key) Is Nothing Then Return "Requisition " & u.Key & " was not found in district " & u.District & ", year " & u.Year & "."
                 Case "PO", "PM"
-                    If DataStore.Find("po_header", Function(x) Same(x("PohxDist"), u.District) AndAlso Same(x("PohxYear"), year) AndAlso Same(x("PohxNo"), u.Key)) Is Nothing Then
+                    If POHandlers.POHeaderRow(u.District, year, u.Key) Is Nothing Then
                         Return "PO " & u.Key & " was not found in district " & u.District & ", year " & u.Year & "."
                     End If
             End Select
@@ -1118,7 +1118,7 @@ Namespace TELTANORSystem.AppServer
                         r("ReqNo") = Fixed.Zero(u.Key, 6)
                     ElseIf r("DocType") = "PO" OrElse r("DocType") = "PM" Then
                         r("PONo") = Fixed.Zero(u.Key, 6)
-                        Dim po As StoreRow = DataStore.Find("po_header", Function(x) Same(x("PohxDist"), u.District) AndAlso Same(x("PohxYear"), r("Year")) AndAlso Same(x("PohxNo"), u.Key))
+                        Dim po As StoreRow = POHandlers.POHeaderRow(u.District, r("Year"), u.Key)
                         If po IsNot Nothing Then r("ReqNo") = po("PohxReqNo").Trim
                     End If
                     r("FileName") = ""

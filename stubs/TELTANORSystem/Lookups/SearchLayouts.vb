@@ -261,7 +261,7 @@ Namespace TELTANORSystem.GUI.Libraries.POReqLookup
                 If Not InRange(reqNo, txtReqFrom, txtReqTo) Then Continue For
                 If (txtPOFrom.Text.Trim <> "" OrElse txtPOTo.Text.Trim <> "") AndAlso Not InRange(poNo, txtPOFrom, txtPOTo) Then Continue For
                 ' Once the requisition has a PO, the PO header holds its vendor (and the PO's date).
-                Dim po As StoreRow = If(Num(poNo) > 0, DataStore.Find("po_header", Function(x) Same(x("PohxDist"), district) AndAlso Same(x("PohxYear"), year) AndAlso Same(x("PohxNo"), poNo)), Nothing)
+                Dim po As StoreRow = If(Num(poNo) > 0, POHandlers.POHeaderRow(district, year, poNo), Nothing)
                 Dim vendorNo As String = If(po Is Nothing, h("RemoteVeNo"), po("PohxVeNo"))
                 If Not VendorMatches(vendorNo) Then Continue For
                 Dim entered As Date? = StoredDate(h("DateAdded"))
