@@ -396,42 +396,43 @@ Public Class RoutingTests
 #End Region
 
 #Region "List waiting"
-    <Fact>
-    Public Sub ListWaiting_FillsTheMainGridWithTheWaitingRequisitionsFound()
-        TestSupport.OnUi(Sub() Main.tsbRequisition.PerformClick())
+    ''' <summary>List Waiting from the main menu, for all users' requisitions with the filters set: the requisitions found.</summary>
+    Private Function ListWaiting(ByVal filters As Action(Of frmListWaiting)) As LWResults()
         Dim f As frmListWaiting = OpenDialog(Of frmListWaiting)(Sub() Main.mnuListWaiting.PerformClick())
         TestSupport.OnUi(Sub()
                              f.cboMyReqs.SelectedValue = "N"
-                             f.cboSite.SelectedValue = "0001"
+                             filters(f)
                              f.tsbSearch.PerformClick()
                          End Sub)
         WaitClosed(f)
+        Return TestSupport.OnUi(Function() modGlobal._LWSearchResults)
+    End Function
+
+    <Fact>
+    Public Sub ListWaiting_FillsTheMainGridWithTheWaitingRequisitionsFound()
+        TestSupport.OnUi(Sub() Main.tsbRequisition.PerformClick())
+        Dim found As LWResults() = ListWaiting(Sub(f) f.cboSite.SelectedValue = "0001")
         Dim expected As List(Of String) = DataStore.FindAll("po_req_header", Function(h) h("PrRefYear") = "27" AndAlso h("Site") = "0001" AndAlso Waiting(h("PrNo")) IsNot Nothing).
                                               Select(Function(h) h("PrNo")).OrderBy(Function(n) n).ToList
-        Dim shown As List(Of String) = TestSupport.OnUi(Function() modGlobal._LWSearchResults.Select(Function(r) r.ReqNumber.Trim).OrderBy(Function(n) n).ToList)
         Assert.NotEmpty(expected)
-        Assert.Equal(expected, shown)
+        Assert.Equal(expected, found.Select(Function(r) r.ReqNumber.Trim).OrderBy(Function(n) n).ToList)
         ' The main window fills its grid once the dialog's ShowDialog has returned.
         TestSupport.WaitUntil(Function() Main.grdReqResults.RowCount = expected.Count, "the main grid shows the " & expected.Count & " requisitions found")
     End Sub
 
     <Fact>
     Public Sub ListWaiting_SearchesOnTheQueueChosenAlone()
-        Dim f As frmListWaiting = OpenDialog(Of frmListWaiting)(Sub() Main.mnuListWaiting.PerformClick())
-        TestSupport.OnUi(Sub()
-                             f.cboMyReqs.SelectedValue = "N"
-                             f.cboSite.SelectedValue = ""
-                             f.cboQueue.SelectedValue = "PURCH"
-                             f.cboWaiting.SelectedValue = "A"
-                             f.tsbSearch.PerformClick()
-                         End Sub)
-        WaitClosed(f)
+        Dim found As LWResults() = ListWaiting(Sub(f)
+                                                   f.cboSite.SelectedValue = ""
+                                                   f.cboQueue.SelectedValue = "PURCH"
+                                                   f.cboWaiting.SelectedValue = "A"
+                                               End Sub)
         Dim sent As ServerRequest = TestSupport.OnUi(Function() AppServer.Log.Last(Function(r) r.Command = "05" AndAlso r.CmdOption = "19"))
         Assert.Equal({"", "PURCH", "", "A"}, {sent.Crit(45, 16), sent.Crit(61, 12), sent.Crit(73, 16), sent.Crit(765, 1)})
         Dim expected As List(Of String) = DataStore.FindAll("po_req_header", Function(h) h("PrRefYear") = "27" AndAlso Waiting(h("PrNo"))?("Queue") = "PURCH").
                                               Select(Function(h) h("PrNo")).OrderBy(Function(n) n).ToList
         Assert.NotEmpty(expected)
-        Assert.Equal(expected, TestSupport.OnUi(Function() modGlobal._LWSearchResults.Select(Function(r) r.ReqNumber.Trim).OrderBy(Function(n) n).ToList))
+        Assert.Equal(expected, found.Select(Function(r) r.ReqNumber.Trim).OrderBy(Function(n) n).ToList)
     End Sub
 
     <Fact>
@@ -440,16 +441,11 @@ Public Class RoutingTests
         DataStore.Update("po_req_header", Function(h) h("PrNo") = "000106" AndAlso h("PrRefYear") = "27", Sub(h) h("RemoteVeNo") = "000000")
         DataStore.Update("po_header", Function(p) p("PohxNo") = "000501" AndAlso p("PohxYear") = "27", Sub(p) p("PohxVeNo") = "000101")
         Try
-            Dim f As frmListWaiting = OpenDialog(Of frmListWaiting)(Sub() Main.mnuListWaiting.PerformClick())
-            TestSupport.OnUi(Sub()
-                                 f.cboMyReqs.SelectedValue = "N"
-                                 f.txtVenNum.Text = "000101"
-                                 f.cboWaiting.SelectedValue = "A"
-                                 f.tsbSearch.PerformClick()
-                             End Sub)
-            WaitClosed(f)
-            Dim found As List(Of String) = TestSupport.OnUi(Function() modGlobal._LWSearchResults.Where(Function(r) r.ReqNumber.Trim = "000106").Select(Function(r) r.VendorName.Trim).ToList)
-            Assert.Equal({"Acme School Supply"}, found)
+            Dim found As LWResults() = ListWaiting(Sub(f)
+                                                       f.txtVenNum.Text = "000101"
+                                                       f.cboWaiting.SelectedValue = "A"
+                                                   End Sub)
+            Assert.Equal({"Acme School Supply"}, found.Where(Function(r) r.ReqNumber.Trim = "000106").Select(Function(r) r.VendorName.Trim))
         Finally
             DataStore.Update("po_req_header", Function(h) h("PrNo") = "000106" AndAlso h("PrRefYear") = "27", Sub(h) h("RemoteVeNo") = "000499")
             DataStore.Update("po_header", Function(p) p("PohxNo") = "000501" AndAlso p("PohxYear") = "27", Sub(p) p("PohxVeNo") = "000499")
