@@ -312,6 +312,10 @@ Public Class ChangeOrderTests
         Dim d As StoreRow = DataStore.NewRow("po_req_desc")
         d("RefDist") = "01" : d("RefYear") = "27" : d("PrNo") = "000106" : d("LineNo") = line : d("Seq") = "01" : d("Desc") = desc
         DataStore.Add("po_req_desc", d)
+        Dim a As StoreRow = DataStore.NewRow("po_req_acct")
+        a("RefDist") = "01" : a("RefYear") = "27" : a("PrNo") = "000106" : a("LineNo") = line : a("AcctLine") = "0001" : a("Percent") = "100" : a("Tax") = "0"
+        a("Amount") = (qty * price).ToString("0.00", Globalization.CultureInfo.InvariantCulture)
+        DataStore.Add("po_req_acct", a)
         DataStore.Update("po_detail", Function(x) x("PohxNo").Trim = "000501" AndAlso x("PohxYear").Trim = "27" AndAlso x.Int("PodxAtLine") = 1,
                          Sub(x) x("PodxAtAmt") = (x.Dec("PodxAtAmt") + qty * price).ToString("0.00", Globalization.CultureInfo.InvariantCulture))
         Return line
@@ -329,14 +333,7 @@ Public Class ChangeOrderTests
         Dim f As frmChangeOrder = Nothing
         Try
             f = OpenChangeOrder("000501")
-            Dim d As frmChangeDelete = OpenDialog(Of frmChangeDelete)(f.mnuDeleteItem)
-            TestSupport.OnUi(Sub()
-                                 d.ItemPointer = pointer
-                                 d.tsbDeleteItem.PerformClick()
-                             End Sub)
-            Dim msgs As List(Of String) = Answers(Sub() d.tsbSave.PerformClick(), "Yes", "No")
-            Assert.StartsWith("Are you sure you want to delete the following item(s)", msgs(0))
-            TestSupport.WaitUntil(Function() d.IsDisposed OrElse Not d.Visible, "the delete dialog closes after saving")
+            Assert.StartsWith("Are you sure you want to delete the following item(s)", DeleteItem(f, pointer))
             Assert.Equal("D", DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", line)("Status"))
             Dim c As StoreRow = Changes("000501").Last
             Assert.Equal("$DITEM", c("TypeCode"))
@@ -357,7 +354,50 @@ Public Class ChangeOrderTests
                          End Sub)
         Dim amount As String = POAmount("000501").ToString("#,##0.00", Globalization.CultureInfo.InvariantCulture)
         Assert.Equal(amount, TestSupport.OnUi(Function() CStr(main.grdReqResults.GetCellValue(6, 0)).Trim))
-        Assert.Contains("Amount: " & amount, TestSupport.QuickViewText())
+        Dim text As String = TestSupport.QuickViewText()
+        Assert.Contains("Amount: " & amount, text)
+        Assert.DoesNotContain("Bookmarks", text)
+        Dim live As Integer = DataStore.FindAll("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106").Where(Function(x) x("Status").Trim <> "D").Count
+        Assert.Equal(live.ToString, TestSupport.OnUi(Function() CStr(main.grdReqResults.GetCellValue(9, 0)).Trim))
+    End Sub
+
+    ''' <summary>Deletes the item at the pointer in the change order's delete dialog and saves, answering Yes; returns the first question asked.</summary>
+    Private Function DeleteItem(ByVal f As frmChangeOrder, ByVal pointer As Integer) As String
+        Dim d As frmChangeDelete = OpenDialog(Of frmChangeDelete)(f.mnuDeleteItem)
+        TestSupport.OnUi(Sub()
+                             d.ItemPointer = pointer
+                             d.tsbDeleteItem.PerformClick()
+                         End Sub)
+        Dim msgs As List(Of String) = Answers(Sub() d.tsbSave.PerformClick(), "Yes", "No")
+        TestSupport.WaitUntil(Function() d.IsDisposed OrElse Not d.Visible, "the delete dialog closes after saving")
+        Return msgs(0)
+    End Function
+
+    <Fact>
+    Public Sub DeletedItemTakesItsAmountOffTheLineChangeAccountMovedItTo()
+        ' An item charging 400.00 to line 1, of which Change Account moves 150.00 to another account.
+        Const target As String = "014200001100"
+        NewItem(40D, 10D, "Posters")
+        Dim pointer As Integer = DataStore.FindAll("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106").Count - 1
+        Dim before As Decimal = POAmount("000501"), targetEnc As Decimal = Encumbered(target)
+        Dim f As frmChangeOrder = Nothing
+        Try
+            f = OpenChangeOrder("000501")
+            Dim d As frmChangeAccount = OpenDialog(Of frmChangeAccount)(f.mnuAccounts)
+            Dim row As Integer = AccountRow(d, 1)
+            TestSupport.OnUi(Sub()
+                                 d.grdMain.SetCellValue(5, row, "01-4200-001-100")
+                                 d.grdMain.SetCellValue(6, row, 150D)
+                             End Sub)
+            Save(d, d.tsbSave)
+            Assert.Equal(targetEnc + 150D, Encumbered(target))
+            DeleteItem(f, pointer)
+            ' The PO loses the item's 400.00, the 150.00 of it from the other account's line.
+            Assert.Equal(before - 400D, POAmount("000501"))
+            Assert.Equal(targetEnc, Encumbered(target))
+        Finally
+            CloseAll()
+        End Try
     End Sub
 
     Private Shared Function Encumbered(ByVal account As String) As Decimal

@@ -153,7 +153,7 @@ Namespace TELTANORSystem.AppServer
         Private Shared Sub Audit(ByVal po As StoreRow, ByVal userName As String)
             po("PohxAuditId") = userName
             po("PohxAuditDate") = Today8()
-            po("PohxAuditTime") = Now.ToString("HHmmss", Inv)
+            po("PohxAuditTime") = Now.ToString("HHmmss", Inv) & "00"
             DataStore.Save("po_header")
         End Sub
 
@@ -1014,6 +1014,29 @@ Namespace TELTANORSystem.AppServer
                             enc("RqeAmount") = Amount(enc.Dec("RqeAmount") + c.Item4)
                             DataStore.Save("d_req_enc")
                         End If
+                        ' The items' account lines move with the amount, the items last added first, so each item still charges what its PO lines hold.
+                        Dim left As Decimal = c.Item4
+                        For Each a As StoreRow In DataStore.FindAll("po_req_acct", Function(x) rk.Matches(x, "RefDist", "RefYear", "PrNo") AndAlso x.Int("LineNo") > 0 AndAlso x.Int("AcctLine") = c.Item1).
+                                                             OrderByDescending(Function(x) x.Int("LineNo"))
+                            If left <= 0D OrElse a.Dec("Amount") + a.Dec("Tax") <= 0D Then Continue For
+                            Dim ta As StoreRow = DataStore.Find("po_req_acct", Function(x) rk.Matches(x, "RefDist", "RefYear", "PrNo") AndAlso x.Int("LineNo") = a.Int("LineNo") AndAlso x.Int("AcctLine") = tl)
+                            If ta Is Nothing Then
+                                ta = DataStore.NewRow("po_req_acct")
+                                For Each f As String In {"RefDist", "RefYear", "PrNo", "LineNo"}
+                                    ta(f) = a(f)
+                                Next
+                                ta("AcctLine") = Fixed.Zero(tl, 4)
+                                ta("Percent") = "0"
+                                DataStore.Rows("po_req_acct").Add(ta)
+                            End If
+                            For Each f As String In {"Amount", "Tax"}
+                                Dim m As Decimal = Math.Max(0D, Math.Min(left, a.Dec(f)))
+                                a(f) = Amount(a.Dec(f) - m)
+                                ta(f) = Amount(ta.Dec(f) + m)
+                                left -= m
+                            Next
+                        Next
+                        DataStore.Save("po_req_acct")
                     End If
                 End If
             Next

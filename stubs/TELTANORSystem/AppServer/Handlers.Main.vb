@@ -424,11 +424,12 @@ Namespace TELTANORSystem.AppServer
             'Items
             Dim total As Decimal = 0D
             If h IsNot Nothing Then
-                Dim items As List(Of StoreRow) = DataStore.FindAll("po_req_item", Function(x) Same(x("RefDist"), district) AndAlso Same(x("RefYear"), year) AndAlso Same(x("PrNo"), prNo))
+                Dim items As List(Of StoreRow) = DataStore.FindAll("po_req_item", Function(x) Same(x("RefDist"), district) AndAlso Same(x("RefYear"), year) AndAlso Same(x("PrNo"), prNo) AndAlso
+                                                                              x("Status").Trim.ToUpper <> ChgHandlers.DeletedItem)
                 If items.Count > 0 Then lines.Add(QuickViewLine("02", "00", 0, "Line      Quantity  Unit        Price        Amount"))
                 For Each i As StoreRow In items.OrderBy(Function(x) x("LineNo").Trim)
                     Dim amount As Decimal = i.Dec("Quantity") * i.Dec("Price") - i.Dec("DiscountAmt")
-                    If i("Status").Trim.ToUpper <> ChgHandlers.DeletedItem Then total += amount
+                    total += amount
                     Dim line As Integer = i.Int("LineNo")
                     lines.Add(QuickViewLine("02", "01", line, Fixed.Zero(line, 4) & "  " & Fixed.Right(i.Dec("Quantity").ToString("0.##", Inv), 12) & "  " &
                                                              Fixed.Left(i("UnitIssue").Trim, 4) & Fixed.Right(Money(i.Dec("Price")), 13) & Fixed.Right(Money(amount), 14)))

@@ -274,11 +274,9 @@ Namespace TELTANORSystem.GUI.Libraries.POReqLookup
                     .SiteNo = h("Site").Trim, .SiteDesc = SiteName(district, h("Site")),
                     .RemoteReq = h("RemoteReqStatus").Trim, .ReqQueueCode = h("QueueCode").Trim, .CompleteStatus = h("CompleteStatus").Trim}
                 r.PODate = ShowDate(If(po Is Nothing, Nothing, StoredDate(po("PohxDate"))))
-                Dim items As List(Of StoreRow) = DataStore.FindAll("po_req_item", Function(x) Same(x("RefDist"), district) AndAlso Same(x("RefYear"), year) AndAlso Same(x("PrNo"), reqNo))
-                Dim total As Decimal = 0D
-                For Each i As StoreRow In items
-                    If i("Status").Trim.ToUpper <> ChgHandlers.DeletedItem Then total += i.Dec("Quantity") * i.Dec("Price") - i.Dec("DiscountAmt")
-                Next
+                Dim items As List(Of StoreRow) = DataStore.FindAll("po_req_item", Function(x) Same(x("RefDist"), district) AndAlso Same(x("RefYear"), year) AndAlso Same(x("PrNo"), reqNo) AndAlso
+                                                                              x("Status").Trim.ToUpper <> ChgHandlers.DeletedItem)
+                Dim total As Decimal = items.Sum(Function(i) i.Dec("Quantity") * i.Dec("Price") - i.Dec("DiscountAmt"))
                 r.Amount = Money(total)
                 r.NoLines = items.Count.ToString(Inv)
                 NotesOf(district, year, reqNo, poNo, r)
