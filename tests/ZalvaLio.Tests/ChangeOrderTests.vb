@@ -344,14 +344,8 @@ Public Class ChangeOrderTests
         End Try
         ' The requisition search and its PO quick view leave the deleted item out of the amount, as the PO does.
         Dim main As frmMain = _Program.MainForm
-        TestSupport.OnUi(Sub()
-                             main.tsbRequisition.PerformClick()
-                             main.TeltanorRequisitionLayout1.txtReqFrom.Text = "000106"
-                             main.TeltanorRequisitionLayout1.txtReqTo.Text = "000106"
-                             Invoke(main, "LoadSearch")
-                             main.grdReqResults.GoToRow(0)
-                             main.mnuPOQuickView.PerformClick()
-                         End Sub)
+        TestSupport.FindRequisitions(main, "000106", "000106")
+        TestSupport.OnUi(Sub() main.mnuPOQuickView.PerformClick())
         Dim amount As String = POAmount("000501").ToString("#,##0.00", Globalization.CultureInfo.InvariantCulture)
         Assert.Equal(amount, TestSupport.OnUi(Function() CStr(main.grdReqResults.GetCellValue(6, 0)).Trim))
         Dim text As String = TestSupport.QuickViewText()

@@ -182,13 +182,7 @@ Public Class RequisitionTests
 
     ''' <summary>Opens the inspect form on a requisition found on the Requisitions screen (as a double-click on its row).</summary>
     Private Function OpenFromSearch(ByVal prNo As String, ByRef showing As IAsyncResult) As frmRQInspect
-        TestSupport.OnUi(Sub()
-                             Main.tsbRequisition.PerformClick()
-                             Main.TeltanorRequisitionLayout1.txtReqFrom.Text = prNo
-                             Main.TeltanorRequisitionLayout1.txtReqTo.Text = prNo
-                             Invoke(Main, "LoadSearch")
-                             Main.grdReqResults.GoToRow(0)
-                         End Sub)
+        TestSupport.FindRequisitions(Main, prNo, prNo)
         showing = TestSupport.BeginOnUi(Sub() Invoke(Main, "InspectReq", " "))
         Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
         TestSupport.WaitUntil(Function() form.txtReqNum.Text.Trim = prNo AndAlso Not modGlobal._IsProcessing AndAlso form.Enabled,
@@ -296,13 +290,7 @@ Public Class RequisitionTests
 
     <Fact>
     Public Sub BrowseMovesThroughTheRequisitionsFound()
-        TestSupport.OnUi(Sub()
-                             Main.tsbRequisition.PerformClick()
-                             Main.TeltanorRequisitionLayout1.txtReqFrom.Text = "000101"
-                             Main.TeltanorRequisitionLayout1.txtReqTo.Text = "000104"
-                             Invoke(Main, "LoadSearch")
-                             Main.grdReqResults.GoToRow(0)
-                         End Sub)
+        TestSupport.FindRequisitions(Main, "000101", "000104")
         Dim found As List(Of String) = TestSupport.OnUi(Function() Enumerable.Range(0, Main.grdReqResults.RowCount).
                                                                       Select(Function(r) CStr(Main.grdReqResults.GetCellValue(1, r)).Trim).ToList) ' column 1: Req# (frmMain.RQGReqNumber)
         Assert.True(found.Count >= 3, String.Join(",", found))
@@ -451,14 +439,8 @@ Public Class RequisitionTests
         Assert.Equal(prNo, DataStore.Find("po_header", "PohxYear", "27", "PohxNo", poNo)("PohxReqNo").Trim)
 
         ' The search shows the vendor, which the PO header holds; the quick view the PO's description and address.
-        TestSupport.OnUi(Sub()
-                             Main.tsbRequisition.PerformClick()
-                             Main.TeltanorRequisitionLayout1.txtReqFrom.Text = prNo
-                             Main.TeltanorRequisitionLayout1.txtReqTo.Text = prNo
-                             Invoke(Main, "LoadSearch")
-                             Main.grdReqResults.GoToRow(0)
-                             Main.mnuPOQuickView.PerformClick()
-                         End Sub)
+        TestSupport.FindRequisitions(Main, prNo, prNo)
+        TestSupport.OnUi(Sub() Main.mnuPOQuickView.PerformClick())
         Assert.Equal({"000115", "Cardinal Science Labs"}, TestSupport.OnUi(Function() {CStr(Main.grdReqResults.GetCellValue(4, 0)).Trim, CStr(Main.grdReqResults.GetCellValue(5, 0)).Trim}))
         Dim text As String = QuickViewText()
         Assert.Contains("Description: Lab glassware for chemistry", text)

@@ -330,6 +330,17 @@ Public Module TestSupport
     End Function
 
     ''' <summary>The text of the PO quick view once it opens; the view is closed again.</summary>
+    ''' <summary>On the UI thread: searches the Requisitions screen for the requisitions from reqFrom to reqTo and selects the first row found.</summary>
+    Public Sub FindRequisitions(ByVal main As frmMain, ByVal reqFrom As String, ByVal reqTo As String)
+        OnUi(Sub()
+                 main.tsbRequisition.PerformClick()
+                 main.TeltanorRequisitionLayout1.txtReqFrom.Text = reqFrom
+                 main.TeltanorRequisitionLayout1.txtReqTo.Text = reqTo
+                 Invoke(main, "LoadSearch")
+                 main.grdReqResults.GoToRow(0)
+             End Sub)
+    End Sub
+
     Public Function QuickViewText() As String
         Dim f As Form = Nothing
         WaitUntil(Function()
