@@ -246,6 +246,51 @@ Public Class RequisitionTests
     End Sub
 
     <Fact>
+    Public Sub TheAuditLineShowsTheTimeOfTheLastAddOrChange()
+        ' "JBUYER-MM/dd/yyyy-HH:mm:ss": the date and time the form shows lie between the start of the
+        ' second the save began in and the clock after it.
+        Dim showsTimeBetween = Sub(inspect As frmRQInspect, saveBegun As Date, saveEnded As Date)
+                                   Dim text As String = TestSupport.OnUi(Function() inspect.tslAudit.Text.Trim)
+                                   Dim shown As Date = Date.ParseExact(text.Substring(text.Length - 19), "MM/dd/yyyy-HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
+                                   Assert.InRange(shown, saveBegun.AddTicks(-(saveBegun.Ticks Mod TimeSpan.TicksPerSecond)), saveEnded)
+                               End Sub
+        ' Added: Copy Requisition of 000110, Edit First, then Save on the requisition form.
+        Dim copying As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.mnuCopyReq.PerformClick())
+        Dim copy As frmCopyReq = TestSupport.WaitForForm(Of frmCopyReq)()
+        TestSupport.OnUi(Sub()
+                             copy.txtReqNum.Text = "000110"
+                             copy.tsbProcess.PerformClick()
+                         End Sub)
+        TestSupport.BeginOnUi(Sub() copy.tsbReturn.PerformClick())
+        Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
+        TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form shows the copy")
+        Dim before As Date = Now
+        Dim saving As IAsyncResult = TestSupport.BeginOnUi(Sub() form.tsbSave.PerformClick())
+        Dim prNo As String = Mid(AnswerMessageBox(), 20, 6)
+        TestSupport.EndOnUi(saving)
+        Dim after As Date = Now
+        CloseInspect(form, copying)
+        Dim showing As IAsyncResult = Nothing
+        form = OpenFromSearch(prNo, showing)
+        showsTimeBetween(form, before, after)
+
+        ' Changed, a second later than the add: Change, a new description, Save.
+        Threading.Thread.Sleep(1000)
+        TestSupport.OnUi(Sub()
+                             form.tsbChange.PerformClick()
+                             form.txtDescription.Text = "Science lab consumables, spring"
+                         End Sub)
+        before = Now
+        TestSupport.OnUi(Sub() form.tsbSave.PerformClick())
+        TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso form.Enabled, "the save ends")
+        after = Now
+        CloseInspect(form, showing)
+        form = OpenFromSearch(prNo, showing)
+        showsTimeBetween(form, before, after)
+        CloseInspect(form, showing)
+    End Sub
+
+    <Fact>
     Public Sub SaveDraftKeepsTheDraftOffRoutingAndSaveSubmitsItOnceItHasAccounts()
         ' A copy of the draft 000108 (no accounts, no route), changed by the remote administrator.
         NewRequisition("000306", "000108", "")

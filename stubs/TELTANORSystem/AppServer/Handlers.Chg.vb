@@ -324,6 +324,7 @@ Namespace TELTANORSystem.AppServer
                                  Sub(x)
                                      x("CoNo") = h("Seq")
                                      x("DateChged") = Today8()
+                                     x("AuditTime") = Now.ToString("HHmmss", Inv) & "00"
                                  End Sub)
             End If
             If po IsNot Nothing Then Audit(po, userName)
