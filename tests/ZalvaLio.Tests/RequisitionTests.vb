@@ -189,6 +189,23 @@ Public Class RequisitionTests
                               "the inspect form shows requisition " & prNo)
         Return form
     End Function
+
+    ''' <summary>
+    ''' Copy Requisition of the requisition, then Edit First: returns the add form once it shows the
+    ''' copy, unsaved, and the Copy Requisition dialog's end.
+    ''' </summary>
+    Private Function CopyEditFirst(ByVal prNo As String, ByRef copying As IAsyncResult) As frmRQInspect
+        copying = TestSupport.BeginOnUi(Sub() Main.mnuCopyReq.PerformClick())
+        Dim copy As frmCopyReq = TestSupport.WaitForForm(Of frmCopyReq)()
+        TestSupport.OnUi(Sub()
+                             copy.txtReqNum.Text = prNo
+                             copy.tsbProcess.PerformClick()
+                         End Sub)
+        TestSupport.BeginOnUi(Sub() copy.tsbReturn.PerformClick())
+        Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
+        TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form shows the copy")
+        Return form
+    End Function
 #End Region
 
 #Region "Inspect, change and save"
@@ -255,15 +272,8 @@ Public Class RequisitionTests
                                    Assert.InRange(shown, saveBegun.AddTicks(-(saveBegun.Ticks Mod TimeSpan.TicksPerSecond)), saveEnded)
                                End Sub
         ' Added: Copy Requisition of 000110, Edit First, then Save on the requisition form.
-        Dim copying As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.mnuCopyReq.PerformClick())
-        Dim copy As frmCopyReq = TestSupport.WaitForForm(Of frmCopyReq)()
-        TestSupport.OnUi(Sub()
-                             copy.txtReqNum.Text = "000110"
-                             copy.tsbProcess.PerformClick()
-                         End Sub)
-        TestSupport.BeginOnUi(Sub() copy.tsbReturn.PerformClick())
-        Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
-        TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form shows the copy")
+        Dim copying As IAsyncResult = Nothing
+        Dim form As frmRQInspect = CopyEditFirst("000110", copying)
         Dim before As Date = Now
         Dim saving As IAsyncResult = TestSupport.BeginOnUi(Sub() form.tsbSave.PerformClick())
         Dim prNo As String = Mid(AnswerMessageBox(), 20, 6)
@@ -760,15 +770,8 @@ Public Class RequisitionTests
         ' A copy of 000104 (no accounts, waiting at BUYREV, which approves without them).
         NewRequisition("000310", "000104", "BUYREV:W,PURCH:P")
         Dim counter As Integer = DataStore.Find("counters", "District", "01", "Counter", "REQ").Int("Value")
-        Dim copying As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.mnuCopyReq.PerformClick())
-        Dim copy As frmCopyReq = TestSupport.WaitForForm(Of frmCopyReq)()
-        TestSupport.OnUi(Sub()
-                             copy.txtReqNum.Text = "000310"
-                             copy.tsbProcess.PerformClick()
-                         End Sub)
-        TestSupport.BeginOnUi(Sub() copy.tsbReturn.PerformClick())
-        Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
-        TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form shows the copy")
+        Dim copying As IAsyncResult = Nothing
+        Dim form As frmRQInspect = CopyEditFirst("000310", copying)
         Assert.Equal("Custodial supplies restock", TestSupport.OnUi(Function() form.txtDescription.Text.Trim))
         Assert.Equal(DATA_FORM_MODE.ADD_MODE, TestSupport.OnUi(Function() form.Mode))
         ' Nothing is stored until the copy is saved.
