@@ -61,6 +61,7 @@
 ' - Fixed-width helpers: Fixed.Left(s, n) pads right/cuts, Fixed.Right(s, n) pads left with spaces,
 '   Fixed.Zero(value, n) zero-fills numbers, Fixed.Signed(amount, n, decimals) writes a signed zoned
 '   number (sign in the last character, implied decimals; read back by CoreRoutines.HPSignedNumToVar).
+'   Fixed.AuditTime(d) writes an audit time of eight digits (HHmmss and "00").
 
 Imports System.Reflection
 Imports TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures
@@ -235,6 +236,11 @@ Namespace TELTANORSystem.AppServer
             Dim s As String = If(value Is Nothing, "", value.ToString.Trim)
             If s.Length >= n Then Return s.Substring(s.Length - n)
             Return s.PadLeft(n, "0"c)
+        End Function
+
+        ''' <summary>An audit time of eight digits, HHmmss and "00", as the program reads it back (14:15:51 gives "14155100").</summary>
+        Public Shared Function AuditTime(ByVal d As Date) As String
+            Return d.ToString("HHmmss", Globalization.CultureInfo.InvariantCulture) & "00"
         End Function
 
         ''' <summary>Signed zoned number of n characters with implied decimals: -12.34 to 6 with 2 gives "00123M".</summary>

@@ -153,7 +153,7 @@ Namespace TELTANORSystem.AppServer
         Private Shared Sub Audit(ByVal po As StoreRow, ByVal userName As String)
             po("PohxAuditId") = userName
             po("PohxAuditDate") = Today8()
-            po("PohxAuditTime") = Now.ToString("HHmmss", Inv) & "00"
+            po("PohxAuditTime") = Fixed.AuditTime(Now)
             DataStore.Save("po_header")
         End Sub
 
@@ -324,7 +324,7 @@ Namespace TELTANORSystem.AppServer
                                  Sub(x)
                                      x("CoNo") = h("Seq")
                                      x("DateChged") = Today8()
-                                     x("AuditTime") = Now.ToString("HHmmss", Inv) & "00"
+                                     x("AuditTime") = Fixed.AuditTime(Now)
                                  End Sub)
             End If
             If po IsNot Nothing Then Audit(po, userName)

@@ -137,7 +137,7 @@ Namespace TELTANORSystem.AppServer
         Private Shared Sub Audit(ByVal row As StoreRow, ByVal userName As String, ByVal district As String)
             row("PohxAuditId") = userName
             row("PohxAuditDate") = DateText(AppDate(district))
-            row("PohxAuditTime") = Now.ToString("HHmmss", Inv) & "00"
+            row("PohxAuditTime") = Fixed.AuditTime(Now)
         End Sub
 
         Private Shared Function NewDetailRow(ByVal district As String, ByVal year As String, ByVal poNo As String, ByVal line As Integer,

@@ -628,7 +628,7 @@ Namespace TELTANORSystem.AppServer
             ' No PO yet is kept blank, as in the seed (the program sends 000000).
             If IsZero(h("PoNo")) Then h("PoNo") = ""
             h("DateChged") = Today8()
-            h("AuditTime") = Now.ToString("HHmmss", Inv) & "00"
+            h("AuditTime") = Fixed.AuditTime(Now)
             If isNew Then DataStore.Add("po_req_header", h) Else DataStore.Save("po_req_header")
             Dim poNo As String = If(IsZero(h("PoNo")), "", Fixed.Zero(h("PoNo"), 6))
 
@@ -1094,7 +1094,6 @@ Namespace TELTANORSystem.AppServer
                     header.PoNo = If(poNo = "", "000000", poNo)
                     header.DateAdded = Date.Today
                     header.AuditId = req.UserName
-                    header.AuditTime = CInt(Date.Now.ToString("HHmmss", Inv) & "00")
                     header.Rfu3 = If(pending.Draft, "D", "") & header.Rfu3.TrimStart("D"c, "d"c)
                     pending.Segments(pending.Segments.FindIndex(Function(s) s.Key = "MD")) = New KeyValuePair(Of String, String)("MD", header.AsString(pending.DataType))
                     StoreSegments(key, pending.Segments, pending.DataType)

@@ -904,7 +904,7 @@ Namespace TELTANORSystem.AppServer
                 r("NtglText") = text
                 r("NtglAuditId") = req.UserName
                 r("NtglAuditDate") = Ymd(now)
-                r("NtglAuditTime") = Hms(now) & "00"
+                r("NtglAuditTime") = Fixed.AuditTime(now)
                 DataStore.Rows("d_notepad").Add(r)
             Next
             DataStore.Save("d_notepad")
