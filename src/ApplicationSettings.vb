@@ -449,6 +449,15 @@ Friend NotInheritable Class ApplicationSettingsManager
        ByVal cat As ApplicationSettings.ApplicationSettingsCategory, ByVal subCat As String) _
        As ApplicationSettings
         Dim _as As New ApplicationSettings(cat, subCat)
+        If _currSettings IsNot Nothing Then
+            Using _ms As New MemoryStream
+                _BFormatter.Serialize(_ms, _currSettings)
+                _ms.Position = 0
+                _as = DirectCast(_BFormatter.Deserialize(_ms), ApplicationSettings)
+            End Using
+            _as.Category = cat
+            _as.SubCategory = subCat
+        End If
 
         _as.Save()
 
