@@ -410,7 +410,7 @@ Friend Class DisplayQuickView
 
                 'v1v2
                 .AppendLine(".v1v2{")
-                .AppendLine("text-align: inherit;")
+                .AppendLine("text-align: left;")
                 .AppendLine("font-family:inherit;")
                 .AppendLine($"font-size: {_template.V1V2FontPct}%;")
                 .AppendLine("}")
