@@ -38,11 +38,7 @@ Public Class GlobalAPICalls
             Try
                 TELTANORNetRestClients.Globals.GlobalAPICalls.SetBaseUrl(baseApiUrl, UserName)
             Catch ex As Exception
-                ' The failure is reported only when the URL has a colon followed by a digit
-                ' (e.g. ":5" in ":5443"); otherwise it is ignored.
-                If {":0", ":1", ":2", ":3", ":4", ":5", ":6", ":7", ":8", ":9"}.Any(Function(s As String) baseApiUrl.Contains(s)) Then
-                    MessageBox.Show("Failed login to the API, Please contact your IT staff if you feel this is an error. " & vbCrLf & vbCrLf & "Exception: " & ex.Message)
-                End If
+                MessageBox.Show("Failed login to the API, Please contact your IT staff if you feel this is an error. " & vbCrLf & vbCrLf & "Exception: " & ex.Message)
             End Try
         End If
 
