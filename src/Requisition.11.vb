@@ -594,7 +594,7 @@ Partial Public Class Requisition
                 Mid$(parms, 8, 6) = ReqNumber.PadLeft(6, "0"c)
                 Mid$(parms, 14, 6) = PONumber.PadLeft(6, "0"c)
                 Mid$(parms, 20, 2) = Warehouse.PadLeft(2, "0"c)
-                Mid$(parms, 22, 6) = OrderNumber.PadLeft(3, "0"c)
+                Mid$(parms, 22, 6) = OrderNumber.PadLeft(6, "0"c)
                 Mid$(parms, 28, 4) = SiteCode.PadLeft(4, "0"c)
                 ' ValidateData and any other mode value send "N".
                 Select Case Mode
