@@ -337,7 +337,7 @@ Partial Public Class Requisition
                             Try
                                 'check if the account is deleted. 
                                 If Not IsNothing(_DLXRecord) Then
-                                    Dim index As Integer = UBound(_XDXRecord)
+                                    Dim index As Integer = UBound(_DLXRecord)
                                     For DeleteCount = 0 To index
                                         ' The search stops at the first item with the same LineNo,
                                         ' whatever its status. Only a "D" on that first match
