@@ -292,7 +292,7 @@ Partial Public Class Requisition
         If (Not IsNothing(_POHeaderRec)) Then
             If (Not IsNothing(_POHeaderRec.PohxNo)) Then
                 ' PohxAtiMax is set to the number of PO detail lines about to be sent.
-                _POHeaderRec.PohxAtiMax = UBound(_PODRecord) + 1
+                _POHeaderRec.PohxAtiMax = If(IsNothing(_PODRecord), 0, UBound(_PODRecord) + 1)
                 intRecSize = PO_HEADER.GetSize(_MySocket.ServerDataType)
 
                 If (intCurRecLength + intRecSize + 8 > 7000) Then
@@ -621,9 +621,9 @@ Partial Public Class Requisition
                     objXDXP.RefDist = _POReqHeader.RefDist
                     objXDXP.RefYear = _POReqHeader.PrRefYear
                     objXDXP.PrNo = _POReqHeader.PrNo
-                    ' This XDXP line has LineNo "0001", so UpdateRequisition, which sends only
-                    ' XDXP lines with LineNo 0, does not send it.
-                    objXDXP.LineNo = "0001"
+                    ' This XDXP line has LineNo "0000", so UpdateRequisition, which sends only
+                    ' XDXP lines with LineNo 0, sends it.
+                    objXDXP.LineNo = "0000"
                     objXDXP.AcctLine = "0001"
                     objXDXP.Percent = 0
                     objXDXP.Amount = 0
