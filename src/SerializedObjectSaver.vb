@@ -175,6 +175,8 @@ Public Class SerializedObjectSaver
         ' The wait flag is raised only after all "02" pieces have been sent. The "03" command then
         ' closes the save.
         _IsSearching = True
+        AddHandler _SCB.NotifyProcessCommand, AddressOf ProcessCommand
+        AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
         strevt = ""
         '-- now begin the search here
@@ -184,6 +186,8 @@ Public Class SerializedObjectSaver
             '-- wait for the search to finish
             Application.DoEvents()
         End While
+        RemoveHandler _SCB.NotifyProcessCommand, AddressOf ProcessCommand
+        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
     End Sub
 
     Private Sub InitSocketConnection(theKey As String)
@@ -207,6 +211,7 @@ Public Class SerializedObjectSaver
         '   that specifies the program and subtask to run
         _socketProxy.TaskInfo = New ServerTaskInfo("QHRE", "PROSET", "GENERAL")
 
+        _IsSearching = True
         '-- initiate the server process by connecting the notify handler with the special module level routine
         AddHandler _SCB.NotifyProcessCommand, AddressOf ProcessCommand
         AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
@@ -219,6 +224,13 @@ Public Class SerializedObjectSaver
 
         '-- now begin the search here
         _socketProxy.SendCommand(pcmd)
+
+        While _IsSearching
+            '-- wait for the opening reply
+            Application.DoEvents()
+        End While
+        RemoveHandler _SCB.NotifyProcessCommand, AddressOf ProcessCommand
+        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
     End Sub
 
     ''' <summary>
