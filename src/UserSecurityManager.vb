@@ -222,7 +222,7 @@ Public NotInheritable Class UserSecurityManager
     End Structure
 
     ''' <summary>
-    ''' Reads ATTCHRQ, ATTCHPO and ATTCHPM into the RQ, PO and PM flags. SetDefaults sets nothing,
+    ''' Reads ATTCHRQ, ATTCHPO and ATTCHPM into the RQ, PO and PM flags. SetDefaults clears them,
     ''' so a blank record leaves its three fields Nothing. VB string comparison treats Nothing as an
     ''' empty string, so such a type reads as not viewable and view-only.
     ''' </summary>
@@ -255,6 +255,16 @@ Public NotInheritable Class UserSecurityManager
 
         End Sub
         Private Sub SetDefaults()
+            _theBuffer = Nothing
+            _RQProcessingFlag = Nothing
+            _RQTermEm = Nothing
+            _RQDeleteFlag = Nothing
+            _POProcessingFlag = Nothing
+            _POTermEm = Nothing
+            _PODeleteFlag = Nothing
+            _PMProcessingFlag = Nothing
+            _PMTermEm = Nothing
+            _PMDeleteFlag = Nothing
         End Sub
         Private Sub RQFromString(ByVal theString As String)
 
