@@ -166,6 +166,8 @@ Public Class frmApprovalNotes
             e.Graphics.DrawString(s2, .Font, s, h, v)
             Me.Text = "Approval Notes"
         End With
+        sBgBrush.Dispose()
+        s.Dispose()
     End Sub
 
 
@@ -412,6 +414,7 @@ Public Class frmApprovalNotes
                             _RoutingData(_intRecordCount).Status = Mid(strInfo, Ptr + 66, 2)
                             _RoutingData(_intRecordCount).NumberOfComments = Mid(strInfo, Ptr + 68, 2)
                             'Comments are broken into 50 byte pieces at this location: Postiion 70
+                            Try
                             If CInt(_RoutingData(_intRecordCount).NumberOfComments) > 0 Then
                                 ReDim _RoutingData(_intRecordCount).Comments(CInt(_RoutingData(_intRecordCount).NumberOfComments) - 1)
                                 Dim Index As Integer = 0
@@ -421,6 +424,9 @@ Public Class frmApprovalNotes
                                     Ptr1 += 50
                                 Next
                             End If
+                            Catch ex As Exception
+
+                            End Try
 
                             Ptr += 620
                         Next
