@@ -141,7 +141,8 @@ Public Class frmAssignMultiPO
             Call SaveData()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            DisplayStatus("Assign PO Number failed.")
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -583,6 +584,8 @@ Public Class frmAssignMultiPO
                 oPONum.ShowDialog(Me)
             Catch ex As Exception
 
+            Finally
+                oPONum.Dispose()
             End Try
 
             ' Cancelling the dialog ends retries for this row only, and the loop in SaveData moves
@@ -846,6 +849,9 @@ Public Class frmAssignMultiPO
         EntryPoint._SCB.ResetRecords()
         EntryPoint._SCB.SuppressStatus = False
 
+        _CanAssignPO = False
+        _AssignPOError = ""
+        _AssignedPONum = ""
 
         AddHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf ProcessAssignPONumberCall
         AddHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
