@@ -50,10 +50,12 @@ Public Class frmAssignPONote
     Private Sub txtComments_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtComments.TextChanged
         LoadCommentsIntoArray()
         ' The count uses the 50-character wrapped lines, not the lines the text box shows.
-        If _BlankLines - (UBound(_strCommentArray) + 1) = 1 Then
-            lblLinesRemaining.Text = _BlankLines - (UBound(_strCommentArray) + 1) & " line remaining."
+        Dim intLinesLeft As Integer = _BlankLines - (UBound(_strCommentArray) + 1)
+        If UBound(_strCommentArray) = 0 AndAlso _strCommentArray(0) = "" Then intLinesLeft = _BlankLines
+        If intLinesLeft = 1 Then
+            lblLinesRemaining.Text = intLinesLeft & " line remaining."
         Else
-            lblLinesRemaining.Text = _BlankLines - (UBound(_strCommentArray) + 1) & " lines remaining."
+            lblLinesRemaining.Text = intLinesLeft & " lines remaining."
         End If
         ' Going over the limit restores the text held by the last KeyPress, from before the
         ' keystroke. Assigning Text raises TextChanged again, which recounts the restored text.
@@ -239,6 +241,7 @@ Public Class frmAssignPONote
             CType(Me.Owner, frmMain).ClearCheckForRow()
             If CType(Me.Owner, frmMain).GridHasCheckedRow() = False Then
                 Me.Close()
+                Exit Sub
             End If
             CType(Me.Owner, frmMain).MoveToNextInGrid()
             setUpStatusStrips()
@@ -281,6 +284,7 @@ Public Class frmAssignPONote
                         CType(Me.Owner, frmMain).ClearCheckForRow()
                         If CType(Me.Owner, frmMain).GridHasCheckedRow() = False Then
                             Me.Close()
+                            Exit Sub
                         End If
                         CType(Me.Owner, frmMain).MoveToNextInGrid()
                         setUpStatusStrips()
@@ -341,12 +345,12 @@ Public Class frmAssignPONote
             End If
             s3 = ""
             ' Lines wrap at 50 characters. When the 51st arrives, the line is cut after its last
-            ' space and the rest carries over. With no space, it is cut at 50 and the 51st
+            ' space and the rest carries over. With no space in the first 50, it is cut at 50 and the 51st
             ' character carries over. Example: 51 characters with the last space at 40 keep 40 and
             ' carry 11.
             If intCharCount > 50 Then
                 intBlankRecord = InStrRev(s2, " ")
-                If intBlankRecord = 0 Then
+                If intBlankRecord = 0 OrElse intBlankRecord > 50 Then
                     s3 = Mid(s2, 51, 1)
                     s2 = Mid(s2, 1, 50)
                     booBreak = True
@@ -440,6 +444,8 @@ Public Class frmAssignPONote
         srcX += sizeMsg1.Width + 5
 
         e.Graphics.DrawString(msg2, _tslEmployee.Font, solidBrush2, srcX, (rect.Height - sizeMsg2.Height) / 2)
+        solidBrush.Dispose()
+        solidBrush2.Dispose()
 
         Dim strFormTitle As String = "Assign PO Number"
 
@@ -638,6 +644,9 @@ Public Class frmAssignPONote
         ' ProcessDatabaseReturn or HandleTimeout clears it. Callers read _booUpdateSuccess and
         ' _AssignedPO only after this method returns.
         _IsProcessing = True
+        _booUpdateSuccess = False
+        _booEnterPONumber = False
+        _AssignedPO = ""
         'Plug new value into the socket
         EntryPoint._SCB.Caching = MySocketCallBack.CACHING_MODE.NO_CACHING
         EntryPoint._SCB.ResetRecords()
