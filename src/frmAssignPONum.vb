@@ -70,7 +70,7 @@ Public Class frmAssignPONum
 
   Private Sub txtPONumber_Validating(sender As Object, e As CancelEventArgs) Handles txtPONumber.Validating
     ' MaxLength is 6, so typed text pads to exactly six characters, e.g. "42" becomes "000042".
-    txtPONumber.Text = txtPONumber.Text.PadLeft(6, "0"c)
+    If txtPONumber.Text.Trim <> "" Then txtPONumber.Text = txtPONumber.Text.Trim.PadLeft(6, "0"c)
   End Sub
 
   Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
@@ -86,7 +86,7 @@ Public Class frmAssignPONum
     Else
       _AutoNumberPO = False
       ' Padded again here so the returned number is six characters even if Validating did not run.
-      _PassPONumber = txtPONumber.Text.PadLeft(6, "0"c)
+      _PassPONumber = txtPONumber.Text.Trim.PadLeft(6, "0"c)
     End If
 
     _booCancelled = False
