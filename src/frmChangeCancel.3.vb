@@ -229,9 +229,10 @@ Partial Public Class frmChangeCancel
                 End If
             End If
         Catch ex As Exception
-            ' Any failure in the lookup is swallowed. The catch only turns the form back on, so it
+            ' Any failure in the lookup is reported. The catch also turns the form back on, so it
             ' is not left disabled.
             Me.Enabled = True
+            MsgBox("The substitute text could not be looked up: " & ex.Message, , "Change PO Cancel")
         End Try
     End Sub
     Private Sub txtTerms_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTerms.TextChanged
