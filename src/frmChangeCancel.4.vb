@@ -241,6 +241,7 @@ Partial Public Class frmChangeCancel
             SaveData(False)
 
         Catch ex As Exception
+            MsgBox("The change order could not be saved: " & ex.Message)
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -274,6 +275,8 @@ Partial Public Class frmChangeCancel
         Try
             frm.ShowDialog(Me)
         Catch ex As Exception
+        Finally
+            frm.Dispose()
         End Try
 
     End Sub
