@@ -199,10 +199,10 @@ ValidSite:
                     'This will add the missing group to the datatable
                     Try  'try needed for invalid characters in filter
                         Dim strGroupFilter As String
-                        ' The group is quoted straight into the filter, so a value such as O'Neil
-                        ' makes the filter invalid. The DataView constructor then throws, the
-                        ' empty Catch skips adding the row, and cboRouting may not find the group.
-                        strGroupFilter = "Group = '" & .RoutingGroup & "'"
+                        ' Apostrophes in the group are doubled so the filter stays valid. If the
+                        ' DataView constructor throws, the empty Catch skips adding the row, and
+                        ' cboRouting may not find the group.
+                        strGroupFilter = "Group = '" & .RoutingGroup.Replace("'", "''") & "'"
                         Dim _odv As New DataView(_dtRouting, strGroupFilter, "Group", DataViewRowState.CurrentRows)
                         ' A routing group missing from _dtRouting gets a placeholder row with
                         ' blank District and User so cboRouting can still select it. The flag
@@ -614,24 +614,23 @@ ValidSite:
             tabEnd.Text = "End Message"
 
             Try
-                ' Or evaluates all five values. A SelectedValue of Nothing throws, so the tab
-                ' keeps its plain title even if another message is set.
-                If cboBeg1.SelectedValue.ToString.Trim <> "" Or _
-                cboBeg2.SelectedValue.ToString.Trim <> "" Or _
-                cboBeg3.SelectedValue.ToString.Trim <> "" Or _
-                cboBeg4.SelectedValue.ToString.Trim <> "" Or _
-                cboBeg5.SelectedValue.ToString.Trim <> "" Then
+                ' Or evaluates all five values. A SelectedValue of Nothing reads as blank.
+                If Convert.ToString(cboBeg1.SelectedValue).Trim <> "" Or _
+                Convert.ToString(cboBeg2.SelectedValue).Trim <> "" Or _
+                Convert.ToString(cboBeg3.SelectedValue).Trim <> "" Or _
+                Convert.ToString(cboBeg4.SelectedValue).Trim <> "" Or _
+                Convert.ToString(cboBeg5.SelectedValue).Trim <> "" Then
                     tabBegin.Text = "Beg Message*"
                 End If
             Catch exc As Exception
             End Try
 
             Try
-                If cboEnd1.SelectedValue.ToString.Trim <> "" Or _
-                cboEnd2.SelectedValue.ToString.Trim <> "" Or _
-                cboEnd3.SelectedValue.ToString.Trim <> "" Or _
-                cboEnd4.SelectedValue.ToString.Trim <> "" Or _
-                cboEnd5.SelectedValue.ToString.Trim <> "" Then
+                If Convert.ToString(cboEnd1.SelectedValue).Trim <> "" Or _
+                Convert.ToString(cboEnd2.SelectedValue).Trim <> "" Or _
+                Convert.ToString(cboEnd3.SelectedValue).Trim <> "" Or _
+                Convert.ToString(cboEnd4.SelectedValue).Trim <> "" Or _
+                Convert.ToString(cboEnd5.SelectedValue).Trim <> "" Then
                     tabEnd.Text = "End Message*"
                 End If
             Catch exc As Exception
