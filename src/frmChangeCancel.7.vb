@@ -420,6 +420,8 @@ Partial Public Class frmChangeCancel
             xpos += sizePO.Width + 4.0F
             e.Graphics.DrawString(strVendor, _tslEmployee.Font, myBrush2, xpos, (R.Height - sizeVen.Height) / 2)
         End With
+        myBrush.Dispose()
+        myBrush2.Dispose()
         SetupFormCaption(Me, "Change PO Cancel", TELTANORClass.UserDiNo & " - " & CurrentDistRecord.Name, "TELTANOR/OASIS")
         ' Windows Forms docks controls in reverse z-order. The menu at index 5 docks before the
         ' toolbar at 4, so the menu sits above the toolbar.
