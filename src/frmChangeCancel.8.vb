@@ -333,7 +333,7 @@ Partial Public Class frmChangeCancel
                                 DTAPMaster.Columns.Add("AuditDate", Type.GetType("System.String"))
                                 DTAPMaster.Columns.Add("AuditID", Type.GetType("System.String"))
                                 DTAPMaster.Columns.Add("AuditTime", Type.GetType("System.String"))
-                                DTAPMaster.PrimaryKey = New DataColumn() {_dtShippingAddress.Columns("Code")}
+                                DTAPMaster.PrimaryKey = New DataColumn() {DTAPMaster.Columns("Code")}
                                 ' Keys compare case-sensitively, so codes that differ only in
                                 ' letter case count as separate rows.
                                 DTAPMaster.CaseSensitive = True
@@ -506,7 +506,7 @@ Partial Public Class frmChangeCancel
                                     dtrouting.Columns.Add("User", Type.GetType("System.String"))
                                     dtrouting.Columns.Add("Group", Type.GetType("System.String"))
 
-                                    dtrouting.PrimaryKey = New DataColumn() {_dtShippingAddress.Columns("Group")}
+                                    dtrouting.PrimaryKey = New DataColumn() {dtrouting.Columns("Group")}
                                 Catch ex As Exception
 
                                 End Try
@@ -614,7 +614,7 @@ Partial Public Class frmChangeCancel
     Private Sub HandleTimeout(ByVal sender As Object)
 
         Try
-            RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessDatabaseReturn
+            RemoveHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf ProcessDatabaseReturn
         Catch ex As Exception
 
         End Try
