@@ -153,7 +153,9 @@ Partial Public Class frmChangeDelete
         _ViewSizeIs125 = False
         If EntryPoint._MySocketProxy.ServerDataType.Trim() = "MPE" Then
             txtDesc.Font = New Font("Courier New", CSng(8.25), FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
-            strFieldSize = txtDesc.CreateGraphics.MeasureString("123456789012345678901234567890123456", txtDesc.Font)
+            Using g As Graphics = txtDesc.CreateGraphics()
+                strFieldSize = g.MeasureString("123456789012345678901234567890123456", txtDesc.Font)
+            End Using
             ' The measured width of the 36-character sample is divided by a fixed reference width
             ' and rounded to two places. Only a result of exactly 1.25 sets the flag, so other
             ' scalings leave it False. For example, 310.57 / 248.4596 = 1.24998, which rounds to
@@ -163,7 +165,9 @@ Partial Public Class frmChangeDelete
             End If
         Else
             txtDesc.Font = New Font("Courier New", CSng(8.25), FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
-            strFieldSize = txtDesc.CreateGraphics.MeasureString("123456789012345678901234567890123456789012345678901234567890", txtDesc.Font)
+            Using g As Graphics = txtDesc.CreateGraphics()
+                strFieldSize = g.MeasureString("123456789012345678901234567890123456789012345678901234567890", txtDesc.Font)
+            End Using
             ' Same check with the 60-character sample and its own reference width. Any ratio from
             ' 1.245 up to just under 1.255 rounds to 1.25.
             If Math.Round(strFieldSize.Width / 411.654877, 2, MidpointRounding.AwayFromZero) = 1.25 Then
@@ -385,6 +389,8 @@ Partial Public Class frmChangeDelete
         Try
             _frmSelectGrid.ShowDialog(Me)
         Catch ex As Exception
+        Finally
+            _frmSelectGrid.Dispose()
         End Try
 
         ' Output depends on strGridOutput after the dialog closes. Any value other than Accounts
