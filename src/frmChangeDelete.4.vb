@@ -12,7 +12,7 @@ Partial Public Class frmChangeDelete
     ''' message. In SD mode it can also write the remainder into the last account row.
     ''' </summary>
     Private Function VerifyData() As Boolean
-        Dim dblAcctPercents As Double
+        Dim dblAcctPercents As Decimal
         Dim decGrandTot As Decimal
         Dim decDollarTot As Decimal
         Dim intAcctCounter As Integer
@@ -113,7 +113,7 @@ Partial Public Class frmChangeDelete
             dblAcctPercents = 0
             For intAcctCounter = 0 To grdMain.RowCount - 1
                 Try
-                    dblAcctPercents += CDbl(grdMain.GetCellValue(3, intAcctCounter))
+                    dblAcctPercents += CDec(grdMain.GetCellValue(3, intAcctCounter))
                 Catch ex As Exception
                     dblAcctPercents += 0
                 End Try
