@@ -124,7 +124,10 @@ Partial Public Class frmChangeDescription
             ' This measures a 36-character line in the font set just above, so the font must be
             ' assigned before measuring. Changing the font or the sample string throws off the
             ' ratio below.
-            Dim cs As System.Drawing.SizeF = Me.txtDesc.CreateGraphics.MeasureString("123456789012345678901234567890123456", Me.txtDesc.Font)
+            Dim cs As System.Drawing.SizeF
+            Using g As System.Drawing.Graphics = Me.txtDesc.CreateGraphics
+                cs = g.MeasureString("123456789012345678901234567890123456", Me.txtDesc.Font)
+            End Using
             ' Only a ratio that rounds to exactly 1.25 sets the flag. For example, a width of
             ' 310.5745 divided by 248.4596 gives 1.2500, which sets it; ratios of 1.24 or 1.50
             ' leave it False.
@@ -135,7 +138,10 @@ Partial Public Class frmChangeDescription
             Me.txtDesc.Font = New System.Drawing.Font("Courier New", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
             ' The other server types use a 60-character line and their own reference width. Both
             ' values must change together with the sample string.
-            Dim cs As System.Drawing.SizeF = Me.txtDesc.CreateGraphics.MeasureString("123456789012345678901234567890123456789012345678901234567890", Me.txtDesc.Font)
+            Dim cs As System.Drawing.SizeF
+            Using g As System.Drawing.Graphics = Me.txtDesc.CreateGraphics
+                cs = g.MeasureString("123456789012345678901234567890123456789012345678901234567890", Me.txtDesc.Font)
+            End Using
             If System.Math.Round(cs.Width / 411.654877, 2, MidpointRounding.AwayFromZero) = 1.25 Then
                 _ViewSizeIs125 = True
             End If
