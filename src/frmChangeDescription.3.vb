@@ -43,12 +43,14 @@ Partial Public Class frmChangeDescription
 
     Private Sub tsbSave_Click(sender As Object, e As EventArgs) Handles tsbSave.Click, mnuSave.Click
         ' The wait cursor also serves as a guard against starting a second save while one is
-        ' running. Exceptions are swallowed, and Finally always restores the cursor.
+        ' running. Exceptions are reported to the user, and Finally always restores the cursor.
         If Cursor = Cursors.WaitCursor Then Return
         Try
             Cursor = Cursors.WaitCursor
             SaveData()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Change Description",
+                            MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             Cursor = Cursors.Default
         End Try
@@ -93,6 +95,8 @@ Partial Public Class frmChangeDescription
             _frmSelectGrid.ShowDialog(Me)
         Catch ex As Exception
 
+        Finally
+            _frmSelectGrid.Dispose()
         End Try
 
         ' What is output depends on strGridOutput after the dialog closes. Any value other than
@@ -326,7 +330,7 @@ Partial Public Class frmChangeDescription
                             x1 = InStr(strA(i), Chr(13))
                             x2 = InStr(strA(i), Chr(10))
                             x3 = InStr(strA(i), Chr(32))
-                            x = Len(strA(i))
+                            x = Len(strA(i)) + 1
                             ' The ID ends at the earliest of space, CR or LF. A zero position
                             ' means that character is absent, so it is ignored.
                             If x3 <> 0 Then
