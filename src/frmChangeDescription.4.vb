@@ -102,13 +102,13 @@ Partial Public Class frmChangeDescription
         ' if split by percent, must equal 100%
         If cboSplit.SelectedValue.ToString = "SP" Then
             Dim i As Integer = 0
-            Dim dblTotalPercents As Double = 0.0
-            Dim dblPercent As Double = 0.0
+            Dim dblTotalPercents As Decimal = 0.0
+            Dim dblPercent As Decimal = 0.0
             ' Percent split: column 3 holds the percents. Unreadable cells count as zero. The sum
             ' is compared exactly against 100.0, so 25 + 75 passes.
             For i = 0 To grdMain.RowCount - 1
                 Try
-                    dblPercent = CDbl(grdMain.GetCellValue(3, i))
+                    dblPercent = CDec(grdMain.GetCellValue(3, i))
                     dblTotalPercents += dblPercent
                 Catch ex As Exception
                     dblTotalPercents += 0.0
