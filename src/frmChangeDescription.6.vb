@@ -345,7 +345,7 @@ Partial Public Class frmChangeDescription
 
         ' Any mismatch sets override mode to False, so a cancelled or empty prompt can never leave
         ' it on.
-        If strPassword = dbPwd Then
+        If Not String.IsNullOrEmpty(strPassword) AndAlso strPassword = dbPwd Then
             _booOverrideMode = True
             ' The status panel shows the DATA_FORM_MODE member name followed by " - Override
             ' Mode". It is updated only here, on success.
