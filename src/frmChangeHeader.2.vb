@@ -232,6 +232,7 @@ Partial Public Class frmChangeHeader
             End If
         Catch ex As Exception
             Me.Enabled = True
+            MsgBox("The substitute text could not be retrieved: " & ex.Message, MsgBoxStyle.OkOnly, "Change PO Header Data")
         End Try
     End Sub
 
