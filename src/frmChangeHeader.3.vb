@@ -270,7 +270,7 @@ Partial Public Class frmChangeHeader
             End With
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         ' Any failure here skips only the commodity drop-down.
@@ -685,7 +685,10 @@ Partial Public Class frmChangeHeader
 
             End With
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If _dtSiteColumnAdded AndAlso _dtSite.Rows.Find("0000") Is Nothing Then
+                _dtSite.Rows.Add("0000", "Default Site", "0000 - Default Site", "Default Site (0000)")
+            End If
         End Try
     End Sub
 
