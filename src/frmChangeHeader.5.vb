@@ -149,7 +149,7 @@ Partial Public Class frmChangeHeader
             If Not _browseShipLocation(0) Is Nothing Then
                 ' Return is offered only when the shown ship number differs from the combo
                 ' selection.
-                If txtShipNum.Text = cboShipLoc.SelectedValue.ToString Then
+                If txtShipNum.Text = Convert.ToString(cboShipLoc.SelectedValue) Then
                     tsReturnShip.Enabled = False
                 Else
                     tsReturnShip.Enabled = True
@@ -320,21 +320,20 @@ Partial Public Class frmChangeHeader
             tabEnd.Text = "End Message"
             Try
 
-                ' Or evaluates every operand, so one combo with no selected value throws here. The
-                ' tab then keeps its plain caption. An asterisk is added when at least one message
-                ' code is non-blank.
-                If cboBeg1.SelectedValue.ToString.Trim <> "" Or cboBeg2.SelectedValue.ToString.Trim <> "" _
-                        Or cboBeg3.SelectedValue.ToString.Trim <> "" Or cboBeg4.SelectedValue.ToString.Trim <> "" _
-                        Or cboBeg5.SelectedValue.ToString.Trim <> "" Then
+                ' Or evaluates every operand; a combo with no selected value reads as blank. An
+                ' asterisk is added when at least one message code is non-blank.
+                If Convert.ToString(cboBeg1.SelectedValue).Trim <> "" Or Convert.ToString(cboBeg2.SelectedValue).Trim <> "" _
+                        Or Convert.ToString(cboBeg3.SelectedValue).Trim <> "" Or Convert.ToString(cboBeg4.SelectedValue).Trim <> "" _
+                        Or Convert.ToString(cboBeg5.SelectedValue).Trim <> "" Then
                     Me.tabBegin.Text = "Beg Message*"
                 End If
             Catch ex As Exception
             End Try
             Try
 
-                If cboEnd1.SelectedValue.ToString.Trim <> "" Or cboEnd2.SelectedValue.ToString.Trim <> "" _
-                        Or cboEnd3.SelectedValue.ToString.Trim <> "" Or cboEnd4.SelectedValue.ToString.Trim <> "" _
-                        Or cboEnd5.SelectedValue.ToString.Trim <> "" Then
+                If Convert.ToString(cboEnd1.SelectedValue).Trim <> "" Or Convert.ToString(cboEnd2.SelectedValue).Trim <> "" _
+                        Or Convert.ToString(cboEnd3.SelectedValue).Trim <> "" Or Convert.ToString(cboEnd4.SelectedValue).Trim <> "" _
+                        Or Convert.ToString(cboEnd5.SelectedValue).Trim <> "" Then
                     Me.tabEnd.Text = "End Message*"
                 End If
             Catch ex As Exception
@@ -363,9 +362,8 @@ Partial Public Class frmChangeHeader
 
                 If VendorHasAddtlAddresses() = True Then
                     ' The combo text must begin with the two-character address number.
-                    ' Substring(0, 2) throws on shorter text, which ends this method through the
-                    ' outer Catch.
-                    If txtAddNum.Text = cboAddressNum.Text.Substring(0, 2) Then
+                    ' Shorter text is compared as it is.
+                    If txtAddNum.Text = Microsoft.VisualBasic.Left(cboAddressNum.Text, 2) Then
                         tsReturnAdd.Enabled = False
                         mnuReturnAddr.Enabled = False
                     Else
@@ -423,7 +421,7 @@ Partial Public Class frmChangeHeader
 
                 If VendorHasAddtlAddresses() = True Then
 
-                    If txtAddNum.Text = cboAddressNum.Text.Substring(0, 2) Then
+                    If txtAddNum.Text = Microsoft.VisualBasic.Left(cboAddressNum.Text, 2) Then
                         tsReturnAdd.Enabled = False
                         mnuReturnAddr.Enabled = False
                     Else
@@ -504,9 +502,14 @@ Partial Public Class frmChangeHeader
 
                 .BoardDescription = txtDescription.Text
                 .Vendor = txtVendor.Text
-                ' The same two-character prefix is read here, but there is no local Try. Combo
-                ' text shorter than two characters throws out of SaveData.
-                .VendorAddrNumber = cboAddressNum.Text.Substring(0, 2)
+                ' The same two-character prefix is read here. Combo text shorter than two
+                ' characters ends the save with a failure status.
+                Try
+                    .VendorAddrNumber = cboAddressNum.Text.Substring(0, 2)
+                Catch ex As Exception
+                    DisplayStatus("Update failed.")
+                    Exit Sub
+                End Try
                 Try
                     If _EditPOType = "Y" Then
                         .POType = cboPOType.SelectedValue.ToString
@@ -569,18 +572,17 @@ Partial Public Class frmChangeHeader
                     Catch ex As Exception
                     End Try
                 End If
-                ' Unlike the fields above, these reads have no fallback. Every message combo needs
-                ' a selected value, or SaveData throws before anything is sent.
-                .BegMessage1 = cboBeg1.SelectedValue.ToString
-                .BegMessage2 = cboBeg2.SelectedValue.ToString
-                .BegMessage3 = cboBeg3.SelectedValue.ToString
-                .BegMessage4 = cboBeg4.SelectedValue.ToString
-                .BegMessage5 = cboBeg5.SelectedValue.ToString
-                .EndMessage1 = cboEnd1.SelectedValue.ToString
-                .EndMessage2 = cboEnd2.SelectedValue.ToString
-                .EndMessage3 = cboEnd3.SelectedValue.ToString
-                .EndMessage4 = cboEnd4.SelectedValue.ToString
-                .EndMessage5 = cboEnd5.SelectedValue.ToString
+                ' A message combo with no selected value gives a blank message code.
+                .BegMessage1 = Convert.ToString(cboBeg1.SelectedValue)
+                .BegMessage2 = Convert.ToString(cboBeg2.SelectedValue)
+                .BegMessage3 = Convert.ToString(cboBeg3.SelectedValue)
+                .BegMessage4 = Convert.ToString(cboBeg4.SelectedValue)
+                .BegMessage5 = Convert.ToString(cboBeg5.SelectedValue)
+                .EndMessage1 = Convert.ToString(cboEnd1.SelectedValue)
+                .EndMessage2 = Convert.ToString(cboEnd2.SelectedValue)
+                .EndMessage3 = Convert.ToString(cboEnd3.SelectedValue)
+                .EndMessage4 = Convert.ToString(cboEnd4.SelectedValue)
+                .EndMessage5 = Convert.ToString(cboEnd5.SelectedValue)
 
                 booUpdateOnReturn = True
                 ' booUpdateOnReturn is set before the server call, so it stays True even when one
