@@ -262,6 +262,8 @@ Partial Public Class frmChangeHeader
             X = X + PO.Width + 4
             .DrawString(SaveVendor, _tslEmployee.Font, fb, X, (r.Height - Ven.Height) / 2)
         End With
+        sb.Dispose()
+        fb.Dispose()
         'ok now call the common routine to set the caption on the form
         CoreRoutines.SetupFormCaption(Me, "Change PO Header Data", TELTANORClass.UserDiNo & " - " & _
                          CurrentDistRecord.Name,
