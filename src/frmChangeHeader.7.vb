@@ -102,7 +102,7 @@ Partial Public Class frmChangeHeader
                                         ' the second record starts at 121 and its text at 141. Mid
                                         ' returns a shorter or empty string past the end of
                                         ' strInfo rather than failing.
-                                        For i = 0 To lngNoRecs Step 1
+                                        For i = 1 To lngNoRecs Step 1
                                             _RecordPointer += 1
                                             ReDim Preserve _POQuickViewText(_RecordPointer)
                                             _POQuickViewText(_RecordPointer).Type = Mid(strInfo, start, 2)
@@ -422,7 +422,7 @@ Partial Public Class frmChangeHeader
                                         .Columns.Add("AuditID", Type.GetType("System.String"))
                                         .Columns.Add("AuditTime", Type.GetType("System.String"))
 
-                                        .PrimaryKey = New DataColumn() {_dtShippingAddress.Columns("Code")}
+                                        .PrimaryKey = New DataColumn() {_dtCommodity.Columns("Code")}
                                         ' String comparisons in this table, including key checks
                                         ' and Select filters, now distinguish case, so "ab" and
                                         ' "AB" count as different codes.
@@ -615,7 +615,7 @@ Partial Public Class frmChangeHeader
                                             .Columns.Add("User", Type.GetType("System.String"))
                                             .Columns.Add("Group", Type.GetType("System.String"))
 
-                                            .PrimaryKey = New DataColumn() {_dtShippingAddress.Columns("Group")}
+                                            .PrimaryKey = New DataColumn() {_dtRouting.Columns("Group")}
                                         Catch ex As Exception
 
                                         End Try
@@ -751,7 +751,7 @@ Partial Public Class frmChangeHeader
     ''' </summary>
     Private Sub HandleTimeout(ByVal sender As Object)
         Try
-            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessDatabaseReturn
+            RemoveHandler _SCB.NotifyProcessCommand, AddressOf ProcessDatabaseReturn
         Catch excpError As Exception
 
         End Try
