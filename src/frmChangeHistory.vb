@@ -84,6 +84,7 @@ Public Class frmChangeHistory
             frm.ShowDialog(Me)
         Catch ex As Exception
         End Try
+        frm.Dispose()
     End Sub
     ''' <summary>
     ''' Builds the PDF drop-down on both the toolbar and the Options menu from the order's P and C
@@ -147,11 +148,10 @@ Public Class frmChangeHistory
     ''' folder, downloads the record and opens it.
     ''' </summary>
     Private Sub tsbPDFMenu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbPDFMenu.Click
+        ' A click that arrives while a download is in progress leaves at once.
+        If gettingPDF = True Then Exit Sub
+        gettingPDF = True
         Try
-
-            ' A click that arrives while a download is in progress leaves at once.
-            If gettingPDF = True Then Exit Sub
-            gettingPDF = True
 
             Dim MenuItem As ToolStripItem = CType(sender, ToolStripItem)
             Dim sMenuItem As String = MenuItem.Name
@@ -183,8 +183,6 @@ Public Class frmChangeHistory
                             PDFReader.ShowPDFFile(sDocID & "." & sFileType, TELTANORSystem.TELTANORNetBase.TELTANORGlobal.TELTANORPathDataQCCUser & "\temp\", UseQSSPDFReader)
                             Exit Sub
                         Else
-                            ' The writer below opens the file in append mode. The old copy has to
-                            ' be removed first, or the new content would be added after it.
                             System.IO.File.Delete(RequestedFilePath)
                             'Only delete the file here and continue.  Saving this instance of the file
                             'will overwrite the file
@@ -204,16 +202,17 @@ Public Class frmChangeHistory
                 Dim FileName As String = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.TELTANORPathDataQCCUser & "\temp\" + PDF.FileName
                 Dim FileSaveOK As Boolean
                 Try
-                    Dim sw As New IO.StreamWriter(FileName, True, System.Text.Encoding.Default)
+                    Dim sw As New IO.StreamWriter(FileName, False, System.Text.Encoding.Default)
                     sw.Write(PDF.FileAsString)
                     sw.Close()
                     FileSaveOK = True
                 Catch ex As Exception
                     FileSaveOK = False
+                    MsgBox("Unable to save file (" + FileName + ")" + vbNewLine + ex.Message, MsgBoxStyle.OkOnly, "Download File")
                 End Try
                 Try
-                    ' The viewer opens only when the write succeeded. A failed write shows nothing
-                    ' and gives no message.
+                    ' The viewer opens only when the write succeeded. A failed write shows a
+                    ' message instead.
                     If FileSaveOK = True Then
                         Dim PDFReader As New TELTANORSystem.QSSPDFReader With {.FormTop = 1, .FormLeft = 1, .FormWidth = 500, .FormHeight = 600, .MaximizeWindow = True}
                         PDFReader.ShowPDFFile(PDF.FileName, TELTANORSystem.TELTANORNetBase.TELTANORGlobal.TELTANORPathDataQCCUser & "\temp\", UseQSSPDFReader)
@@ -259,12 +258,13 @@ Public Class frmChangeHistory
                 Dim FileName As String = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.TELTANORPathDataQCCUser & "\temp\" + PDF.FileName
                 Dim FileSaveOK As Boolean
                 Try
-                    Dim sw As New IO.StreamWriter(FileName, True, System.Text.Encoding.Default)
+                    Dim sw As New IO.StreamWriter(FileName, False, System.Text.Encoding.Default)
                     sw.Write(PDF.FileAsString)
                     sw.Close()
                     FileSaveOK = True
                 Catch ex As Exception
                     FileSaveOK = False
+                    MsgBox("Unable to save file (" + FileName + ")" + vbNewLine + ex.Message, MsgBoxStyle.OkOnly, "Download File")
                 End Try
                 Try
                     If FileSaveOK = True Then
@@ -449,7 +449,7 @@ Public Class frmChangeHistory
             Next x
 
         Catch ex As Exception
-
+            MsgBox("Unable to load the change history." + vbNewLine + ex.Message, MsgBoxStyle.OkOnly, "Change Order History")
         End Try
 
     End Sub
@@ -497,6 +497,8 @@ Public Class frmChangeHistory
             XPosition = XPosition + messageWidth + 4
             myGraphics.DrawString(DateMessagePanel, _tslEmployee.Font, ForeBrush, XPosition, (PaintRectangle.Height - messageSize.Height) / 2)
         End With
+        BackBrush.Dispose()
+        ForeBrush.Dispose()
         ' This runs on every repaint of the message panel, not just once.
         TELTANORSystem.TELTANORNetBase.CoreRoutines.SetupFormCaption(Me, "Change Order History", TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo + " - " + modGlobal.CurrentDistRecord.Name, "TELTANOR/OASIS")
 
