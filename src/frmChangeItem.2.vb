@@ -169,13 +169,17 @@ Partial Public Class frmChangeItem
       ' MPE measures a 36-character string and SQL Server a 60-character one. Each result is
       ' divided by its own reference width, so the two divisors must stay paired with their
       ' strings.
-      descsize = txtDesc.CreateGraphics.MeasureString("123456789012345678901234567890123456", txtDesc.Font)
+      Using g As System.Drawing.Graphics = txtDesc.CreateGraphics
+        descsize = g.MeasureString("123456789012345678901234567890123456", txtDesc.Font)
+      End Using
       descratio = descsize.Width / 248.4596
     Else
       'SQL Server
       descfont = New Font("Courier New", 8.25, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
       txtDesc.Font = descfont
-      descsize = txtDesc.CreateGraphics.MeasureString("123456789012345678901234567890123456789012345678901234567890", txtDesc.Font)
+      Using g As System.Drawing.Graphics = txtDesc.CreateGraphics
+        descsize = g.MeasureString("123456789012345678901234567890123456789012345678901234567890", txtDesc.Font)
+      End Using
 
       descratio = descsize.Width / 411.654877
     End If
