@@ -306,6 +306,7 @@ Partial Public Class frmChangeItem
     Catch ex As Exception
 
     End Try
+    _frmSelectGrid.Dispose()
 
     ' strGridOutput picks the grid to export. Any value other than "Accounts" or "Items" exports
     ' nothing.
@@ -622,7 +623,7 @@ Partial Public Class frmChangeItem
             intret = InStr(strMessage(i), Chr(13), CompareMethod.Binary)
             intret2 = InStr(strMessage(i), Chr(10), CompareMethod.Binary)
             intret3 = InStr(strMessage(i), " ", CompareMethod.Binary)
-            intTest = Len(strMessage(i))
+            intTest = Len(strMessage(i)) + 1
             If intret3 Then
               intTest = intret3
             End If
