@@ -71,7 +71,7 @@ Partial Public Class frmChangeItem
                 Else
                     ' ******* Blanks were found. Break at last blank space found.
                     strSpaceHold = Mid(strHoldCharacters, intTempSpaceLoc + 1, (intDescLength + 1 - intTempSpaceLoc))
-                    strHoldCharacters = Mid(strHoldCharacters, 1, intTempSpaceLoc)
+                    strHoldCharacters = Mid(strHoldCharacters, 1, Math.Min(intTempSpaceLoc, intDescLength))
                     blnFinishRow = True
 
                 End If
@@ -170,7 +170,10 @@ Partial Public Class frmChangeItem
         ' shows "of 0".
         grpItem.Text = "Item " & CurrentCO.ItemSeqNumber(ItemPointer) & " of " & CurrentCO.ItemDisplayedCount
 
-        If CurrentCO.ItemDisplayedCount = 0 Then Exit Sub
+        If CurrentCO.ItemDisplayedCount = 0 Then
+            _InitialLoad = False
+            Exit Sub
+        End If
 
         With Me
             .txtItem.Text = CurrentCO.ItemNumber(ItemPointer)
