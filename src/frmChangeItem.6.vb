@@ -441,7 +441,10 @@ Partial Public Class frmChangeItem
                             Dim stdFontHeight As Integer
 
                             ' measure the string 
-                            Dim stringSize As SizeF = txtDesc.CreateGraphics().MeasureString(TestString, txtDesc.Font)
+                            Dim stringSize As SizeF
+                            Using g As Graphics = txtDesc.CreateGraphics()
+                                stringSize = g.MeasureString(TestString, txtDesc.Font)
+                            End Using
                             stdFontHeight = CInt(Math.Ceiling(stringSize.Width))
 
                             ' Padding shrinks as the length grows: under 50 adds 6, 50 to 58 adds
@@ -469,7 +472,10 @@ Partial Public Class frmChangeItem
 
                             Dim stdFontHeight As Integer
                             ' measure the string 
-                            Dim stringSize As SizeF = txtDesc.CreateGraphics().MeasureString(TestString, txtDesc.Font)
+                            Dim stringSize As SizeF
+                            Using g As Graphics = txtDesc.CreateGraphics()
+                                stringSize = g.MeasureString(TestString, txtDesc.Font)
+                            End Using
                             stdFontHeight = CInt(Math.Ceiling(stringSize.Width))
 
                             ' At medium size, lengths under 50 get 15 of padding and longer ones
@@ -496,7 +502,10 @@ Partial Public Class frmChangeItem
 
                             Dim stdFontHeight As Integer
                             ' measure the string 
-                            Dim stringSize As SizeF = txtDesc.CreateGraphics().MeasureString(TestString, txtDesc.Font)
+                            Dim stringSize As SizeF
+                            Using g As Graphics = txtDesc.CreateGraphics()
+                                stringSize = g.MeasureString(TestString, txtDesc.Font)
+                            End Using
                             stdFontHeight = CInt(Math.Ceiling(stringSize.Width))
 
                             txtDesc.Width = stdFontHeight + 15
