@@ -325,6 +325,8 @@ Partial Public Class frmChangeItem
                 'do nothing
             End Try
         End With
+        sb.Dispose()
+        sf.Dispose()
         '
         'set the form's caption
         CoreRoutines.SetupFormCaption(Me, "Edit Item", _
