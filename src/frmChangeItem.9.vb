@@ -176,7 +176,7 @@ Partial Public Class frmChangeItem
 #Region " HandleTimeout "
 	Private Sub HandleTimeout(sender As Object)
 		Try
-			RemoveHandler _SCB.NotifyReceiveComplete, AddressOf Me.ProcessDatabaseReturn
+			RemoveHandler _SCB.NotifyProcessCommand, AddressOf Me.ProcessDatabaseReturn
 		Catch ex As Exception
 		End Try
 
