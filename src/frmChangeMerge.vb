@@ -156,13 +156,13 @@ Public Class frmChangeMerge
 
     Private Sub tsbSave_Click(sender As Object, e As EventArgs) Handles mnuSave.Click, tsbSave.Click
         ' The wait cursor marks a save in progress, so a repeated click or F9 during a save is
-        ' ignored. Any exception from SaveData is swallowed and the cursor is reset.
+        ' ignored. Any exception from SaveData is shown and the cursor is reset.
         If Not Cursor = Cursors.WaitCursor Then
             Try
                 Me.Cursor = Cursors.WaitCursor
                 SaveData()
             Catch ex As Exception
-
+                MsgBox("Error: " & ex.Message, MsgBoxStyle.OkOnly, "Merge Item Update")
             Finally
                 Me.Cursor = Cursors.Default
             End Try
@@ -239,6 +239,7 @@ Public Class frmChangeMerge
             Item.ShowDialog(Me)
         Catch ex As Exception
         End Try
+        Item.Dispose()
     End Sub
 
     Private Function SaveData() As Boolean
@@ -663,11 +664,11 @@ Public Class frmChangeMerge
                 leftCoord += size2.Width + 4
                 .DrawString(Vend, _tslEmployee.Font, b2, leftCoord, (r.Height - size4.Height) / 2)
             End With
-            SetupFormCaption(Me, "Edit Item", UserDiNo & " - " & CurrentDistRecord.Name, "TELTANOR/OASIS")
+            SetupFormCaption(Me, "Merge Items", UserDiNo & " - " & CurrentDistRecord.Name, "TELTANOR/OASIS")
 
             'Set z index for custom menus and toolstrips
-            Controls.SetChildIndex(mnuMain, 5)
-            Controls.SetChildIndex(tsMain, 4)
+            Controls.SetChildIndex(mnuMain, 4)
+            Controls.SetChildIndex(tsMain, 3)
 
             If _booOverrideMode Then
                 _SSManager.DataAccessModePanel.Text = _Mode.ToString & " - " & "Override Mode"
@@ -675,6 +676,8 @@ Public Class frmChangeMerge
 
         End With
 
+        b.Dispose()
+        b2.Dispose()
     End Sub
 
     Private Sub DisplayStatus(msg As String)
