@@ -169,7 +169,10 @@ Partial Public Class frmChangeMergeItem
             ' The font must be set before measuring, because MeasureString uses txtDesc.Font and
             ' the width test depends on it.
             txtDesc.Font = New System.Drawing.Font("Courier New", 8.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-            Dim stringSize As System.Drawing.SizeF = txtDesc.CreateGraphics().MeasureString("123456789012345678901234567890123456", txtDesc.Font)
+            Dim stringSize As System.Drawing.SizeF
+            Using g As System.Drawing.Graphics = txtDesc.CreateGraphics()
+                stringSize = g.MeasureString("123456789012345678901234567890123456", txtDesc.Font)
+            End Using
             ' The measured width is divided by a fixed figure and rounded to two places, and only
             ' an exact 1.25 sets the flag. For example, a ratio of 1.2449 rounds to 1.24 and
             ' leaves the flag False.
@@ -180,9 +183,11 @@ Partial Public Class frmChangeMergeItem
             txtDesc.Font = New System.Drawing.Font("Courier New", 8.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
             ' Same test with a 60-character sample string and its own divisor. Changing the sample
             ' string or the font means the divisor no longer matches.
-            If Math.Round(txtDesc.CreateGraphics().MeasureString("123456789012345678901234567890123456789012345678901234567890", txtDesc.Font).Width / 411.654877, 2, MidpointRounding.AwayFromZero) = 1.25 Then
-                _ViewSizeIs125 = True
-            End If
+            Using g As System.Drawing.Graphics = txtDesc.CreateGraphics()
+                If Math.Round(g.MeasureString("123456789012345678901234567890123456789012345678901234567890", txtDesc.Font).Width / 411.654877, 2, MidpointRounding.AwayFromZero) = 1.25 Then
+                    _ViewSizeIs125 = True
+                End If
+            End Using
         End If
 
         '*****************************************************************************
@@ -487,6 +492,7 @@ Partial Public Class frmChangeMergeItem
         Catch ex As Exception
 
         End Try
+        _frmSelectGrid.Dispose()
 
         ' strGridOutput is read after the dialog closes and is not cleared here. Any value other
         ' than "Accounts" or "Items" exports nothing.
