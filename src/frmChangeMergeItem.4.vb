@@ -18,7 +18,10 @@ Partial Public Class frmChangeMergeItem
         ' header.
         grpItem.Text = "Item " & CurrentReq.ItemSeqNumber(ItemPointer) & " of " & CurrentReq.ItemDisplayedCount
 
-        If CurrentReq.ItemDisplayedCount = 0 Then Exit Sub
+        If CurrentReq.ItemDisplayedCount = 0 Then
+            _InitialLoad = False 'resume events
+            Exit Sub
+        End If
 
         txtItem.Text = CurrentReq.ItemNumber(ItemPointer)
         cboPrint.SelectedValue = CurrentReq.ItemPrint(ItemPointer)
@@ -422,7 +425,9 @@ Partial Public Class frmChangeMergeItem
                             ' Width is measured from DescriptionLength zeros in the current font.
                             ' For example, a length of 40 at size "1" gives the measured width
                             ' plus 6.
-                            sfTextSize = txtDesc.CreateGraphics.MeasureString(strDummyString, txtDesc.Font)
+                            Using g As Graphics = txtDesc.CreateGraphics
+                                sfTextSize = g.MeasureString(strDummyString, txtDesc.Font)
+                            End Using
                             lngWidth = CInt(Math.Ceiling(sfTextSize.Width))
 
                             ' Shorter lengths get more padding: under 50 adds 6, 50 to 58 adds 2,
@@ -451,7 +456,9 @@ Partial Public Class frmChangeMergeItem
                             'Create a string with some number of zero characters.
                             Dim strDummyString As String = New String("0"c, lngDummy)
                             Dim lngWidth As Integer
-                            sfTextSize = txtDesc.CreateGraphics.MeasureString(strDummyString, txtDesc.Font)
+                            Using g As Graphics = txtDesc.CreateGraphics
+                                sfTextSize = g.MeasureString(strDummyString, txtDesc.Font)
+                            End Using
                             lngWidth = CInt(Math.Ceiling(sfTextSize.Width))
 
                             If UserSecurityManager.USERSEC_PODESLEN.DescriptionLength < 50 Then
@@ -475,7 +482,9 @@ Partial Public Class frmChangeMergeItem
                             'Create a string with some number of zero characters.
                             Dim strDummyString As String = New String("0"c, lngDummy)
                             Dim lngWidth As Integer
-                            sfTextSize = txtDesc.CreateGraphics.MeasureString(strDummyString, txtDesc.Font)
+                            Using g As Graphics = txtDesc.CreateGraphics
+                                sfTextSize = g.MeasureString(strDummyString, txtDesc.Font)
+                            End Using
                             lngWidth = CInt(Math.Ceiling(sfTextSize.Width))
 
                             'Add 15 to the result and set the textbox width to that plus 15. This was determined by experimentation.
