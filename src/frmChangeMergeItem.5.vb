@@ -338,6 +338,8 @@ Partial Public Class frmChangeMergeItem
             e.Graphics.DrawString(strVendor, _tslEmployee.Font, brush_2, SingleInt, (.ContentRectangle.Height - sizef_VendorString.Height) / 2)
 
         End With
+        brush_1.Dispose()
+        brush_2.Dispose()
 
         'set form caption
         SetupFormCaption(Me, "Change Description", TELTANORNetBase.TELTANORClass.UserDiNo & " - " & CurrentDistRecord.Name, "TELTANOR/OASIS")
