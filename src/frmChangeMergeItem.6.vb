@@ -317,10 +317,12 @@ Partial Public Class frmChangeMergeItem
         ' even if an earlier attempt succeeded.
         _booOverrideMode = (pwd = CorrectPwd)
 
-        ' On failure the status panel text is not written, so it keeps whatever it showed before.
+        ' On failure the status panel shows the enum member name of _Mode alone.
         If _booOverrideMode Then
             ' The panel shows the enum member name of _Mode followed by " - Override Mode".
             _SSManager.DataAccessModePanel.Text = _Mode.ToString & " - " & "Override Mode"
+        Else
+            _SSManager.DataAccessModePanel.Text = _Mode.ToString
         End If
 
         ' The alert flag only controls the message box. Override mode is set the same way whether
