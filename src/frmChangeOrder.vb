@@ -71,6 +71,7 @@ Public Class frmChangeOrder
         Catch ex As Exception
 
         End Try
+        PDFSearchDialog.Dispose()
     End Sub
 
     Private Sub frmChangeOrder_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
@@ -226,6 +227,7 @@ Public Class frmChangeOrder
             holdDetailform.ShowDialog(Me)
         Catch ex As Exception
         End Try
+        holdDetailform.Dispose()
 
     End Sub
 
@@ -246,6 +248,7 @@ Public Class frmChangeOrder
             HoldUncancelDialog.ShowDialog(Me)
         Catch ex As Exception
         End Try
+        HoldUncancelDialog.Dispose()
 
         If booUpdateOnReturn Then
             ' The form stays disabled while the order, history and requisition are reread in the
@@ -283,6 +286,7 @@ Public Class frmChangeOrder
             HoldCancelDialog.ShowDialog(Me)
         Catch ex As Exception
         End Try
+        HoldCancelDialog.Dispose()
 
         If booUpdateOnReturn Then
             Me.Enabled = False
@@ -318,6 +322,7 @@ Public Class frmChangeOrder
             HoldHeaderDialog.ShowDialog(Me)
         Catch ex As Exception
         End Try
+        HoldHeaderDialog.Dispose()
 
         If booUpdateOnReturn Then
             Me.Enabled = False
@@ -351,6 +356,7 @@ Public Class frmChangeOrder
             HoldChangeItemDialog.ShowDialog(Me)
         Catch ex As Exception
         End Try
+        HoldChangeItemDialog.Dispose()
 
         If booUpdateOnReturn Then
             Me.Enabled = False
@@ -384,6 +390,7 @@ Public Class frmChangeOrder
             HoldAddItemDialog.ShowDialog(Me)
         Catch ex As Exception
         End Try
+        HoldAddItemDialog.Dispose()
 
         If booUpdateOnReturn Then
             Me.Enabled = False
@@ -418,6 +425,7 @@ Public Class frmChangeOrder
             HoldChangeDescDialog.ShowDialog(Me)
         Catch ex As Exception
         End Try
+        HoldChangeDescDialog.Dispose()
 
         If booUpdateOnReturn Then
             Me.Enabled = False
@@ -451,6 +459,7 @@ Public Class frmChangeOrder
             HoldDeleteItemDialog.ShowDialog(Me)
         Catch ex As Exception
         End Try
+        HoldDeleteItemDialog.Dispose()
 
         If booUpdateOnReturn Then
             Me.Enabled = False
@@ -485,6 +494,7 @@ Public Class frmChangeOrder
             HoldAccountDialog.ShowDialog(Me)
         Catch ex As Exception
         End Try
+        HoldAccountDialog.Dispose()
 
         If booUpdateOnReturn Then
             Me.Enabled = False
@@ -518,6 +528,7 @@ Public Class frmChangeOrder
             HoldMergeDialog.ShowDialog(Me)
         Catch ex As Exception
         End Try
+        HoldMergeDialog.Dispose()
 
         If booUpdateOnReturn Then
             Me.Enabled = False
@@ -600,9 +611,9 @@ Public Class frmChangeOrder
     ''' the Exit Sub paths.
     ''' </summary>
     Private Sub tsbPDFMenu_Click(sender As Object, e As EventArgs) Handles tsbPDFMenu.Click
+        If gettingPDF Then Exit Sub
+        gettingPDF = True
         Try
-            If gettingPDF Then Exit Sub
-            gettingPDF = True
             Dim item As ToolStripItem = CType(sender, ToolStripItem)
             Dim sName As String
             sName = item.Name
@@ -661,9 +672,9 @@ Public Class frmChangeOrder
                 Try
 
                     Dim MyFile As System.IO.StreamWriter
-                    ' The file is opened in append mode, and the string is written in the system
+                    ' Any existing file is overwritten, and the string is written in the system
                     ' ANSI code page.
-                    MyFile = New System.IO.StreamWriter(strCashFile, True, System.Text.Encoding.Default)
+                    MyFile = New System.IO.StreamWriter(strCashFile, False, System.Text.Encoding.Default)
                     MyFile.Write(GetPDFData.FileAsString)
                     MyFile.Close()
                     bWritten = True
@@ -737,7 +748,7 @@ Public Class frmChangeOrder
                 Try
 
                     Dim MyFile As System.IO.StreamWriter
-                    MyFile = New System.IO.StreamWriter(strCashFile, True, System.Text.Encoding.Default)
+                    MyFile = New System.IO.StreamWriter(strCashFile, False, System.Text.Encoding.Default)
                     MyFile.Write(GetPDFData.FileAsString)
                     MyFile.Close()
                     bWritten = True
@@ -1361,6 +1372,8 @@ Public Class frmChangeOrder
 
             .DrawString(holdVendorLoaded, _tslEmployee.Font, defaultBrush, startAdjust, (myRect.Height - holdVendorSize.Height) / 2)
         End With
+        holdBrush.Dispose()
+        defaultBrush.Dispose()
 
         CoreRoutines.SetupFormCaption(Me, "Purchase Order Change Orders", TELTANORClass.UserDiNo & " - " & CurrentDistRecord.Name, "TELTANOR/OASIS")
 
