@@ -106,7 +106,7 @@ Public Class frmChangeResetPrint
                 Me.Close()
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
             Me.Enabled = True
         End Try
@@ -298,7 +298,7 @@ Public Class frmChangeResetPrint
                 grdData.SetCellValue(6, rowCounter, sDesc)
             Next rowCounter
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -350,6 +350,8 @@ Public Class frmChangeResetPrint
             XPos = XPos + MessageTextSize.Width + 4
             e.Graphics.DrawString(sReq, .Font, TextBrush, XPos, ((.ContentRectangle.Height - MessageTextSize.Height) / 2))
         End With
+        PanelBrush.Dispose()
+        TextBrush.Dispose()
         ' The caption is set again on every repaint of the panel.
         SetupFormCaption(Me, "Reset Print Date", UserDiNo & " - " & modGlobal.CurrentDistRecord.Name, "TELTANOR/OASIS")
     End Sub
