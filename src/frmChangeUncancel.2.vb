@@ -215,6 +215,7 @@ Partial Public Class frmChangeUncancel
             End If
         Catch ex As Exception
             Me.Enabled = True
+            MsgBox("The substitute text could not be retrieved: " & ex.Message, , "Change PO Uncancel")
         End Try
     End Sub
     ''' <summary>
@@ -238,6 +239,7 @@ Partial Public Class frmChangeUncancel
             End If
         Catch ex As Exception
             Me.Enabled = True
+            MsgBox("The substitute text could not be retrieved: " & ex.Message, , "Change PO Uncancel")
         End Try
     End Sub
     Private Sub txtPOType_TextChanged1(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPOType.TextChanged
