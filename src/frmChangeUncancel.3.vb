@@ -174,7 +174,9 @@ Partial Public Class frmChangeUncancel
 
             Cursor.Current = Cursors.Default
         Catch ex As Exception
-
+            Cursor.Current = Cursors.Default
+            _SSManager.clearStatusMessage()
+            MsgBox("Unable to load the vendor lookup: " & ex.Message)
         End Try
 
     End Sub
@@ -257,12 +259,13 @@ Partial Public Class frmChangeUncancel
     Private Sub tslChangeOrder_Click(sender As Object, e As EventArgs) Handles tslChangeOrder.Click
         ' The district is padded to three digits, so "7" becomes "007". The form is built outside
         ' the Try, so constructor errors are not swallowed.
-        Dim frm As New frmChangeHistory(CurrentCO.District.PadLeft(3, "0"c), GetFourDigitYear(CurrentCO.Year), CurrentCO.PONumber, CurrentCO.ReqNumber)
-        Try
-            frm.ShowDialog(Me)
-        Catch ex As Exception
+        Using frm As New frmChangeHistory(CurrentCO.District.PadLeft(3, "0"c), GetFourDigitYear(CurrentCO.Year), CurrentCO.PONumber, CurrentCO.ReqNumber)
+            Try
+                frm.ShowDialog(Me)
+            Catch ex As Exception
 
-        End Try
+            End Try
+        End Using
     End Sub
 
     Private Sub SelectVendorAddressNumber(ByVal vad As String)
