@@ -611,10 +611,9 @@ Partial Public Class frmChangeUncancel
             tabEnd.Text = "End Message"
 
             Try
-                ' An asterisk marks a tab with at least one non-blank message. Or evaluates every
-                ' term, so a single Nothing SelectedValue throws and leaves the caption without
-                ' the asterisk.
-                If (cboBeg1.SelectedValue.ToString.Trim <> "") Or (cboBeg2.SelectedValue.ToString.Trim <> "") Or (cboBeg3.SelectedValue.ToString.Trim <> "") Or (cboBeg4.SelectedValue.ToString.Trim <> "") Or (cboBeg5.SelectedValue.ToString.Trim <> "") Then
+                ' An asterisk marks a tab with at least one non-blank message. A Nothing
+                ' SelectedValue counts as a blank message.
+                If (Convert.ToString(cboBeg1.SelectedValue).Trim <> "") Or (Convert.ToString(cboBeg2.SelectedValue).Trim <> "") Or (Convert.ToString(cboBeg3.SelectedValue).Trim <> "") Or (Convert.ToString(cboBeg4.SelectedValue).Trim <> "") Or (Convert.ToString(cboBeg5.SelectedValue).Trim <> "") Then
                     tabBegin.Text = "Beg Message*"
                 End If
             Catch ex As Exception
@@ -622,7 +621,7 @@ Partial Public Class frmChangeUncancel
             End Try
 
             Try
-                If (cboEnd1.SelectedValue.ToString.Trim <> "") Or (cboEnd2.SelectedValue.ToString.Trim <> "") Or (cboEnd3.SelectedValue.ToString.Trim <> "") Or (cboEnd4.SelectedValue.ToString.Trim <> "") Or (cboEnd5.SelectedValue.ToString.Trim <> "") Then
+                If (Convert.ToString(cboEnd1.SelectedValue).Trim <> "") Or (Convert.ToString(cboEnd2.SelectedValue).Trim <> "") Or (Convert.ToString(cboEnd3.SelectedValue).Trim <> "") Or (Convert.ToString(cboEnd4.SelectedValue).Trim <> "") Or (Convert.ToString(cboEnd5.SelectedValue).Trim <> "") Then
                     tabEnd.Text = "End Message*"
                 End If
             Catch ex As Exception
