@@ -361,8 +361,8 @@ Partial Public Class frmChangeUncancel
             e.Graphics.FillRectangle(brush, rectangle)
         End With
         Dim sizeFY As SizeF = e.Graphics.MeasureString(strFY, _tslEmployee.Font)
-        Dim sizeRQ As SizeF = e.Graphics.MeasureString(strPO, _tslEmployee.Font)
-        Dim sizePO As SizeF = e.Graphics.MeasureString(strReq, _tslEmployee.Font)
+        Dim sizeRQ As SizeF = e.Graphics.MeasureString(strReq, _tslEmployee.Font)
+        Dim sizePO As SizeF = e.Graphics.MeasureString(strPO, _tslEmployee.Font)
         Dim sizeVE As SizeF = e.Graphics.MeasureString(strVendor, _tslEmployee.Font)
         ' Text starts 5 pixels in and each piece moves right by a measured width plus a 4-pixel
         ' gap. Each piece is centered vertically as (panel height - text height) / 2.
@@ -376,6 +376,8 @@ Partial Public Class frmChangeUncancel
         e.Graphics.DrawString(strPO, _tslEmployee.Font, brushtext, i, (rectangle.Height - sizePO.Height) / 2)
         i += sizePO.Width + 4
         e.Graphics.DrawString(strVendor, _tslEmployee.Font, brushtext, i, (rectangle.Height - sizeVE.Height) / 2)
+        brush.Dispose()
+        brushtext.Dispose()
 
         ' The caption is set again on every paint of the panel.
         SetupFormCaption(Me, "Change PO Uncancel", UserDiNo() & " - " & CurrentDistRecord.Name, "TELTANOR/OASIS")
