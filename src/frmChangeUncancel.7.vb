@@ -76,7 +76,7 @@ Partial Public Class frmChangeUncancel
                                 _booPOQuickViewHasData = True
                                 If ServerNumberOfRecords > 0 Then
                                     intIndexStart = 1
-                                    For lngRecordCount = 0 To ServerNumberOfRecords
+                                    For lngRecordCount = 1 To ServerNumberOfRecords
                                         _RecordPointer += 1
                                         ' ReDim Preserve grows the array by one per record,
                                         ' copying it each time.
@@ -320,7 +320,7 @@ Partial Public Class frmChangeUncancel
                                 ' it is set on, or the assignment throws.
                                 dt.PrimaryKey = New DataColumn() _
                                         {
-                                            _dtShippingAddress.Columns.Item("Code")}
+                                            _dtCommodity.Columns.Item("Code")}
 
                                 ' With CaseSensitive on, codes differing only in letter case count
                                 ' as separate keys.
@@ -463,7 +463,7 @@ Partial Public Class frmChangeUncancel
 
                                     dt.PrimaryKey = New DataColumn() _
                                      {
-                                         _dtShippingAddress.Columns.Item("Group")
+                                         _dtRouting.Columns.Item("Group")
                                      }
                                 Catch ex As Exception
                                 End Try
@@ -569,7 +569,7 @@ Partial Public Class frmChangeUncancel
     ''' </summary>
     Private Sub HandleTimeout(ByVal sender As Object)
         Try
-            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf Me.ProcessDatabaseReturn
+            RemoveHandler _SCB.NotifyProcessCommand, AddressOf Me.ProcessDatabaseReturn
         Catch ex As Exception
         End Try
         Try
