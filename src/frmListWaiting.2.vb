@@ -92,7 +92,9 @@ Partial Public Class frmListWaiting
             End Try
 
         Catch exAny As Exception
-
+            txtVenName.Text = ""
+            MsgBox(exAny.Message, MsgBoxStyle.OkOnly, "List Waiting")
+            e.Cancel = True
         End Try
 
     End Sub
