@@ -106,8 +106,7 @@ Partial Public Class frmListWaiting
             End Try
         End If
         Dim _SearchString As String = ""
-        ' Any exception here stops filling the remaining fields, but the request is still sent
-        ' with whatever was written so far.
+        ' Any exception here stops filling the remaining fields, and the request is not sent.
         Try
             ' Fixed 784-character request. Fields end at column 765, and the remainder is sent as
             ' spaces.
@@ -220,6 +219,7 @@ Partial Public Class frmListWaiting
                 Mid$(_SearchString, 765, 1) = cboWaiting.SelectedValue.ToString.PadRight(1)
             End If
         Catch ex As Exception
+            Return _ReturnArray
         End Try
 
 
