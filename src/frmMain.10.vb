@@ -442,7 +442,7 @@ Partial Public Class frmMain
                                     Dim loopctr As Integer = 0
 
                                     Dim intPointer As Integer = 1
-                                    For loopctr = 0 To intNumRecs
+                                    For loopctr = 0 To intNumRecs - 1
 
                                         _RecordPointer += 1
                                         ReDim Preserve _POQuickViewText(_RecordPointer)
