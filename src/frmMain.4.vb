@@ -257,7 +257,7 @@ Partial Public Class frmMain
           .Columns.Add("Name", Type.GetType("System.String"))
           .Columns.Add("Description", Type.GetType("System.String"))
           .Columns.Add("Display", Type.GetType("System.String"))
-          ' "No" is the primary key, so a duplicate site number throws. The Catch below swallows
+          ' "No" is the primary key, so a duplicate site number throws. The Catch below reports
           ' it and leaves the table holding only the rows added so far.
           .PrimaryKey = New DataColumn() {_dtLocation.Columns("No")}
           ' The first row is blank, so lists bound to this table start with an empty choice. Its
@@ -282,7 +282,7 @@ Partial Public Class frmMain
           End If
         End With
       Catch ex As Exception
-
+        MsgBox("The site list for District: " & TELTANORClass.UserDiNo & " could not be fully loaded. " & ex.Message, MsgBoxStyle.Critical)
       End Try
     End If
     Me.BringToFront()
@@ -324,9 +324,9 @@ Partial Public Class frmMain
     If Me.Cursor = Cursors.WaitCursor Then Exit Sub
     Try
       Cursor = Cursors.WaitCursor
-      Dim frmToClose As Form
-      frmToClose = New frmAccountSettings
-      frmToClose.ShowDialog()
+      Using frmToClose As Form = New frmAccountSettings
+        frmToClose.ShowDialog()
+      End Using
     Catch ex As Exception
 
     Finally
