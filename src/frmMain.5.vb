@@ -149,7 +149,7 @@ Partial Public Class frmMain
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, , "View Attachment")
         End Try
 
     End Sub
@@ -404,6 +404,7 @@ Partial Public Class frmMain
         Catch ex As Exception
             Return
         Finally
+            Me.Enabled = True
             Cursor = Cursors.Default
         End Try
 
@@ -422,6 +423,7 @@ Partial Public Class frmMain
         Catch ex As Exception
             Return
         Finally
+            Me.Enabled = True
             Cursor = Cursors.Default
         End Try
 
