@@ -202,6 +202,7 @@ Partial Public Class frmMain
 
                     dgvAll.Columns("Notes").Visible = True
                     dgvAll.Columns("Date Wait").Visible = False
+                    dgvAll.Columns("Wait Queue").Visible = False
                     dgvAll.Columns("TY").Visible = False
 
                     If IsNothing(_ReqSearchResults) = False Then
