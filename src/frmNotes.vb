@@ -277,6 +277,7 @@ Public Class frmNotes
                     Me.Close()
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "Edit Notes", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 Me.Cursor = Cursors.Default
             End Try
@@ -291,7 +292,9 @@ Public Class frmNotes
                 Me.Cursor = Cursors.WaitCursor
                 SaveData()
                 ' Reloading empties the text box and refills the grid from the server.
-                LoadData()
+                If _AddSuccessful Then
+                    LoadData()
+                End If
             Catch ex As Exception
             Finally
                 Me.Cursor = Cursors.Default
@@ -665,6 +668,7 @@ Public Class frmNotes
             _IsDirty = False
 
         Catch ex As Exception
+            MessageBox.Show("The notes could not be loaded. " & ex.Message, "Edit Notes", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -817,6 +821,9 @@ Public Class frmNotes
             e.Graphics.DrawString(strToDrawFinal, _tslEmployee.Font, brushForeColor, intx, (recBounds.Height - sizString3.Height) / 2)
 
         End With
+
+        brushBackColor.Dispose()
+        brushForeColor.Dispose()
 
         ' The caption is set on every paint of the panel, not once at load.
         Dim strCaption As String = "View Notes for " & Type & " Transactions"
@@ -1022,7 +1029,9 @@ Public Class frmNotes
                 System.Windows.Forms.Application.DoEvents()
             End While
 
-            _IsDirty = False
+            If _AddSuccessful Then
+                _IsDirty = False
+            End If
         End If
 
     End Sub
