@@ -171,11 +171,18 @@ Partial Public Class frmPOCopy
             If _Vendor.Deleted = "Y" Then
                 MsgBox("The Vendor is not valid, it is deleted.", , _ScreenTitle)
 
-                ' Only the vendor and remit boxes are cleared. The exit skips
-                ' GetAdditionalAddress and the ship percent step, so those keep the previous
-                ' vendor's values.
+                ' The vendor number, addresses and ship percent are cleared, so nothing from
+                ' the previous vendor is left on the form.
                 txtVenAddress.Text = ""
                 txtRemitAddress.Text = ""
+                txtVendor.Text = ""
+                txtShipPercent.Text = ""
+                CurrVendorAddtlAddresses = Nothing
+                ReDim _browseAddtlAddresses(0)
+                txtBrowseAddress.Text = ""
+                txtAddNum.Text = ""
+                txtAltAddress.Text = ""
+                cboAddressNum.Clear()
                 Exit Sub
             End If
             GetAdditionalAddress()
@@ -224,8 +231,10 @@ Partial Public Class frmPOCopy
             _SSManager.setStatusMessage("Loading vendor lookup........")
 
             ' A nonzero result is reported as the lookup already being open.
-            ' clearStatusMessage runs only on the other branch.
+            ' clearStatusMessage runs on both branches.
             If lRval <> 0 Then
+                _SSManager.clearStatusMessage()
+                Cursor.Current = Cursors.Default
                 MsgBox("TELTANORVendorLookup is currently in use - Please close current TELTANORVendorLookup screen")
             Else
                 _SSManager.clearStatusMessage()
@@ -241,6 +250,9 @@ Partial Public Class frmPOCopy
                 Cursor.Current = Cursors.Default
             End If
         Catch ex As Exception
+            _SSManager.clearStatusMessage()
+            Cursor.Current = Cursors.Default
+            MsgBox(ex.Message, , _ScreenTitle)
         End Try
 
 
@@ -324,6 +336,7 @@ Partial Public Class frmPOCopy
             frm.ShowDialog(Me)
         Catch ex As Exception
         End Try
+        frm.Dispose()
 
     End Sub
 
