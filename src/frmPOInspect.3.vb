@@ -53,11 +53,12 @@ Partial Public Class frmPOInspect
             Cursor = Cursors.WaitCursor
 
             ' The attachments form opens modeless for this server type, so GetAttachments runs
-            ' straight away rather than after the user closes it. Other server types get the modal
+            ' straight away and again after the user closes it. Other server types get the modal
             ' quick file viewer.
             If EntryPoint._MySocketProxy.ServerDataType.Trim = "MPE" Then
                 Try
                     Dim frmAttachments As New frmAttachments(CurrentPO.District, CurrentPO.Year, CurrentPO.ReqNumber, CurrentPO.PONumber)
+                    AddHandler frmAttachments.FormClosed, Sub() GetAttachments()
                     frmAttachments.Show()
                 Catch ex As Exception
 
@@ -100,6 +101,7 @@ Partial Public Class frmPOInspect
             Catch ex As Exception
 
             End Try
+            frmChange.Dispose()
         Catch ex As Exception
 
         Finally
