@@ -69,7 +69,7 @@ Partial Public Class frmPOInspect
                         End If
                     End If
                 Catch ex As Exception
-
+                    Exit Sub
                 End Try
 
                 Dim rq As New GlobalServerCalls.RetrievePDFData
@@ -145,7 +145,7 @@ Partial Public Class frmPOInspect
                         End If
                     End If
                 Catch ex As Exception
-
+                    Exit Sub
                 End Try
 
                 Dim rq As New GlobalServerCalls.RetrievePDFData
@@ -575,6 +575,7 @@ Partial Public Class frmPOInspect
             CType(Owner, frmMain).RemoveRowFromGrid()
             If CType(Owner, frmMain).grdPOResults.RowCount < 1 Then
                 Me.Close()
+                Exit Sub
             End If
             ' Moves to the next row when one exists, otherwise to the previous one. Status strips
             ' are rebuilt before the order is reloaded.
