@@ -89,12 +89,12 @@ Partial Public Class frmPOInspect
                             'remove $ from the text box value, this amount is a string
                             Dim strPOTotal As String = txtTotalPO.Text.Replace("$", "")
                             ' Owner must be a frmMain; otherwise the cast throws, the Catch below
-                            ' swallows it and the success status is never shown.
+                            ' reports failure and the success status is never shown.
                             CType(Owner, frmMain).PurchaseOrderUpdateAmount = strPOTotal
                             DisplayStatus("Delete Account successful.")
                         End If
                     Catch ex As Exception
-
+                        DisplayStatus("Delete Account failed.")
                     End Try
 
 
@@ -307,9 +307,14 @@ Partial Public Class frmPOInspect
                 DisplayStatus(strErrorMsg(0))
                 'also try on main form's status bar
                 _mainForm.DisplayStatus(strErrorMsg(0))
-                ' Exit Try only leaves this block: attachments, PDF files and the copy checks
-                ' below still run against CurrentPO, and the form is re-enabled at the end.
-                Exit Try
+                ' The load stops here; attachments, PDF files and the copy checks below are
+                ' skipped. Copy stays off and the cleared screen is not taken as a change.
+                _CanCopyPO = False
+                _CanUNCopyPO = False
+                EnableDisableFields()
+                _booDirty = False
+                Me.Enabled = True
+                Exit Sub
             End If
             DisplayStatus("Loading Data..")
             'enable/disable as needed for the various modes
@@ -434,7 +439,14 @@ Partial Public Class frmPOInspect
                 End If
             End With
         Catch ex As Exception
-
+            DisplayStatus("Loading Data failed.")
+            _booLoadingNewPO = False
+            _CanCopyPO = False
+            _CanUNCopyPO = False
+            EnableDisableFields()
+            _booDirty = False
+            Me.Enabled = True
+            Exit Sub
         End Try
 
         'If attachments are enabled for this system 
