@@ -67,6 +67,7 @@ Partial Public Class frmPOInspect
             Mid(strCommand, 74, 1) = _USERSEC_APYPMT.POENCMBudgetCheckOpt
             Mid(strCommand, 75, 8) = "POENCM  "
         Catch ex As Exception
+            Return Nothing
         End Try
 
         ' modGlobal._IsProcessing is shared by every request, so this waits for any earlier one to
