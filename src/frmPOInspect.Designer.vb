@@ -283,7 +283,8 @@ Partial Class frmPOInspect
         'mnuPOCopy
         '
         Me.mnuPOCopy.Name = "mnuPOCopy"
-        Me.mnuPOCopy.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.C), System.Windows.Forms.Keys)
+        Me.mnuPOCopy.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
+            Or System.Windows.Forms.Keys.C), System.Windows.Forms.Keys)
         Me.mnuPOCopy.Size = New System.Drawing.Size(311, 22)
         Me.mnuPOCopy.Text = "PO/Req Xyr Synchronize"
         '
