@@ -105,7 +105,7 @@ Public Class frmPOMassSync
             Me.Cursor = Cursors.WaitCursor
             SaveData()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
             ' Restored in Finally, so an exception from SaveData cannot leave the form stuck in
             ' busy mode.
@@ -188,16 +188,16 @@ Public Class frmPOMassSync
     Private Sub EnableDisableFields()
 
 
-        ' Select All, Clear All and Mass Sync on the toolbar are enabled only while the grid has
+        ' Select All, Clear All and Mass Sync (toolbar and menu) are enabled only while the grid has
         ' rows.
         If grdMain.RowCount = 0 Then
             tsbMassSync.Enabled = False
-            tsbMassSync.Enabled = False
+            mnuMassSync.Enabled = False
             tsbClearAll.Enabled = False
             tsbSelectAll.Enabled = False
         Else
             tsbMassSync.Enabled = True
-            tsbMassSync.Enabled = True
+            mnuMassSync.Enabled = True
             tsbClearAll.Enabled = True
             tsbSelectAll.Enabled = True
 
