@@ -26,7 +26,7 @@ Partial Public Class frmPONumber
         End If
 
         ' MaxLength is 6, so this only adds zeros, so "42" becomes "000042".
-        _SetPONumber = Me.txtPONumber.Text.PadLeft(6, "0")
+        _SetPONumber = Me.txtPONumber.Text.Trim.PadLeft(6, "0")
         _booPONumEntered = True
 
         Me.Close()
