@@ -80,6 +80,7 @@ Public Class frmRQBAUpdate
             MsgBox(CurrentReq.BoardActionUpdateError, MsgBoxStyle.OkOnly, "Requisition Entry")
             Enabled = True
             Close()
+            Exit Sub
         End If
 
         Try
@@ -171,7 +172,7 @@ ByVal e As System.EventArgs) Handles cboBoardAction.SelectedIndexChanged
         ' Disabled so the save cannot be started twice.
         Enabled = False
         With CurrentReq
-            .BoardActionFlag = cboBoardAction.SelectedValue.ToString
+            .BoardActionFlag = baFlag
             .BoardActionDate = dtpBADate.DateOnScreen
             .BoardAgendaItem = txtAgendaItem.Text
             .BoardApprovalUser = txtApprovalPerson.Text
