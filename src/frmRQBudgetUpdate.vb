@@ -107,10 +107,10 @@ Public Class frmRQBudgetUpdate
         '*************************************************
         'Here the parent Requisition change is updating the budget change history...
         If Not CurrentReq.BudgetActionUpdateCall(True) Then
-            ' Me.Close() does not end this Sub, so the steps below still run after the message.
             MsgBox(CurrentReq.BudgetActionUpdateError, MsgBoxStyle.OkOnly, "Requisition Entry")
             Me.Enabled = True
             Me.Close()
+            Exit Sub
         End If
 
         Try
@@ -209,7 +209,7 @@ Public Class frmRQBudgetUpdate
         Me.Enabled = False
 
         With CurrentReq
-            .BudgetActionFlag = cboBudgetAction.SelectedValue.ToString
+            .BudgetActionFlag = SelectedValue
             ' For "Y" this is the zero date set above.
             .BudgetActionDate = dtpBADate.DateOnScreen
             .BudgetActionReason = txtActionReason.Text
