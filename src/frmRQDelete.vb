@@ -79,6 +79,7 @@ Public Class frmRQDelete
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ' The form stays disabled while the calls run, so a second click cannot start another
         ' delete; each failure re-enables it so the user can retry.
+        If Me.cboItem.SelectedValue Is Nothing Then Exit Sub
         Me.Enabled = False
         Dim pad As String = Me.cboItem.SelectedValue.ToString
         If pad = "All" Then
