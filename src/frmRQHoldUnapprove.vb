@@ -94,6 +94,7 @@ Public Class frmRQHoldUnapprove
             MsgBox(CurrentReq.HoldUnapproveError,, "Requisition Entry")
             Me.Enabled = True
             Me.Close()
+            Exit Sub
         End If
 
         Try
@@ -153,7 +154,14 @@ Public Class frmRQHoldUnapprove
 
         ' The checks run in order and stop at the first failure, focusing that control. "Y" is
         ' offered in the list but cannot be submitted here.
-        If cAction = "Y" Then
+        If cAction = "" Then
+            MsgBox("An Action must be selected.",, "Requisition Entry")
+            Try
+                cboAction.Focus()
+            Catch ex As Exception
+            End Try
+            Exit Sub
+        ElseIf cAction = "Y" Then
             MsgBox("Approved (Y) is not a valid action in this option.",, "Requisition Entry")
             Try
                 txtPerson.Focus()
