@@ -19,6 +19,7 @@ Partial Public Class frmRQInspect
     Inherits Form
 
     Private Sub tsbPDFMenu_Click(sender As Object, e As EventArgs) Handles tsbPDFMenu.Click
+        If gettingPDF = True Then Exit Sub
         Try
 
             ' The click is ignored while a download is already under way, so a second menu click
@@ -84,9 +85,8 @@ Partial Public Class frmRQInspect
                             myPDFReader.ShowPDFFile(RP_StorageFileName & "." & RP_StorageFileType, TELTANORPathDataQCCUser & "\temp\", UseQSSPDFReader)
                             Exit Sub
                         Else
-                            ' The old copy has to go because the StreamWriter below opens in
-                            ' append mode. Left in place, the new download would be added to the
-                            ' end of the old bytes.
+                            ' The old copy is removed before the download. The StreamWriter below
+                            ' overwrites any copy that could not be removed.
                             System.IO.File.Delete(RP_FullFileName)
 
                         End If
@@ -116,17 +116,18 @@ Partial Public Class frmRQInspect
                 Try
                     ' The string is written in the system's ANSI code page. The bytes on disk only
                     ' form a valid PDF if FileAsString was built with that same mapping.
-                    Dim sw As New StreamWriter(FileName, True, System.Text.Encoding.Default)
+                    Dim sw As New StreamWriter(FileName, False, System.Text.Encoding.Default)
                     sw.Write(myfile.FileAsString)
                     sw.Close()
                     success = True
                 Catch ex As Exception
                     success = False
+                    MsgBox("Unable to save the PDF file: " & ex.Message, vbExclamation, "Download File")
                 End Try
 
                 'Show the PDF File
                 Try
-                    ' A failed write shows nothing and gives the user no message.
+                    ' A failed write shows nothing here; the user was told of it above.
                     If success Then
                         Dim myPDFReader As New TELTANORSystem.QSSPDFReader
                         With myPDFReader
@@ -207,12 +208,13 @@ Partial Public Class frmRQInspect
                 Dim success As Boolean
 
                 Try
-                    Dim sw As New StreamWriter(FileFullName, True, System.Text.Encoding.Default)
+                    Dim sw As New StreamWriter(FileFullName, False, System.Text.Encoding.Default)
                     sw.Write(myfile.FileAsString)
                     sw.Close()
                     success = True
                 Catch ex As Exception
                     success = False
+                    MsgBox("Unable to save the PDF file: " & ex.Message, vbExclamation, "Download File")
                 End Try
 
                 'Show the PDF File
@@ -235,6 +237,7 @@ Partial Public Class frmRQInspect
             End If
 
         Catch ex As Exception
+            MsgBox("Unable to download the PDF file: " & ex.Message, vbExclamation, "Download File")
             Exit Sub
         Finally
             gettingPDF = False
