@@ -488,11 +488,9 @@ Partial Public Class frmRQInspect
 					tsReturnAdd.Enabled = False
                     mnuReturnAddr.Enabled = False
 				Else
-					' cboAddressNum.Text must hold at least two characters here, since only its
-					' first two are compared with txtAddNum; a shorter text makes Substring throw,
-					' and the outer Try then ends the method with every later control left as it
-					' was.
-					If txtAddNum.Text = cboAddressNum.Text.Substring(0, 2) Then
+					' Only the first two characters of cboAddressNum.Text are compared with
+					' txtAddNum; a shorter text is compared whole.
+					If txtAddNum.Text = Microsoft.VisualBasic.Left(cboAddressNum.Text, 2) Then
 						tsReturnAdd.Enabled = False
 						mnuReturnAddr.Enabled = False
 					Else
@@ -711,9 +709,8 @@ Partial Public Class frmRQInspect
 
             MnuPONote.Enabled = False
             If _USERSEC_GLNOTEPO.NoteMode <> UserSecurityManager.Note_Mode.Disabled Then
-                ' PONumber must not be Nothing here: the first comparison treats Nothing as empty
-                ' and passes, then Trim throws into the outer Try.
-                If CurrentReq.PONumber <> "000000" AndAlso CurrentReq.PONumber.Trim <> "" AndAlso CurrentReq.PONumber.Trim <> "*New*" Then
+                ' A Nothing PONumber leaves the note off instead of reaching Trim.
+                If Not IsNothing(CurrentReq.PONumber) AndAlso CurrentReq.PONumber <> "000000" AndAlso CurrentReq.PONumber.Trim <> "" AndAlso CurrentReq.PONumber.Trim <> "*New*" Then
                     MnuPONote.Enabled = True
                 End If
             End If
@@ -729,7 +726,7 @@ Partial Public Class frmRQInspect
 
             MnuPMNote.Enabled = False
             If _USERSEC_GLNOTEPM.NoteMode <> UserSecurityManager.Note_Mode.Disabled Then
-                If CurrentReq.PONumber <> "000000" AndAlso CurrentReq.PONumber.Trim <> "" AndAlso CurrentReq.PONumber.Trim <> "*New*" Then
+                If Not IsNothing(CurrentReq.PONumber) AndAlso CurrentReq.PONumber <> "000000" AndAlso CurrentReq.PONumber.Trim <> "" AndAlso CurrentReq.PONumber.Trim <> "*New*" Then
                     MnuPMNote.Enabled = True
                 End If
             End If
