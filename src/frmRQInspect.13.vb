@@ -39,9 +39,9 @@ Partial Public Class frmRQInspect
 				.BoardDescription = txtDescription.Text
 
 				.Vendor = txtVendor.Text
-				' The address combo text must have at least two characters, or Substring throws
-				' uncaught. For example, "03xyz" gives "03".
-				.VendorAddrNumber = cboAddressNum.Text.Substring(0, 2)
+				' Address combo text shorter than two characters is padded with spaces first.
+				' For example, "03xyz" gives "03".
+				.VendorAddrNumber = cboAddressNum.Text.PadRight(2, " "c).Substring(0, 2)
 
 				Try
 					If _EditPOType = "Y" Then
@@ -205,7 +205,7 @@ Partial Public Class frmRQInspect
 						.BoardDescription = txtDescription.Text
 
 						.Vendor = txtVendor.Text
-						.VendorAddrNumber = cboAddressNum.Text.Substring(0, 2)
+						.VendorAddrNumber = cboAddressNum.Text.PadRight(2, " "c).Substring(0, 2)
 
 						Try
 							If _EditPOType = "Y" Then
