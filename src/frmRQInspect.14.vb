@@ -42,9 +42,9 @@ Partial Public Class frmRQInspect
                 End Try
                 .BoardDescription = txtDescription.Text
                 .Vendor = txtVendor.Text
-                ' Only the first two characters of the address text are stored, so the combo text
-                ' must be at least two characters long.
-                .VendorAddrNumber = cboAddressNum.Text.Substring(0, 2)
+                ' Only the first two characters of the address text are stored; a shorter text is
+                ' padded with spaces first.
+                .VendorAddrNumber = cboAddressNum.Text.PadRight(2, " "c).Substring(0, 2)
 
                 Try
                     If _EditPOType = "Y" Then
@@ -176,7 +176,7 @@ Partial Public Class frmRQInspect
                     AndAlso _USERSEC_GUIPURCH.RemoteEntryUser = False Then
                     ' The warehouse is written only for non-remote users with warehouse processing
                     ' and the stores link both on. Otherwise it keeps its loaded value.
-                    .Warehouse(False) = cboWarehouse.SelectedValue.ToString
+                    If cboWarehouse.SelectedValue IsNot Nothing Then .Warehouse(False) = cboWarehouse.SelectedValue.ToString
                 End If
 
                 .UpdateRequisition(False)
@@ -250,7 +250,7 @@ Partial Public Class frmRQInspect
                     End Try
                     .BoardDescription = txtDescription.Text
                     .Vendor = txtVendor.Text
-                    .VendorAddrNumber = cboAddressNum.Text.Substring(0, 2)
+                    .VendorAddrNumber = cboAddressNum.Text.PadRight(2, " "c).Substring(0, 2)
 
                     Try
                         If _EditPOType = "Y" Then
