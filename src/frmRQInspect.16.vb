@@ -455,6 +455,7 @@ Partial Public Class frmRQInspect
             MyRect = .ContentRectangle
             e.Graphics.FillRectangle(bgbrush, MyRect)
         End With
+        bgbrush.Dispose()
         Dim yearSize As SizeF = e.Graphics.MeasureString(strYear, _tslEmployee.Font)
         Dim conSize As SizeF = e.Graphics.MeasureString(strContract, _tslEmployee.Font)
         Dim reqSize As SizeF = e.Graphics.MeasureString(strRequision, _tslEmployee.Font)
@@ -469,6 +470,7 @@ Partial Public Class frmRQInspect
         e.Graphics.DrawString(strContract, _tslEmployee.Font, MysolidBrush, pos, (MyRect.Height - conSize.Height) / 2)
         pos += conSize.Width + 4.0F
         e.Graphics.DrawString(strNote, _tslEmployee.Font, MysolidBrush, pos, (MyRect.Height - noteSize.Height) / 2)
+        MysolidBrush.Dispose()
         ' The caption and the override suffix are reapplied on every paint. This keeps them
         ' current without separate refresh calls.
         CoreRoutines.SetupFormCaption(Me, "Requisition Entry", TELTANORClass.UserDiNo & " - " & CurrentDistRecord.Name, "TELTANOR/OASIS")
