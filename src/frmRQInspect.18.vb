@@ -498,7 +498,7 @@ Partial Public Class frmRQInspect
                                         .Columns.Add("District", System.Type.GetType("System.String"))
                                         .Columns.Add("User", System.Type.GetType("System.String"))
                                         .Columns.Add("Group", System.Type.GetType("System.String"))
-                                        .PrimaryKey = New DataColumn() {_dtShippingAddress.Columns("Group")}
+                                        .PrimaryKey = New DataColumn() {_dtRouting.Columns("Group")}
                                     Catch ex As Exception
                                     End Try
                                 End With
