@@ -253,6 +253,7 @@ Partial Public Class frmRQInspect
         If Not CurrentReq.BugetCheckingInitized Then
             MsgBox("Budget Checking could not be initialized, exiting.", MsgBoxStyle.OkOnly, "Requisition Entry")
             Me.Close()
+            Exit Sub
         End If
 
         ' FormOption is compared exactly, so "X" and "XR" are different actions. The default " "
@@ -387,6 +388,8 @@ Partial Public Class frmRQInspect
                 frmSelect.ShowDialog(Me)
                 strWarehouse = _GenericPassString
             Catch ex As Exception
+            Finally
+                frmSelect.Dispose()
             End Try
 
             ' This is checked after the dialog closes. When it is set, nothing is linked and the
@@ -426,6 +429,8 @@ Partial Public Class frmRQInspect
                     frmSelect2.ShowDialog(Me)
                     strWarehouse = _GenericPassString
                 Catch ex As Exception
+                Finally
+                    frmSelect2.Dispose()
                 End Try
 
                 If _booCancelled Then
@@ -459,6 +464,7 @@ Partial Public Class frmRQInspect
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Requisition Entry")
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -547,6 +553,7 @@ Partial Public Class frmRQInspect
                         VAttachment.GetAttachmentData(frmViewFilesQuick.FormMode.Requisition, .ReqNumber, .PONumber, .District, .Year)
                     End With
                     VAttachment.ShowDialog()
+                    VAttachment.Dispose()
                 Catch ex As Exception
 
                 End Try
