@@ -234,7 +234,10 @@ Partial Public Class frmRQInspect
         Try
 
             Dim thisCell As TELTANORAccountClassEditingControl = TryCast(sender, TELTANORAccountClassEditingControl)
-            If thisCell Is Nothing Then Exit Sub
+            If thisCell Is Nothing Then
+                Me.Enabled = True
+                Exit Sub
+            End If
             If thisCell.PseudoMode = False Then
 
                 If _booAccountChange Then 'True if an account has been entered
@@ -276,6 +279,7 @@ Partial Public Class frmRQInspect
                             ElseIf yr = "" Then
                                 MessageBox.Show("non-numeric year", "Validate Account 12", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                             End If
+                            Me.Enabled = True
                             Exit Sub
                         End If
 
@@ -344,7 +348,7 @@ Partial Public Class frmRQInspect
                         Dim thisRec As TELTANORSystem.Databases.GLDSYS.DISTRICT = New TELTANORSystem.Databases.GLDSYS.DISTRICT
                         Dim i As Integer = 0
                         thisRec = GlobalServerCalls.GetDistrictRecord(UserDiNo, UserYear)
-                        If IsNothing(CurrentDistRecord.No) = False Then
+                        If IsNothing(thisRec.No) = False Then
                             _booDistrictFound = True
                         End If
                         SetupAcct(internalAcctControl, thisRec)
@@ -409,6 +413,7 @@ Partial Public Class frmRQInspect
                                 ElseIf yr = "" Then
                                     MessageBox.Show("non-numeric year", "Validate Account 13", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                                 End If
+                                Me.Enabled = True
                                 Exit Sub
                             End If
 
