@@ -97,6 +97,9 @@ Partial Public Class frmRQInspect
                 Cursor.Current = Cursors.Default
             End If
         Catch ex As Exception
+            _SSManager.clearStatusMessage()
+            DisplayStatus("Loading vendor lookup failed.")
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Requisition Entry")
 
         Finally
             Me.Cursor = Cursors.Default
@@ -370,6 +373,7 @@ Partial Public Class frmRQInspect
             SaveData(True)
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Requisition Entry")
 
         Finally
             saveStarted = False
@@ -390,6 +394,7 @@ Partial Public Class frmRQInspect
             SaveDraft()
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Requisition Entry")
 
         Finally
             saveStarted = False
@@ -410,6 +415,7 @@ Partial Public Class frmRQInspect
             SaveData(False)
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Requisition Entry")
 
         Finally
             saveStarted = False
@@ -512,6 +518,8 @@ Partial Public Class frmRQInspect
                 frmChangeHistory.ShowDialog(Me)
             Catch ex As Exception
 
+            Finally
+                frmChangeHistory.Dispose()
             End Try
         Catch ex As Exception
 
@@ -747,6 +755,8 @@ Partial Public Class frmRQInspect
         Try
             _frmRQDelete.ShowDialog(Me)
         Catch
+        Finally
+            _frmRQDelete.Dispose()
         End Try
         Return ""
     End Function
@@ -758,6 +768,8 @@ Partial Public Class frmRQInspect
         Try
             _frmRQHoldUnapprove.ShowDialog(Me)
         Catch
+        Finally
+            _frmRQHoldUnapprove.Dispose()
         End Try
 
         Return ""
