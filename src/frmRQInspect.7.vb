@@ -237,7 +237,7 @@ Partial Public Class frmRQInspect
                     If Not _USERSEC_GUIPURCH.RemoteEntryUser Then
                         ' This uses the same three-condition gate as the warehouse preset in
                         ' LoadDefaultValues.
-                        CurrentReq.Warehouse(False) = cboWarehouse.SelectedValue.ToString
+                        If cboWarehouse.SelectedValue IsNot Nothing Then CurrentReq.Warehouse(False) = cboWarehouse.SelectedValue.ToString
                     End If
                 End If
             End If
@@ -259,7 +259,9 @@ Partial Public Class frmRQInspect
 
             _frmRQItem.ShowDialog(Me)
         Catch excp As Exception
-
+            MsgBox(excp.Message)
+        Finally
+            _frmRQItem.Dispose()
         End Try
 
         If booItemWasCommitted Then
