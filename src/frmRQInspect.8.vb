@@ -117,9 +117,13 @@ Partial Public Class frmRQInspect
     Try
       Dim strVendor As String = ""
       Dim strAddr2 As String = ""
-      ' Polls every 100 ms and leaves only once the lookup reports a non-blank vendor number; any
-      ' exception ends the wait silently.
+      ' Polls every 100 ms and leaves once the lookup reports a non-blank vendor number, or when the
+      ' worker is cancelled or the form is closed or disposed; any exception ends the wait silently.
       While strVendor.Trim.Length <= 0
+        If BackgroundWorker1.CancellationPending OrElse IsDisposed OrElse Not Visible Then
+          e.Cancel = True
+          Exit Sub
+        End If
         strVendor = Global.TELTANORSystem.TELTANORNetBase.VendorLookupWrapper.VendorReturned
         strAddr2 = Global.TELTANORSystem.TELTANORNetBase.VendorLookupWrapper.VendorAddressNumber
         Thread.Sleep(100)
