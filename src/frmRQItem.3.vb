@@ -147,18 +147,22 @@ Partial Public Class frmRQItem
             ' The measured width of 36 characters is divided by a fixed reference and rounded to
             ' two places, away from zero. The flag is set only if the result is exactly 1.25, so a
             ' ratio of 1.2460 sets it and 1.2449 does not.
-            Select Case System.Math.Round(Me.txtDesc.CreateGraphics.MeasureString("123456789012345678901234567890123456", Me.txtDesc.Font).Width / 248.4596, 2, MidpointRounding.AwayFromZero)
-                Case 1.25
-                    _ViewSizeIs125 = True
-            End Select
+            Using g As Graphics = Me.txtDesc.CreateGraphics
+                Select Case System.Math.Round(g.MeasureString("123456789012345678901234567890123456", Me.txtDesc.Font).Width / 248.4596, 2, MidpointRounding.AwayFromZero)
+                    Case 1.25
+                        _ViewSizeIs125 = True
+                End Select
+            End Using
         Else
             Me.txtDesc.Font = New Font("Courier New", 8.25F, FontStyle.Regular, GraphicsUnit.Point, Byte.MinValue)
             ' Other servers measure 60 characters against their own fixed reference. The same rule
             ' applies: the rounded ratio must equal exactly 1.25.
-            Select Case System.Math.Round(Me.txtDesc.CreateGraphics.MeasureString("123456789012345678901234567890123456789012345678901234567890", Me.txtDesc.Font).Width / 411.654877, 2, MidpointRounding.AwayFromZero)
-                Case 1.25
-                    _ViewSizeIs125 = True
-            End Select
+            Using g As Graphics = Me.txtDesc.CreateGraphics
+                Select Case System.Math.Round(g.MeasureString("123456789012345678901234567890123456789012345678901234567890", Me.txtDesc.Font).Width / 411.654877, 2, MidpointRounding.AwayFromZero)
+                    Case 1.25
+                        _ViewSizeIs125 = True
+                End Select
+            End Using
         End If
 
         ' The upper-case rules come from user security, not from server type.
