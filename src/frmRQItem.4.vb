@@ -389,7 +389,7 @@ Partial Public Class frmRQItem
 
             Dim i As Integer = 0
             ' The trailing space gives a code at the very end of the text a terminator. Without it
-            ' the code's length would be Len(segment) and Mid would cut off its last character.
+            ' the code would run to the end of the segment; the space is removed after the loop.
             AryHold(UBound(AryHold)) &= " "
 
             For i = 0 To UBound(AryHold)
@@ -402,7 +402,7 @@ Partial Public Class frmRQItem
                         Dim CarReturn1 As Integer = InStr(AryHold(i), vbCr)
                         Dim CarReturn2 As Integer = InStr(AryHold(i), vbLf)
                         Dim Space As Integer = InStr(AryHold(i), " ")
-                        Dim IntPosition As Integer = Len(AryHold(i))
+                        Dim IntPosition As Integer = Len(AryHold(i)) + 1
 
                         If Space <> 0 Then IntPosition = Space
 
