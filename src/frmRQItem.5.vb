@@ -340,12 +340,12 @@ Partial Public Class frmRQItem
         If cboSplit.SelectedValue.ToString = "SP" Then
             'check the total percentages
             Dim lCounter As Int32 = 0
-            Dim dblPercent As Double = 0
+            Dim dblPercent As Decimal = 0
 
             For lCounter = 0 To grdMain.RowCount - 1
 
                 Try
-                    dblPercent = dblPercent + CDbl(grdMain.GetCellValue(3, (lCounter)))
+                    dblPercent = dblPercent + CDec(grdMain.GetCellValue(3, (lCounter)))
                 Catch ex As Exception
                     dblPercent = dblPercent + 0
                 End Try
