@@ -14,7 +14,12 @@ Partial Public Class frmRQItem
         grpItem.Text = "Item " & CurrentReq.ItemSeqNumber(ItemPointer) & " of " & CurrentReq.ItemDisplayedCount
 
         ' With no displayed items, the screen stays as ClearScreen left it.
-        If CurrentReq.ItemDisplayedCount = 0 Then Exit Sub
+        If CurrentReq.ItemDisplayedCount = 0 Then
+            _InitialLoad = False
+            _IsDirty = False
+            EnableDisableFields()
+            Exit Sub
+        End If
 
         txtItem.Text = CurrentReq.ItemNumber(ItemPointer)
 
