@@ -465,6 +465,7 @@ Partial Public Class frmRQItem
                             Dim g As Graphics = txtDesc.CreateGraphics()
                             Dim s As SizeF
                             s = g.MeasureString(aa1, txtDesc.Font)
+                            g.Dispose()
                             Dim stringWidth As New Integer
                             stringWidth = CType(Math.Ceiling(s.Width), Integer)
                             ' Padding shrinks as the length grows: +6 below 50, +2 from 50 to 58,
@@ -491,6 +492,7 @@ Partial Public Class frmRQItem
                             Dim g As Graphics = txtDesc.CreateGraphics()
                             Dim s As SizeF
                             s = g.MeasureString(aa1, txtDesc.Font)
+                            g.Dispose()
                             Dim stringWidth As New Integer
                             stringWidth = CType(Math.Ceiling(s.Width), Integer)
                             If UserSecurityManager.USERSEC_PODESLEN.DescriptionLength < 50 Then
@@ -507,6 +509,7 @@ Partial Public Class frmRQItem
                             Dim g As Graphics = txtDesc.CreateGraphics()
                             Dim s As SizeF
                             s = g.MeasureString(aa1, txtDesc.Font)
+                            g.Dispose()
                             Dim stringWidth As New Integer
                             stringWidth = CType(Math.Ceiling(s.Width), Integer)
                             txtDesc.Width = stringWidth + 15
