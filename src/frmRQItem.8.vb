@@ -307,6 +307,8 @@ Partial Public Class frmRQItem
             xPos += szfPO.Width + 4
             e.Graphics.DrawString(strVendor, .Font, foreBrush, xPos, (.ContentRectangle.Height - szfVendor.Height) / 2)
         End With
+        bckBrush.Dispose()
+        foreBrush.Dispose()
         ' Set the form caption.
         SetupFormCaption(Me, "Requisition Entry", TELTANORClass.UserDiNo + " - " + CurrentDistRecord.Name, "TELTANOR/OASIS")
 
