@@ -371,13 +371,14 @@ Partial Public Class frmRQItem
     ''' <summary>
     ''' Show opens the preview without blocking, so this form stays usable and each click opens
     ''' another preview window for the same CurrentReq. If anything inside the Try fails, the user
-    ''' sees no message.
+    ''' is shown the error message.
     ''' </summary>
     Private Sub mnuItemPreview_Click(sender As System.Object, e As System.EventArgs) Handles mnuItemPreview.Click
         Try
             Dim _frmRQItemPreview = New frmRQItemPreview(CurrentReq)
             _frmRQItemPreview.Show()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 #End Region
