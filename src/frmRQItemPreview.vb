@@ -109,6 +109,8 @@ Public Class frmRQItemPreview
             frm.ShowDialog()
         Catch ex As Exception
 
+        Finally
+            frm.Dispose()
         End Try
 
     End Sub
