@@ -137,9 +137,9 @@ Public Class frmSecurity
         Add_Line("GUIPURCH 03  GUIPURCH-CAN-CHANGE-PO       PIC X.                Bytes 12-12=" & _USERSEC_GUIPURCH.Buffer.Substring(11, 1) & "<")
         Add_Line("GUIPURCH   88  CAN-CHANGE-PO            VALUE 'Y'.")
         Add_Line("GUIPURCH 03  GUIPURCH-CONTROL-NO-REQ      PIC X.                Bytes 13-13=" & _USERSEC_GUIPURCH.Buffer.Substring(12, 1) & "<")
-        ' This reads 30 characters from offset 13, so Buffer must be at least 43 characters long
+        ' This reads 47 characters from offset 13, so Buffer must be at least 60 characters long
         ' or Substring throws.
-        Add_Line("GUIPURCH 03  GUIPURCH-RFU                 PIC X(47).            Bytes 14-60 = " & _USERSEC_GUIPURCH.Buffer.Substring(13, 30) & "<")
+        Add_Line("GUIPURCH 03  GUIPURCH-RFU                 PIC X(47).            Bytes 14-60 = " & _USERSEC_GUIPURCH.Buffer.Substring(13, 47) & "<")
         Add_Line(" ")
         Add_Line(" ")
 
