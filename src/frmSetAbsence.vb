@@ -168,6 +168,8 @@ Public Class frmSetAbsence
             MsgX += sfSize1.Width + 5
             e.Graphics.DrawString(msg2, _tslEmployee.Font, blackBrush, MsgX, (Rect.Height - sfSize2.Height) / 2)
         End With
+        BackBrush.Dispose()
+        blackBrush.Dispose()
         'Form Configuration
         Dim FormText As String = "Set Absence"
         ' This runs on every repaint of the message panel, so the title and the z-order of the
