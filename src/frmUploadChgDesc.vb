@@ -152,7 +152,7 @@ Public Class frmUploadChgDesc
                 End If
             End With
         Catch ex As System.Exception
-            'nothing for now
+            MsgBox(ex.Message, , "Change Description")
         Finally
             Enabled = True
         End Try
@@ -251,6 +251,7 @@ Public Class frmUploadChgDesc
         AddHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf ProcessDescriptionUpdated
         AddHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
+        Try
         mySocket = EntryPoint._MySocketProxy
         mySocket.TaskInfo = New TELTANORDataStructures.ServerTaskInfo("GLD", "GLPXCM", "GENERAL")
 
@@ -265,6 +266,7 @@ Public Class frmUploadChgDesc
             Application.DoEvents()
         Loop
 
+        Finally
         Try
             RemoveHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf ProcessDescriptionUpdated
         Catch ex As Exception
@@ -275,6 +277,7 @@ Public Class frmUploadChgDesc
             RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
         Catch ex As Exception
             'nothing for now
+        End Try
         End Try
 
         ' The result comes only from the flags set by the callbacks during this request. They are
@@ -334,6 +337,8 @@ Public Class frmUploadChgDesc
             'nothing for now
         End Try
 
+        hadDBError = True
+        holdDBError = "The server did not respond. The description was not changed."
         _IsProcessing = False
 
 
