@@ -209,9 +209,8 @@ Public Class frmUploadFile
 
     Private Sub SaveData()
         Try
-            ' Throws if nothing is selected, and the outer Catch then ends the save silently. The
-            ' default " " entry trims to "" and gets the message.
-            If cboFileType.SelectedValue.ToString.Trim = "" Then
+            ' Nothing selected, or the default " " entry that trims to "", gets the message.
+            If cboFileType.SelectedValue Is Nothing OrElse cboFileType.SelectedValue.ToString.Trim = "" Then
                 MsgBox("A file type must be selected.", , "Upload File")
                 Exit Try
             End If
@@ -288,7 +287,7 @@ Public Class frmUploadFile
                 .FileName = ""
 
                 If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                    Dim holdStream As System.IO.Stream = .OpenFile()
+                    Using holdStream As System.IO.Stream = .OpenFile()
                     ' The size limits come from the user security settings for REQ, PM and PO
                     ' only. Other document types are not size-checked.
                     Select Case cboDocType.SelectedValue.ToString.Trim
@@ -340,9 +339,11 @@ Public Class frmUploadFile
                     Dim hDocDesc As String = Mid$(_holdFileName, nFromLeft + 1, Len(_holdFileName) - nFromLeft).Trim
                     txtDesc.Text = hDocDesc
                     '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++
+                    End Using
                 End If
             End With
         Catch ex As Exception
+            MsgBox(ex.Message, , "Upload Attachment")
         End Try
         EnableDisableFields()
     End Sub
@@ -775,6 +776,7 @@ Public Class frmUploadFile
             MsgBox("Attachment was added. DOC ID: " & _FileNumber, , "Upload Attachment")
 
         Catch ex As Exception
+            holdDBError = ex.Message
             Return False
         End Try
 
@@ -882,6 +884,8 @@ Public Class frmUploadFile
 
         End Try
         ' Clears the busy flag so the wait loops in UpdateAttachments end after a timeout.
+        hadDBError = True
+        holdDBError = "The server did not respond."
         _IsProcessing = False
 
         Try
