@@ -275,6 +275,7 @@ Public Class frmUploadFileChange
                     ' the values passed to the constructor. If the retrieve fails, the fields stay
                     ' empty.
                     _booDirty = False
+                    EnableDisableFields()
                 Catch ex As Exception
 
                 End Try
@@ -341,7 +342,7 @@ Public Class frmUploadFileChange
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Change Attachment")
         Finally
 
             Me.Enabled = True
@@ -424,12 +425,6 @@ Public Class frmUploadFileChange
 #Region "Upload File"
 
     Friend Function RetrieveFile(ByRef holdData As RetrieveFileData, ByVal DisplayProgress As Boolean) As Boolean
-        holdDBError = ""
-        hadDBError = False
-        ' The callback writes into this Shared reference, so the object the caller passed is
-        ' filled in place and can be read after the wait.
-        holdRetreiveData = holdData
-        FirstReturn = True
 
         'Display Status
         DisplayStatus("Loading File...")
@@ -442,6 +437,12 @@ Public Class frmUploadFileChange
             Application.DoEvents()
         End While
         _IsProcessing = True
+        holdDBError = ""
+        hadDBError = False
+        ' The callback writes into this Shared reference, so the object the caller passed is
+        ' filled in place and can be read after the wait.
+        holdRetreiveData = holdData
+        FirstReturn = True
         EntryPoint._SCB.Caching = MySocketCallBack.CACHING_MODE.NO_CACHING
         EntryPoint._SCB.ResetRecords()
         EntryPoint._SCB.SuppressStatus = False
@@ -626,8 +627,8 @@ Public Class frmUploadFileChange
 
     ''' <summary>
     ''' Removes every handler this form might have attached, since it cannot tell which request
-    ''' timed out. Removing a handler that is not attached has no effect. hadDBError is left as it
-    ''' was, so the waiting call returns whatever the earlier statuses set.
+    ''' timed out. Removing a handler that is not attached has no effect. hadDBError is set, so the
+    ''' waiting call reports the request as failed.
     ''' </summary>
     Private Sub HandleTimeout(ByVal sender As Object)
         'Remove Handlers
@@ -644,6 +645,8 @@ Public Class frmUploadFileChange
         Catch ex As Exception
         End Try
 
+        hadDBError = True
+        holdDBError = "The server did not respond in time."
         _IsProcessing = False
 
         Try
