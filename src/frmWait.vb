@@ -6,6 +6,7 @@ Imports TELTANORSystem.TELTANORNetBase
 Public Class frmWait
     Private Shared _waitMessage As String = Nothing
     Private WithEvents BW As New BackgroundWorker
+    Private OverlayGraphic As PictureBox = Nothing
 
     Public Shared Property WaitMessage() As String
         Get
@@ -22,9 +23,10 @@ Public Class frmWait
     End Property
 
     ''' <summary>
-    ''' Closing is cancelled and the form is only hidden, so the same instance can be shown again.
+    ''' When the user closes the form, closing is cancelled and the form is only hidden, so the same instance can be shown again.
     ''' </summary>
     Private Sub frmWait_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason <> CloseReason.UserClosing Then Return
         Me.Visible = False
         e.Cancel = True
     End Sub
@@ -36,6 +38,7 @@ Public Class frmWait
     End Sub
 
     Private Sub picMessage_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picMessage.Paint
+        If _waitMessage Is Nothing Then Return
         Dim sb As New SolidBrush(System.Drawing.Color.BlueViolet)
 
         Dim sf As StringFormat
@@ -56,6 +59,9 @@ Public Class frmWait
 
         Application.DoEvents()
         e.Graphics.FillPath(sb, gp)
+        gp.Dispose()
+        sf.Dispose()
+        sb.Dispose()
     End Sub
 
     Private Sub frmWait_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -66,20 +72,20 @@ Public Class frmWait
     End Sub
 
     Private Sub LoadGif()
-        Dim OverlayGraphic As New PictureBox
+        If OverlayGraphic IsNot Nothing Then Return
+        OverlayGraphic = New PictureBox
 
         OverlayGraphic.Image = picIcon.Image
         OverlayGraphic.Location = picIcon.Location
-        OverlayGraphic.BringToFront()
 
         Me.Controls.Add(OverlayGraphic)
+        OverlayGraphic.BringToFront()
     End Sub
 
     Private Sub frmWait_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         If Me.Visible Then
-            ' RunWorkerAsync throws if the previous run is still busy, so showing the form again
-            ' that quickly fails.
-            BW.RunWorkerAsync()
+            ' A previous run that is still busy is left to finish rather than started again.
+            If Not BW.IsBusy Then BW.RunWorkerAsync()
         End If
     End Sub
 
