@@ -1026,6 +1026,8 @@ Module modGlobal
                 CType(ctrl, TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2).Editable = True
             ElseIf ctrl.GetType Is GetType(TELTANORSystem.GUI.Controls.TELTANORTextBox) Then
                 CType(ctrl, TELTANORSystem.GUI.Controls.TELTANORTextBox).Editable = True
+            ElseIf ctrl.GetType Is GetType(TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl) Then
+                CType(ctrl, TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl).Editable = True
 
             End If
 
