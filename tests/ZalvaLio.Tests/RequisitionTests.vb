@@ -365,6 +365,27 @@ Public Class RequisitionTests
     End Sub
 
     <Fact>
+    Public Sub TheWaitForTheVendorLookupEndsWhenTheFormCloses()
+        Dim showing As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenFromSearch("000102", showing)
+        TestSupport.OnUi(Sub()
+                             form.tsbChange.PerformClick()
+                             form.btnVendorLookup.PerformClick()
+                         End Sub)
+        Dim lookup As Form = Nothing
+        TestSupport.WaitUntil(Function()
+                                  lookup = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "VendorLookupForm" AndAlso x.Visible)
+                                  Return lookup IsNot Nothing
+                              End Function, "the vendor lookup opens")
+        ' The lookup is closed with no vendor chosen, then the requisition (which the program doesn't dispose).
+        TestSupport.OnUi(Sub() lookup.Close())
+        TestSupport.OnUi(Sub() form.Close())
+        TestSupport.EndOnUi(showing)
+        TestSupport.WaitUntil(Function() Not form.BackgroundWorker1.IsBusy, "the wait for a vendor ends")
+        DisposeClosed(form)
+    End Sub
+
+    <Fact>
     Public Sub OverridePasswordIsTakenOnlyWhenItIsTheDistricts()
         Dim showing As IAsyncResult = Nothing
         Dim form As frmRQInspect = OpenFromSearch("000102", showing)
