@@ -456,6 +456,23 @@ Public Class ChangeOrderTests
     End Sub
 
     <Fact>
+    Public Sub MergeDialogKeepsItsTitleWhenItsStatusPanelRepaints()
+        Dim f As frmChangeOrder = Nothing
+        Try
+            f = OpenChangeOrder("000501")
+            Dim m As frmChangeMerge = OpenDialog(Of frmChangeMerge)(f.mnuMerge)
+            ' The message panel sets the caption again on each paint: it stays the merge dialog's.
+            TestSupport.OnUi(Sub()
+                                 m.ssStatus.Refresh()
+                                 Application.DoEvents()
+                             End Sub)
+            Assert.StartsWith("Merge Items - ", TestSupport.OnUi(Function() m.Text))
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EffectiveDateMustBeInTheFiscalYearAndNotBeforeTheLastChange()
         ' A change dated 10/01/2026 after the PO's first change (08/15/2026).
         Dim h As StoreRow = DataStore.NewRow("po_change")
