@@ -451,6 +451,41 @@ Public Class PurchaseOrderTests
     End Sub
 
     <Fact>
+    Public Sub AssignPOsAsksAgainForAPONumberLeftEmptyWhereTheDistrictDoesNotNumber()
+        Dim options As StoreRow = DataStore.Find("po_options", "District", "01", "Year", "27")
+        Dim stepRow As StoreRow = DataStore.Find("route", "District", "01", "Year", "27", "PrNo", "000111", "Queue", "PURCH")
+        options("AutoNumber") = "N"
+        stepRow("Status") = "W"
+        WaitMainIdle()
+        TestSupport.BeginOnUi(Sub() Main.mnuAssignPOs.PerformClick())
+        Dim f As frmAssignMultiPO = TestSupport.WaitForForm(Of frmAssignMultiPO)()
+        Try
+            TestSupport.OnUi(Sub() f.tsbSearch.PerformClick())
+            Dim assigning As IAsyncResult = TestSupport.BeginOnUi(Sub()
+                                                                      For i As Integer = 0 To f.grdMain.RowCount - 1
+                                                                          f.grdMain.SetCellValue(0, i, CStr(f.grdMain.GetCellValue(1, i)).Trim = "000111")
+                                                                      Next
+                                                                      f.tsbAssignPO.PerformClick()
+                                                                  End Sub)
+            Dim ask As frmAssignPONum = TestSupport.WaitForForm(Of frmAssignPONum)()
+            ' The user enters the number box, leaves it empty and clicks OK: no number goes out.
+            TestSupport.BeginOnUi(Sub()
+                                      Invoke(ask, "txtPONumber_Validating", ask.txtPONumber, New System.ComponentModel.CancelEventArgs())
+                                      ask.btnOK.PerformClick()
+                                  End Sub)
+            Assert.Equal("A PO Number must be entered.", AnswerMessageBox())
+            TestSupport.OnUi(Sub() ask.btnCancel.PerformClick())
+            TestSupport.EndOnUi(assigning)
+            Assert.Equal("", DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", "27", "PrNo", "000111")("PoNo").Trim.Trim("0"c))
+            Assert.Null(POHeader("000000"))
+        Finally
+            options("AutoNumber") = "Y"
+            stepRow("Status") = "P"
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FormsToVendorFindsThePOsFormsAndOpensOne()
         WaitMainIdle()
         TestSupport.BeginOnUi(Sub() Main.mnuPOPDFSearch.PerformClick())
