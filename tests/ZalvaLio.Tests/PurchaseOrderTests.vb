@@ -425,6 +425,33 @@ Public Class PurchaseOrderTests
     End Sub
 
     <Fact>
+    Public Sub APONumberTypedWithASpaceIsAssignedZeroPadded()
+        Dim options As StoreRow = DataStore.Find("po_options", "District", "01", "Year", "27")
+        options("AutoNumber") = "N"
+        DataStore.Find("route", "District", "01", "Year", "27", "PrNo", "000103", "Queue", "BUDGET")("Status") = "A"
+        DataStore.Find("route", "District", "01", "Year", "27", "PrNo", "000103", "Queue", "PURCH")("Status") = "W"
+        Dim f As frmAssignPONote = Nothing
+        Try
+            WaitMainIdle()
+            TestSupport.OnUi(Sub() Invoke(Main, "RefreshQueue"))
+            CheckQueueRow("000103")
+            Dim assigning As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.mnuAssnPO.PerformClick())
+            f = TestSupport.WaitForForm(Of frmAssignPONote)()
+            TestSupport.BeginOnUi(Sub() f.tsbSave.PerformClick())
+            Dim ask As frmPONumber = TestSupport.WaitForForm(Of frmPONumber)()
+            TestSupport.OnUi(Sub()
+                                 ask.txtPONumber.Text = " 778"
+                                 ask.btnOK.PerformClick()
+                             End Sub)
+            TestSupport.EndOnUi(assigning)
+            Assert.Equal("000103", POHeader("000778")("PohxReqNo"))
+        Finally
+            options("AutoNumber") = "Y"
+            If f IsNot Nothing Then CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AssignPOsToSeveralRequisitionsListsThoseWaitingForAPOAndNumbersTheTickedOnes()
         WaitMainIdle()
         TestSupport.BeginOnUi(Sub() Main.mnuAssignPOs.PerformClick())
