@@ -461,6 +461,8 @@ Public Class frmChangeAccount
             leftCoord += size3.Width + 4
             .DrawString(Vend, _tslEmployee.Font, b2, leftCoord, (r.Height - size4.Height) / 2)
         End With
+        b.Dispose()
+        b2.Dispose()
     End Sub
 
     Private Sub DisplayStatus(msg As String)
