@@ -232,7 +232,9 @@ Partial Public Class frmChangeDelete
 							strCommentTest = New String("0"c, intNumChars)
 							Dim aSize As SizeF
 							Dim Width As Integer
-							aSize = txtDesc.CreateGraphics.MeasureString(strCommentTest, txtDesc.Font)
+							Using g As Graphics = txtDesc.CreateGraphics
+								aSize = g.MeasureString(strCommentTest, txtDesc.Font)
+							End Using
 							Width = CInt(Math.Ceiling(aSize.Width))
 							' Thresholds for size "1": under 50 adds 6, 50 to 58 adds 2, and 59 or
 							' more adds nothing.
@@ -260,7 +262,9 @@ Partial Public Class frmChangeDelete
 							strCommentTest = New String("0"c, intNumChars)
 							Dim aSize As SizeF
 							Dim Width As Integer
-							aSize = txtDesc.CreateGraphics.MeasureString(strCommentTest, txtDesc.Font)
+							Using g As Graphics = txtDesc.CreateGraphics
+								aSize = g.MeasureString(strCommentTest, txtDesc.Font)
+							End Using
 							Width = CInt(Math.Ceiling(aSize.Width))
 							If UserSecurityManager.USERSEC_PODESLEN.DescriptionLength < 50 Then
 								txtDesc.Width = Width + 15
@@ -277,7 +281,9 @@ Partial Public Class frmChangeDelete
 							strCommentTest = New String("0"c, intNumChars)
 							Dim aSize As SizeF
 							Dim Width As Integer
-							aSize = txtDesc.CreateGraphics.MeasureString(strCommentTest, txtDesc.Font)
+							Using g As Graphics = txtDesc.CreateGraphics
+								aSize = g.MeasureString(strCommentTest, txtDesc.Font)
+							End Using
 							Width = CInt(Math.Ceiling(aSize.Width))
 							txtDesc.Width = Width + 15
 							txtDesc.Location = New Point(txtDesc.Location.X, txtDesc.Location.Y + 30)
@@ -609,6 +615,8 @@ Partial Public Class frmChangeDelete
 			e.Graphics.DrawString(strTH1, _tslEmployee.Font, fSolidBrush, strLeft, (.ContentRectangle.Height - strVENNumberSize.Height) / 2.0!)
 
 		End With
+		aSolidBrush.Dispose()
+		fSolidBrush.Dispose()
 		' The caption and menu/toolbar order are reset on every repaint of the panel.
 		SetupFormCaption(Me, "Delete Item", UserDiNo & " - " & CurrentDistRecord.Name, "TELTANOR/OASIS")
 		Me.Controls.SetChildIndex(mnuMain, 5)
