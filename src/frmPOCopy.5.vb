@@ -369,6 +369,8 @@ Partial Public Class frmPOCopy
             xpos += sizePO.Width + 4.0F
             e.Graphics.DrawString(strVendor, .Font, myBrush2, xpos, (R.Height - sizeVen.Height) / 2)
         End With
+        myBrush.Dispose()
+        myBrush2.Dispose()
         SetupFormCaption(Me, _ScreenTitle, UserDiNo & " - " & CurrentDistRecord.Name, "TELTANOR/OASIS")
         Me.Controls.SetChildIndex(Me.mnuMain, 5)
         Me.Controls.SetChildIndex(Me.tsMain, 4)
