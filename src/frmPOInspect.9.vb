@@ -509,6 +509,8 @@ Partial Public Class frmPOInspect
             xpos += sizeReq.Width + 4.0F
             e.Graphics.DrawString(strVendor, .Font, myBrush2, xpos, (R.Height - sizeVen.Height) / 2)
         End With
+        myBrush.Dispose()
+        myBrush2.Dispose()
         SetupFormCaption(Me, "Purchase Order Encumbering", TELTANORClass.UserDiNo & " - " & CurrentDistRecord.Name, "TELTANOR/OASIS")
         Me.Controls.SetChildIndex(Me.mnuMain, 5)
         Me.Controls.SetChildIndex(Me.tsMain, 4)
