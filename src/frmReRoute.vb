@@ -731,6 +731,8 @@ Public Class frmReRoute
             Me.Text = strTitleText
 
         End With
+        backBrush.Dispose()
+        foreBrush.Dispose()
     End Sub
 
     ''' <summary>
