@@ -470,6 +470,8 @@ Public Class frmRefer
             e.Graphics.DrawString(strDisplayTextRight, _tslEmployee.Font, solidBrushFore, currentX, (rectContent.Height - sizeRight.Height) / 2)
 
         End With
+        solidBrushBack.Dispose()
+        solidBrushFore.Dispose()
 
         strText = "Refer Requisition"
         Me.Text = strText
@@ -852,6 +854,7 @@ Public Class frmRefer
         Loop
         'Enter the critcal section;
         _IsProcessing = True ''Signal the getData event that we are ready
+        _booUpdateSuccess = False
         '
         'Register Callback Handler
         '
