@@ -212,6 +212,7 @@ Public Class frmReqNotes
             CType(Owner, frmMain).ClearCheckForRow()
             If CType(Owner, frmMain).GridHasCheckedRow = False Then
                 Me.Close()
+                Exit Sub
             End If
             CType(Owner, frmMain).MoveToNextInGrid()
             setUpStatusStrips()
@@ -235,6 +236,7 @@ Public Class frmReqNotes
                         CType(Owner, frmMain).ClearCheckForRow()
                         If CType(Owner, frmMain).GridHasCheckedRow = False Then
                             Me.Close()
+                            Exit Sub
                         End If
                         CType(Owner, frmMain).MoveToNextInGrid()
                         setUpStatusStrips()
@@ -244,6 +246,8 @@ Public Class frmReqNotes
 
             Catch ex As Exception
 
+            Finally
+                _frmPONumber.Dispose()
             End Try
 
         End If
@@ -392,6 +396,8 @@ Public Class frmReqNotes
             curX += reqSize.Width + 5
             e.Graphics.DrawString(vendorString, _tslEmployee.Font, blackBrush, curX, (r.Height - vendorSize.Height) / 2)
         End With
+        blueBrush.Dispose()
+        blackBrush.Dispose()
 
         Dim message As String = "Approve Requisition"
 
@@ -595,6 +601,8 @@ Public Class frmReqNotes
             Application.DoEvents()
         Loop
         _IsProcessing = True
+        _booUpdateSuccess = False
+        _booEnterPONumber = False
 
         _SCB.Caching = MySocketCallBack.CACHING_MODE.NO_CACHING
         ' Buffered records are cleared and caching is turned off before the handlers are attached,
