@@ -173,6 +173,8 @@ Partial Public Class frmChangeHeader
             frm.ShowDialog(Me)
         Catch ex As Exception
 
+        Finally
+            frm.Dispose()
         End Try
     End Sub
 
