@@ -494,7 +494,7 @@ Partial Public Class frmPOCopy
                                     dt.Columns.Add("Group", Type.GetType("System.String"))
 
                                     Dim dc(0) As DataColumn
-                                    dc(0) = _dtShippingAddress.Columns("Group")
+                                    dc(0) = _dtRouting.Columns("Group")
                                     dt.PrimaryKey = dc
 
                                 Catch ex As Exception
