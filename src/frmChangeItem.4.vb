@@ -409,10 +409,10 @@ Partial Public Class frmChangeItem
 
         If cboSplit.SelectedValue.ToString() = "SP" Then
             Dim Count As Integer = 0
-            Dim dblSPTotal As Double = 0
+            Dim dblSPTotal As Decimal = 0
             For Count = 0 To grdMain.RowCount - 1
                 Try
-                    dblSPTotal = dblSPTotal + CDbl(grdMain.GetCellValue(GridMainCol.ExistingPercent, Count))
+                    dblSPTotal = dblSPTotal + CDec(grdMain.GetCellValue(GridMainCol.ExistingPercent, Count))
                 Catch ex As Exception
                     dblSPTotal = dblSPTotal + CDbl(0)
                 End Try
