@@ -523,6 +523,8 @@ Partial Public Class frmMain 'These functions were relocated to Partial Class
             System.Windows.Forms.Application.DoEvents()
         Loop
         modGlobal._IsProcessing = True
+        _booUpdateSuccess = False
+        _booEnterPONumber = False
 
         'Tell our callback to keep the populated property
         _SCB.Caching = MySocketCallBack.CACHING_MODE.NO_CACHING
