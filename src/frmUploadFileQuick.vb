@@ -835,6 +835,8 @@ EndImportFile:
 
         ' Clearing the flag releases the wait loop in UpdateAttachments. The handlers are removed
         ' first, so a late reply no longer reaches this form.
+        hadDBError = True
+        holdDBError = "The server did not respond."
         _IsProcessing = False
 
         Try
