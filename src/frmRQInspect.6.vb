@@ -437,6 +437,8 @@ Partial Public Class frmRQInspect
             _frmAssignPONum.ShowDialog(Me)
         Catch ex As Exception
 
+        Finally
+            _frmAssignPONum.Dispose()
         End Try
 
         If _booCancelled Then
