@@ -1085,6 +1085,7 @@ Partial Public Class frmMain
                 _frmPONumber = New frmPONumber
                 _booPONumEntered = False
                 _frmPONumber.ShowDialog(Me)
+                _frmPONumber.Dispose()
                 If _booPONumEntered Then GetReqApproval(_MySocketProxy)
             End If
             If Not _booUpdateSuccess Then Exit Do
