@@ -293,6 +293,8 @@ Public Class frmAssignPONote
                 End If
             Catch ex As Exception
 
+            Finally
+                _frmPONumber.Dispose()
             End Try
         End If
 
