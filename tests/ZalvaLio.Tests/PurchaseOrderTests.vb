@@ -395,7 +395,8 @@ Public Class PurchaseOrderTests
             Dim assigning As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.mnuAssnPO.PerformClick())
             f = TestSupport.WaitForForm(Of frmAssignPONote)()
             Dim saving As IAsyncResult = TestSupport.BeginOnUi(Sub() f.tsbSave.PerformClick())
-            ' The district does not number its POs: the number is asked for; one in use is refused.
+            ' The district does not number its POs: the number is asked for; one in use is refused, and one
+            ' typed with a space is taken trimmed and zero-padded.
             Dim ask As frmPONumber = TestSupport.WaitForForm(Of frmPONumber)()
             TestSupport.OnUi(Sub()
                                  ask.txtPONumber.Text = "501"
@@ -406,7 +407,7 @@ Public Class PurchaseOrderTests
             TestSupport.BeginOnUi(Sub() f.tsbSave.PerformClick())
             ask = TestSupport.WaitForForm(Of frmPONumber)()
             TestSupport.OnUi(Sub()
-                                 ask.txtPONumber.Text = "777"
+                                 ask.txtPONumber.Text = " 777"
                                  ask.btnOK.PerformClick()
                              End Sub)
             TestSupport.EndOnUi(assigning)
@@ -420,33 +421,6 @@ Public Class PurchaseOrderTests
         Finally
             options("AutoNumber") = "Y"
             If list IsNot Nothing Then CloseForm(list)
-            If f IsNot Nothing Then CloseForm(f)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub APONumberTypedWithASpaceIsAssignedZeroPadded()
-        Dim options As StoreRow = DataStore.Find("po_options", "District", "01", "Year", "27")
-        options("AutoNumber") = "N"
-        DataStore.Find("route", "District", "01", "Year", "27", "PrNo", "000103", "Queue", "BUDGET")("Status") = "A"
-        DataStore.Find("route", "District", "01", "Year", "27", "PrNo", "000103", "Queue", "PURCH")("Status") = "W"
-        Dim f As frmAssignPONote = Nothing
-        Try
-            WaitMainIdle()
-            TestSupport.OnUi(Sub() Invoke(Main, "RefreshQueue"))
-            CheckQueueRow("000103")
-            Dim assigning As IAsyncResult = TestSupport.BeginOnUi(Sub() Main.mnuAssnPO.PerformClick())
-            f = TestSupport.WaitForForm(Of frmAssignPONote)()
-            TestSupport.BeginOnUi(Sub() f.tsbSave.PerformClick())
-            Dim ask As frmPONumber = TestSupport.WaitForForm(Of frmPONumber)()
-            TestSupport.OnUi(Sub()
-                                 ask.txtPONumber.Text = " 778"
-                                 ask.btnOK.PerformClick()
-                             End Sub)
-            TestSupport.EndOnUi(assigning)
-            Assert.Equal("000103", POHeader("000778")("PohxReqNo"))
-        Finally
-            options("AutoNumber") = "Y"
             If f IsNot Nothing Then CloseForm(f)
         End Try
     End Sub
