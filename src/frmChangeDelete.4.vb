@@ -12,7 +12,7 @@ Partial Public Class frmChangeDelete
     ''' message. In SD mode it can also write the remainder into the last account row.
     ''' </summary>
     Private Function VerifyData() As Boolean
-        Dim dblAcctPercents As Decimal
+        Dim decAcctPercents As Decimal
         Dim decGrandTot As Decimal
         Dim decDollarTot As Decimal
         Dim intAcctCounter As Integer
@@ -110,17 +110,17 @@ Partial Public Class frmChangeDelete
 
         If cboSplit.SelectedValue.ToString = "SP" Then
             intAcctCounter = 0
-            dblAcctPercents = 0
+            decAcctPercents = 0
             For intAcctCounter = 0 To grdMain.RowCount - 1
                 Try
-                    dblAcctPercents += CDec(grdMain.GetCellValue(3, intAcctCounter))
+                    decAcctPercents += CDec(grdMain.GetCellValue(3, intAcctCounter))
                 Catch ex As Exception
-                    dblAcctPercents += 0
+                    decAcctPercents += 0
                 End Try
             Next intAcctCounter
             ' The sum is compared exactly, with no tolerance, and unreadable cells count as
             ' zero.
-            If dblAcctPercents <> 100 Then
+            If decAcctPercents <> 100 Then
                 MsgBox("The total Item Percentages must be equal to 100%.", MsgBoxStyle.OkOnly, "Delete Item")
                 VerifyData = False
                 Exit Function

@@ -102,19 +102,19 @@ Partial Public Class frmChangeDescription
         ' if split by percent, must equal 100%
         If cboSplit.SelectedValue.ToString = "SP" Then
             Dim i As Integer = 0
-            Dim dblTotalPercents As Decimal = 0.0
-            Dim dblPercent As Decimal = 0.0
+            Dim decTotalPercents As Decimal = 0.0
+            Dim decPercent As Decimal = 0.0
             ' Percent split: column 3 holds the percents. Unreadable cells count as zero. The sum
             ' is compared exactly against 100.0, so 25 + 75 passes.
             For i = 0 To grdMain.RowCount - 1
                 Try
-                    dblPercent = CDec(grdMain.GetCellValue(3, i))
-                    dblTotalPercents += dblPercent
+                    decPercent = CDec(grdMain.GetCellValue(3, i))
+                    decTotalPercents += decPercent
                 Catch ex As Exception
-                    dblTotalPercents += 0.0
+                    decTotalPercents += 0.0
                 End Try
             Next i
-            If 100.0 <> dblTotalPercents Then
+            If 100.0 <> decTotalPercents Then
                 MsgBox("The total Item Percentages must be equal to 100%.", MsgBoxStyle.OkOnly, "Change Description")
                 Return False
             End If

@@ -409,16 +409,16 @@ Partial Public Class frmChangeItem
 
         If cboSplit.SelectedValue.ToString() = "SP" Then
             Dim Count As Integer = 0
-            Dim dblSPTotal As Decimal = 0
+            Dim decSPTotal As Decimal = 0
             For Count = 0 To grdMain.RowCount - 1
                 Try
-                    dblSPTotal = dblSPTotal + CDec(grdMain.GetCellValue(GridMainCol.ExistingPercent, Count))
+                    decSPTotal = decSPTotal + CDec(grdMain.GetCellValue(GridMainCol.ExistingPercent, Count))
                 Catch ex As Exception
-                    dblSPTotal = dblSPTotal + CDbl(0)
+                    decSPTotal = decSPTotal + CDbl(0)
                 End Try
             Next Count
             ' The percents must sum to exactly 100. A blank or non-numeric cell counts as 0.
-            If dblSPTotal <> 100 Then
+            If decSPTotal <> 100 Then
                 MsgBox("The total Item Percentages must be equal to 100%.", MsgBoxStyle.OkOnly, "Edit Item")
                 Return False
             End If
