@@ -414,7 +414,7 @@ Partial Public Class frmChangeItem
                 Try
                     decSPTotal = decSPTotal + CDec(grdMain.GetCellValue(GridMainCol.ExistingPercent, Count))
                 Catch ex As Exception
-                    decSPTotal = decSPTotal + CDbl(0)
+                    decSPTotal = decSPTotal + 0
                 End Try
             Next Count
             ' The percents must sum to exactly 100. A blank or non-numeric cell counts as 0.
