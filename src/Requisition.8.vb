@@ -97,7 +97,7 @@ Partial Public Class Requisition
             End If
         End If
     End Sub
-    ' TTS#20190516003 - Check POREQNOTE line lengths when an older req is loaded
+    ' Check POREQNOTE line lengths when an older req is loaded
     Friend Sub CheckToSeeIfCommentsAreTooLong()
         ' Any error, such as a missing Description column, is swallowed so loading the requisition
         ' goes on.
@@ -604,7 +604,7 @@ Partial Public Class Requisition
         End Try
         _XDXRecord = NewAc
 
-        'TTS#5649 3/30/11 - renumber remaining items
+        '3/30/11 - renumber remaining items
         Dim itemComparer As New POReqItemComparer
         ' The rows below are remapped by old number in sorted order. That stays one-to-one only
         ' while new numbers never exceed old ones, that is, while the comparer sorts by ascending

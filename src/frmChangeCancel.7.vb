@@ -231,7 +231,7 @@ Partial Public Class frmChangeCancel
                     End If
                 End If
             Else
-                '07/23/2010 - Ticket 32474
+                '07/23/2010
                 'Be sure to check the remote site override element when checking on the validity
                 'of entered sites.
                 If Not _USERSEC_PXSITE.ValidSite(strSite) Then

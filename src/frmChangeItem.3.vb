@@ -523,7 +523,7 @@ Partial Public Class frmChangeItem
 
       End Try
 
-      'Q45004 Change: If difference between total amt and grid amt fix add to last line.
+      'If difference between total amt and grid amt fix add to last line.
       If Total <> AmountTotal Then
         Dim lastLineAmount As Decimal = CDec(grdMain.GetCellValue(2, Me.grdMain.RowCount - 1))
         lastLineAmount = lastLineAmount + (Total - AmountTotal)
