@@ -142,7 +142,7 @@ Partial Public Class Requisition
 
     End Sub
 
-    Friend Function IsUpdatable(ByVal AsDraft As Boolean) As Boolean 'TTS#5007 6/8/10
+    Friend Function IsUpdatable(ByVal AsDraft As Boolean) As Boolean '6/8/10
         ' Both flags are cleared first so a result from an earlier call cannot carry over; the
         ' answer depends only on what CheckToSeeIfReqUpdatable sets.
         _CanUpdate = False
@@ -155,7 +155,7 @@ Partial Public Class Requisition
         End If
     End Function
 
-    Protected Friend Function RebuildAccountsForPOCO() As String   '2.4.2.16     12/13/2006       TTS#1092
+    Protected Friend Function RebuildAccountsForPOCO() As String   '2.4.2.16     12/13/2006
 
 
 
@@ -191,7 +191,7 @@ Partial Public Class Requisition
     Protected Friend Function CopyRequisition(ByVal CopyFromDiffFY As Boolean) As String
 
         ' Set before any field is reset and never cleared in this method.
-        _MakingCopy = True '*2.4.1.17    2/23/2006     TTS#929
+        _MakingCopy = True '*2.4.1.17    2/23/2006
 
         Dim strVendor As String = "000000"
         Dim strVendorAddr As String = "00"
@@ -217,15 +217,15 @@ Partial Public Class Requisition
             .CreatedFromReqNo = _POReqHeader.PrNo   '*2.4.0.8     4/13/2005     2.4.0.8 
             .PrNo = "000000" 
             .PoNo = "000000"    '*2.4.0.8     4/13/2005     2.4.0.8
-            .AuditId = ""       '*2.4.0.6     10/15/2004    TTS#924
+            .AuditId = ""       '*2.4.0.6     10/15/2004
 
-            .AuditTime = 0      '*2.4.0.6     10/15/2004    TTS#924
+            .AuditTime = 0      '*2.4.0.6     10/15/2004
             .DateAdded = ZERO_DATE     '*2.4.1.17
 
             .DateChged = ZERO_DATE     '*2.4.1.17
             .DatePrinted = ZERO_DATE     '*2.4.1.17
 
-            .OrigPrintDate = ZERO_DATE        'TTS#5654 4/6/11
+            .OrigPrintDate = ZERO_DATE        '4/6/11
             .RemoteReqStatus = ""     '*2.4.0.8     4/13/2005     2.4.0.8
             .FinApprovedFlag = "Y"    '*2.4.0.8     4/13/2005     2.4.0.8 
             .HoldBudFlag = ""         '*2.4.0.16    4/29/2005     2.4.0.16
@@ -233,21 +233,21 @@ Partial Public Class Requisition
             .HoldBoardFlag = ""       '*2.4.0.16    4/29/2005     2.4.0.16
             ' Copies start unreleased. Only non-remote users with a preset approval flag get that
             ' flag instead.
-            .ReleasedFlag = "N"       '*2.4.1.17    2/23/2006     TTS#929
-            If Not _USERSEC_GUIPURCH.RemoteEntryUser Then  '*2.4.1.17    2/23/2006     TTS#929
-                If _USERSEC_PXENCM.PresetApprovalFlag.Trim <> "" Then   '*2.4.1.17    2/23/2006     TTS#929
+            .ReleasedFlag = "N"       '*2.4.1.17    2/23/2006
+            If Not _USERSEC_GUIPURCH.RemoteEntryUser Then  '*2.4.1.17    2/23/2006
+                If _USERSEC_PXENCM.PresetApprovalFlag.Trim <> "" Then   '*2.4.1.17    2/23/2006
                     Try
-                        .ReleasedFlag = _USERSEC_PXENCM.PresetApprovalFlag.Trim   '*2.4.1.17    2/23/2006     TTS#929
+                        .ReleasedFlag = _USERSEC_PXENCM.PresetApprovalFlag.Trim   '*2.4.1.17    2/23/2006
                     Catch ex As Exception
 
                     End Try
                 End If
-            End If          'TTS#5981 8/18/11
+            End If          '8/18/11
 
-            .RemoteAdminAppFlag = ""  '*2.4.2.16     12/19/2006    TTS#984
-            .CoNo = "00"              '*2.4.2.17     12/19/2006    TTS#1164
-            .PrintCount = "00"        '*2.4.2.17     12/19/2006    TTS#1164
-            .VeCoNo = "000"           '*2.4.2.17     12/19/2006    TTS#1164
+            .RemoteAdminAppFlag = ""  '*2.4.2.16     12/19/2006
+            .CoNo = "00"              '*2.4.2.17     12/19/2006
+            .PrintCount = "00"        '*2.4.2.17     12/19/2006
+            .VeCoNo = "000"           '*2.4.2.17     12/19/2006
 
             ' Remote users keep the chosen vendor on the requisition header. Other users get it
             ' zeroed here and written to the purchase order header further down.
@@ -271,12 +271,12 @@ Partial Public Class Requisition
             ' A copy across fiscal years moves every year field to the user's year. Later blocks
             ' reuse PrRefYear, so this must run first.
             If CopyFromDiffFY Then
-                .PrRefYear = TELTANORClass.UserYear   '*2.4.2.17     12/26/2006    TTS#1164
-                .PoRefYear = TELTANORClass.UserYear   '*2.4.2.17     12/26/2006    TTS#1164
-                .YrNo = TELTANORClass.UserYear        '*2.4.2.17     12/26/2006    TTS#1164
+                .PrRefYear = TELTANORClass.UserYear   '*2.4.2.17     12/26/2006
+                .PoRefYear = TELTANORClass.UserYear   '*2.4.2.17     12/26/2006
+                .YrNo = TELTANORClass.UserYear        '*2.4.2.17     12/26/2006
             End If
-            .WarehouseNo = "00"           '*2.4.1.17    2/23/2006     TTS#929
-            .SoNo = "000000"              '*2.4.1.17    2/23/2006     TTS#929
+            .WarehouseNo = "00"           '*2.4.1.17    2/23/2006
+            .SoNo = "000000"              '*2.4.1.17    2/23/2006
 
             If _USERSEC_PXENCD.PresetBuyerOnCopy = True Then
                 .BuyerCode = _USERSEC_PXENCM.PresetBuyerCode
@@ -296,7 +296,7 @@ Partial Public Class Requisition
                 .GlplNo = _POReqHeader.PrNo
                 .GlplGroup = ""
                 If CopyFromDiffFY Then
-                    .GlplRefYear = TELTANORClass.UserYear   '*2.4.2.17     12/26/2006    TTS#1164
+                    .GlplRefYear = TELTANORClass.UserYear   '*2.4.2.17     12/26/2006
                 End If
             End With
         End If
@@ -304,7 +304,7 @@ Partial Public Class Requisition
         If Not IsNothing(_ReqMessRecord) Then
             If CopyFromDiffFY Then
                 For i As Integer = 0 To UBound(_ReqMessRecord)
-                    _ReqMessRecord(i).RefYear = TELTANORClass.UserYear   '*2.4.2.17     12/26/2006    TTS#1164
+                    _ReqMessRecord(i).RefYear = TELTANORClass.UserYear   '*2.4.2.17     12/26/2006
                 Next
             End If
         End If
@@ -324,8 +324,8 @@ Partial Public Class Requisition
                         Ncard = Ncard + 1
                         ReDim Preserve NewCard(Ncard)
                         If CopyFromDiffFY Then
-                            _RQERecord(i).RqeYear = TELTANORClass.UserYear   '*2.4.2.17     12/26/2006    TTS#1164
-                            _RQERecord(i).RqeYrNo = TELTANORClass.UserYear   '*2.4.2.17     12/26/2006    TTS#1164
+                            _RQERecord(i).RqeYear = TELTANORClass.UserYear   '*2.4.2.17     12/26/2006
+                            _RQERecord(i).RqeYrNo = TELTANORClass.UserYear   '*2.4.2.17     12/26/2006
                         End If
                         NewCard(Ncard) = _RQERecord(i)
                     End If
@@ -340,11 +340,11 @@ Partial Public Class Requisition
                         Dim NewCard As New D_REQ_ENC("Initialize")
                         With NewCard
                             .RqeDist = _POReqHeader.RefDist   '*2.4.0.8     4/13/2005     2.4.0.8
-                            .RqeYear = _POReqHeader.PrRefYear  '*2.4.2.17     12/26/2006    TTS#1164
+                            .RqeYear = _POReqHeader.PrRefYear  '*2.4.2.17     12/26/2006
                             .RqeNo = _POReqHeader.PrNo        '*2.4.0.8     4/13/2005     2.4.0.8
                             .RqeDiNo = _POReqHeader.RefDist   '*2.4.0.8     4/13/2005     2.4.0.8
-                            .RqeYrNo = _POReqHeader.PrRefYear  '*2.4.2.17     12/26/2006    TTS#1164
-                            .RqeDate = ZERO_DATE       '*2.4.1.17    TTS#929
+                            .RqeYrNo = _POReqHeader.PrRefYear  '*2.4.2.17     12/26/2006
+                            .RqeDate = ZERO_DATE       '*2.4.1.17
                             .RqeAcctclass = _PODRecord(i).PodxAtAcctclass
                             .RqeDesc = ""    '*2.4.0.8     4/13/2005     2.4.0.8
                             .RqeAmount = _PODRecord(i).PodxAtAmt
@@ -366,12 +366,12 @@ Partial Public Class Requisition
                 With _POHeaderRec
 
                     If CopyFromDiffFY Then
-                        .PohxYear = TELTANORClass.UserYear     '*2.4.2.17     12/26/2006    TTS#1164
+                        .PohxYear = TELTANORClass.UserYear     '*2.4.2.17     12/26/2006
                     End If
                     If _USERSEC_GUIPURCH.RemoteEntryUser Then
                         .PohxApprovedFlag = ""        '*2.4.0.8     4/13/2005     2.4.0.8
-                    ElseIf _USERSEC_PXENCM.PresetApprovalFlag.Trim <> "" Then  '*2.4.1.17    2/23/2006     TTS#929
-                        .PohxApprovedFlag = _USERSEC_PXENCM.PresetApprovalFlag  '*2.4.1.17    2/23/2006     TTS#929
+                    ElseIf _USERSEC_PXENCM.PresetApprovalFlag.Trim <> "" Then  '*2.4.1.17    2/23/2006
+                        .PohxApprovedFlag = _USERSEC_PXENCM.PresetApprovalFlag  '*2.4.1.17    2/23/2006
                     ElseIf _USERSEC_GUIPURCH.ForcePOApproval Then     '*2.4.0.8     4/13/2005     2.4.0.8
                         .PohxApprovedFlag = "Y"       '*2.4.0.8     4/13/2005     2.4.0.8
                     Else                              '*2.4.0.8     4/13/2005     2.4.0.8
@@ -379,42 +379,42 @@ Partial Public Class Requisition
                     End If
                     ' Checked after the other rules so it overrides a preset flag and
                     ' ForcePOApproval alike.
-                    If _USERSEC_GUIPURCH.ForcePOApprovalToNo Then '*2.4.2.17     12/26/2006    TTS#1164
+                    If _USERSEC_GUIPURCH.ForcePOApprovalToNo Then '*2.4.2.17     12/26/2006
                         .PohxApprovedFlag = "N"       '*2.4.0.8     4/13/2005     2.4.0.8
                     End If
-                    .PohxDatePaid = ZERO_DATE      '*2.4.1.17    2/23/2006     TTS#929
-                    .PohxAuditDate = ZERO_DATE     '*2.4.1.17    2/23/2006     TTS#929
-                    .PohxAuditId = ""              '*2.4.1.17    2/23/2006     TTS#929
+                    .PohxDatePaid = ZERO_DATE      '*2.4.1.17    2/23/2006
+                    .PohxAuditDate = ZERO_DATE     '*2.4.1.17    2/23/2006
+                    .PohxAuditId = ""              '*2.4.1.17    2/23/2006
                     .PohxAuditTime = 0
-                    .PohxDate = GetDefaultDate()   '*2.4.2.17     12/26/2006    TTS#1164
+                    .PohxDate = GetDefaultDate()   '*2.4.2.17     12/26/2006
                 End With
             Else
                 Dim NewPH As New PO_HEADER("Initialize")
                 With NewPH
                     .PohxDist = _POReqHeader.RefDist      '*2.4.0.8     4/13/2005     2.4.0.8
-                    .PohxYear = _POReqHeader.PrRefYear    '*2.4.2.17     12/26/2006    TTS#1164
+                    .PohxYear = _POReqHeader.PrRefYear    '*2.4.2.17     12/26/2006
                     .PohxNo = _POReqHeader.PoNo           '*2.4.0.8     4/13/2005     2.4.0.8
                     .PohxDateEnt = Now
-                    .PohxDatePaid = ZERO_DATE      '*2.4.1.17    2/23/2006     TTS#929
-                    .PohxDate = GetDefaultDate()   '*2.4.2.17     12/26/2006    TTS#1164
+                    .PohxDatePaid = ZERO_DATE      '*2.4.1.17    2/23/2006
+                    .PohxDate = GetDefaultDate()   '*2.4.2.17     12/26/2006
                     .PohxVeNo = ""                 '*2.4.0.8     4/13/2005     2.4.0.8  '2.4.2.20    
                     If _USERSEC_GUIPURCH.RemoteEntryUser Then
                         .PohxApprovedFlag = ""     '*2.4.0.8     4/13/2005     2.4.0.8
                     ElseIf _USERSEC_PXENCM.PresetApprovalFlag.Trim <> "" Then
-                        .PohxApprovedFlag = _USERSEC_PXENCM.PresetApprovalFlag  '*2.4.1.17    2/23/2006     TTS#929
+                        .PohxApprovedFlag = _USERSEC_PXENCM.PresetApprovalFlag  '*2.4.1.17    2/23/2006
                     ElseIf _USERSEC_GUIPURCH.ForcePOApproval Then '*2.4.0.8     4/13/2005     2.4.0.8
                         .PohxApprovedFlag = "Y"        '*2.4.0.8     4/13/2005     2.4.0.8
                     Else 
                         .PohxApprovedFlag = "N"        '*2.4.0.8     4/13/2005     2.4.0.8
                     End If
-                    If _USERSEC_GUIPURCH.ForcePOApprovalToNo Then '*2.4.2.17     12/26/2006    TTS#1164
+                    If _USERSEC_GUIPURCH.ForcePOApprovalToNo Then '*2.4.2.17     12/26/2006
                         .PohxApprovedFlag = "N"        '*2.4.0.8     4/13/2005     2.4.0.8
                     End If
                     .PohxEcommerceFlag = ""         '0.0.0.756     2/8/2016
                     .PohxDesc = ""
                     .PohxReqNo = "000000"          '*2.4.0.8     4/13/2005     2.4.0.8
-                    .PohxVeAddrNo = ""              '*2.4.1.17    2/23/2006     TTS#929  '2.4.2.20    
-                    .PohxType = ""                 '*2.4.2.17     12/26/2006    TTS#1164
+                    .PohxVeAddrNo = ""              '*2.4.1.17    2/23/2006  '2.4.2.20    
+                    .PohxType = ""                 '*2.4.2.17     12/26/2006
                 End With
                 _POHeaderRec = NewPH
                 If Not IsNothing(_RQERecord) Then
@@ -427,8 +427,8 @@ Partial Public Class Requisition
                             .PodxAtLine = (i + 1).ToString.PadLeft(4, "0"c)
                             .PodxAtAcctclass = _RQERecord(i).RqeAcctclass
                             .PodxAtAmt = _RQERecord(i).RqeAmount
-                            .PodxAtStat = ""                          '*2.4.1.17    2/23/2006     TTS#929
-                            .PodxAtOvTrans = ""                       '*2.4.1.17    2/23/2006     TTS#929
+                            .PodxAtStat = ""                          '*2.4.1.17    2/23/2006
+                            .PodxAtOvTrans = ""                       '*2.4.1.17    2/23/2006
                         End With
                         ReDim Preserve _PODRecord(i)
                         _PODRecord(i) = NewACC
@@ -444,7 +444,7 @@ Partial Public Class Requisition
             _POHeaderRec.PohxVeAddrNo = strVendorAddr     '2.4.2.11
 
             _RQERecord = Nothing  '*2.4.0.8     4/13/2005     2.4.0.8
-        End If 'TTS#3803 7/28/2008
+        End If '7/28/2008
         '2.4.0.8 8/28/2002 - Removed delete flag records (and their attachments)
         Try
             If Not IsNothing(_DLXRecord) Then
@@ -466,25 +466,25 @@ Partial Public Class Requisition
                 For i As Integer = 0 To UBound(_XDXRecord)
                     ' Runs after deleted items are removed, so only surviving rows are touched.
                     ' The year comes from PrRefYear, which already holds the user's year.
-                    _XDXRecord(i).RefYear = _POReqHeader.PrRefYear   '*2.4.2.17     12/26/2006    TTS#1164                                
+                    _XDXRecord(i).RefYear = _POReqHeader.PrRefYear   '*2.4.2.17     12/26/2006                                
                 Next
             End If
 
             If Not IsNothing(_XDXPRecord) Then
                 For i As Integer = 0 To UBound(_XDXPRecord)
-                    _XDXPRecord(i).RefYear = _POReqHeader.PrRefYear   '*2.4.2.17     12/26/2006    TTS#1164                                
+                    _XDXPRecord(i).RefYear = _POReqHeader.PrRefYear   '*2.4.2.17     12/26/2006                                
                 Next
             End If
 
             If Not IsNothing(_DLXRecord) Then
                 For i As Integer = 0 To UBound(_DLXRecord)
-                    _DLXRecord(i).RefYear = _POReqHeader.PrRefYear   '*2.4.2.17     12/26/2006    TTS#1164                                
+                    _DLXRecord(i).RefYear = _POReqHeader.PrRefYear   '*2.4.2.17     12/26/2006                                
                 Next
             End If
 
             If Not IsNothing(_IDXRecord) Then
                 For i As Integer = 0 To UBound(_IDXRecord)
-                    _IDXRecord(i).RefYear = _POReqHeader.PrRefYear   '*2.4.2.17     12/26/2006    TTS#1164                                
+                    _IDXRecord(i).RefYear = _POReqHeader.PrRefYear   '*2.4.2.17     12/26/2006                                
                 Next
             End If
 

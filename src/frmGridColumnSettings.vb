@@ -67,8 +67,8 @@ Friend Class frmGridColumnSettings
         chkAT.Checked = QueueATColumn
         chkQueueName.Checked = QueueNameColumn
         chkSpecialNotes.Checked = QueueSpecNotesColumn
-        chkDateQueued.Checked = QueueDateQueuedColumn    'MMR-1089
-        chkPOType.Checked = QueuePOTypeColumn    'MMR-1189
+        chkDateQueued.Checked = QueueDateQueuedColumn
+        chkPOType.Checked = QueuePOTypeColumn
     End Sub
 
     Private Function SaveData() As Boolean
@@ -89,8 +89,8 @@ Friend Class frmGridColumnSettings
         QueueATColumn = chkAT.Checked
         QueueNameColumn = chkQueueName.Checked
         QueueSpecNotesColumn = chkSpecialNotes.Checked
-        QueueDateQueuedColumn = chkDateQueued.Checked    'MMR-1089
-        QueuePOTypeColumn = chkPOType.Checked   'MMR-1189
+        QueueDateQueuedColumn = chkDateQueued.Checked
+        QueuePOTypeColumn = chkPOType.Checked
         Return True
     End Function
 
