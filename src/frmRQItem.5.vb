@@ -340,20 +340,20 @@ Partial Public Class frmRQItem
         If cboSplit.SelectedValue.ToString = "SP" Then
             'check the total percentages
             Dim lCounter As Int32 = 0
-            Dim dblPercent As Decimal = 0
+            Dim decPercent As Decimal = 0
 
             For lCounter = 0 To grdMain.RowCount - 1
 
                 Try
-                    dblPercent = dblPercent + CDec(grdMain.GetCellValue(3, (lCounter)))
+                    decPercent = decPercent + CDec(grdMain.GetCellValue(3, (lCounter)))
                 Catch ex As Exception
-                    dblPercent = dblPercent + 0
+                    decPercent = decPercent + 0
                 End Try
 
             Next
 
             ' The percentages must add up to exactly 100, and unreadable cells count as 0.
-            If dblPercent <> 100 Then
+            If decPercent <> 100 Then
                 MsgBox("The total Item Percentages must be equal to 100%.", MsgBoxStyle.OkOnly, "Requisition Entry")
                 Return False
 
