@@ -862,7 +862,7 @@ Public Class ChangeOrderTests
                                  addresses.CurrentCell = addresses.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "02").Cells(0)
                                  Invoke(lookup, "ChooseCurrent")
                              End Sub)
-            TestSupport.WaitUntil(Function() h.txtVendor.Text = "000101" AndAlso CStr(h.cboAddressNum.Text).StartsWith("02"), "the header shows the vendor and address chosen")
+            TestSupport.WaitUntil(Function() h.txtVendor.Text = "000101" AndAlso h.cboAddressNum.Text.StartsWith("02"), "the header shows the vendor and address chosen")
             Shot("vendorlookup")
         Finally
             CloseAll()

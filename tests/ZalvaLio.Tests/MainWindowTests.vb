@@ -72,8 +72,8 @@ Public Class MainWindowTests
         Dim setCriteria = Sub(reqFrom As String, reqTo As String)
                               TestSupport.OnUi(Sub()
                                                    Main.tsbRequisition.PerformClick()
-                                                   CType(Main.TeltanorRequisitionLayout1.Controls.Find("txtReqFrom", True)(0), Control).Text = reqFrom
-                                                   CType(Main.TeltanorRequisitionLayout1.Controls.Find("txtReqTo", True)(0), Control).Text = reqTo
+                                                   Main.TeltanorRequisitionLayout1.Controls.Find("txtReqFrom", True)(0).Text = reqFrom
+                                                   Main.TeltanorRequisitionLayout1.Controls.Find("txtReqTo", True)(0).Text = reqTo
                                                    Main.tsbSearch.PerformClick()
                                                End Sub)
                           End Sub
