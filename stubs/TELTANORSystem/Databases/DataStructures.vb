@@ -1,5 +1,5 @@
 ' Stands in for the framework's small data structures in TELTANORSystem.ConstantsAndStructures.
-' TELTANORDataStructures (a namespace that the net helper's ServerTaskInfo/ServerCommandInfo share):
+' TELTANORDataStructures (a namespace that ServerTaskInfo and ServerCommandInfo in Net/ServerInfo.vb share):
 ' the phone number pieces that modGlobal.StringToPhoneInfo fills.
 
 Namespace TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures
