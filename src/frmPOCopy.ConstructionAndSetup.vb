@@ -820,7 +820,7 @@ Partial Public Class frmPOCopy
 
 #Region "Server requests"
     ' Each request below waits for the shared _IsProcessing flag, registers ProcessDatabaseReturn
-    ' and HandleTimeout on EntryPoint._SCB, sends and then waits until the reply handler (frmPOCopy.4.vb)
+    ' and HandleTimeout on EntryPoint._SCB, sends and then waits until the reply handler (frmPOCopy.ServerReplies.vb)
     ' or the timeout clears the flag again.
 
     ''' <summary>
