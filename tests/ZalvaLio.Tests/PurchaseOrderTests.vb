@@ -98,6 +98,14 @@ Public Class PurchaseOrderTests
         Return DataStore.Find("account", "District", "01", "Year", "27", "Account", account).Dec("Encumbered")
     End Function
 
+    ''' <summary>In Assign POs, ticks the requisition's row only and assigns (on the UI thread).</summary>
+    Private Sub AssignOnly(ByVal f As frmAssignMultiPO, ByVal prNo As String)
+        For i As Integer = 0 To f.grdMain.RowCount - 1
+            f.grdMain.SetCellValue(0, i, CStr(f.grdMain.GetCellValue(1, i)).Trim = prNo)
+        Next
+        f.tsbAssignPO.PerformClick()
+    End Sub
+
     ''' <summary>Checks the queue row of the requisition (and clears the others) and makes it current.</summary>
     Private Sub CheckQueueRow(ByVal prNo As String)
         WaitMainIdle()
@@ -435,12 +443,7 @@ Public Class PurchaseOrderTests
             Dim reqs As List(Of String) = TestSupport.OnUi(Function() Enumerable.Range(0, f.grdMain.RowCount).Select(Function(i) CStr(f.grdMain.GetCellValue(1, i)).Trim).ToList)
             Assert.Contains("000102", reqs)
             Assert.DoesNotContain("000104", reqs)
-            TestSupport.OnUi(Sub()
-                                 For i As Integer = 0 To f.grdMain.RowCount - 1
-                                     f.grdMain.SetCellValue(0, i, CStr(f.grdMain.GetCellValue(1, i)).Trim = "000102")
-                                 Next
-                                 f.tsbAssignPO.PerformClick()
-                             End Sub)
+            TestSupport.OnUi(Sub() AssignOnly(f, "000102"))
             WaitIdle(f)
             Dim poNo As String = DataStore.Find("po_req_header", "RefDist", "01", "PrRefYear", "27", "PrNo", "000102")("PoNo").Trim
             Assert.NotEqual("", poNo)
@@ -462,12 +465,7 @@ Public Class PurchaseOrderTests
         Dim f As frmAssignMultiPO = TestSupport.WaitForForm(Of frmAssignMultiPO)()
         Try
             TestSupport.OnUi(Sub() f.tsbSearch.PerformClick())
-            Dim assigning As IAsyncResult = TestSupport.BeginOnUi(Sub()
-                                                                      For i As Integer = 0 To f.grdMain.RowCount - 1
-                                                                          f.grdMain.SetCellValue(0, i, CStr(f.grdMain.GetCellValue(1, i)).Trim = "000111")
-                                                                      Next
-                                                                      f.tsbAssignPO.PerformClick()
-                                                                  End Sub)
+            Dim assigning As IAsyncResult = TestSupport.BeginOnUi(Sub() AssignOnly(f, "000111"))
             Dim ask As frmAssignPONum = TestSupport.WaitForForm(Of frmAssignPONum)()
             ' The user enters the number box, leaves it empty and clicks OK: no number goes out.
             TestSupport.BeginOnUi(Sub()
