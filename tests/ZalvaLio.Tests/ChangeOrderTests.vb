@@ -50,7 +50,7 @@ Public Class ChangeOrderTests
                                   f.ShowDialog(_Program.MainForm)
                               End Sub)
         Dim form As frmChangeOrder = WaitForForm(Of frmChangeOrder)()
-        WaitLoaded(form)
+        TestSupport.WaitLoaded(form)
         TestSupport.WaitUntil(Function() form.txtPONumber.Text.Trim = poNo, "frmChangeOrder shows PO " & poNo)
         Return form
     End Function
@@ -59,22 +59,9 @@ Public Class ChangeOrderTests
     Private Function OpenDialog(Of TForm As Form)(ByVal item As ToolStripItem) As TForm
         TestSupport.BeginOnUi(Sub() item.PerformClick())
         Dim d As TForm = WaitForForm(Of TForm)()
-        WaitLoaded(d)
+        TestSupport.WaitLoaded(d)
         Return d
     End Function
-
-    ' Waits until the form's Load and Shown have run (Mono's Form.shown_raised) and the form is
-    ' enabled again (the forms disable themselves while they fill their fields): the form is open
-    ' once its server calls, made in nested message loops, are all done.
-    Private Sub WaitLoaded(ByVal f As Form)
-        Dim shown As FieldInfo = GetType(Form).GetField("shown_raised", BindingFlags.Instance Or BindingFlags.NonPublic)
-        TestSupport.WaitUntil(Function() (shown Is Nothing OrElse CBool(shown.GetValue(f))) AndAlso f.Enabled AndAlso Not modGlobal._IsProcessing,
-                              "the " & f.GetType.Name & " is loaded")
-        ' Then the messages queued behind Load and Shown: a call queued after them has run.
-        Dim reached As Boolean = False
-        TestSupport.OnUi(Sub() f.BeginInvoke(New Action(Sub() reached = True)))
-        TestSupport.WaitUntil(Function() reached AndAlso f.Enabled AndAlso Not modGlobal._IsProcessing, "the " & f.GetType.Name & " is loaded")
-    End Sub
 
     ''' <summary>Starts the action on the UI thread and, when it shows a message box, answers it with the button; returns the message ("" when none came).</summary>
     Private Function Answer(ByVal action As Action, ByVal button As String) As String
@@ -217,7 +204,7 @@ Public Class ChangeOrderTests
             Dim oldQty As Decimal = DataStore.Find("po_req_item", "RefDist", "01", "RefYear", "27", "PrNo", "000106", "LineNo", "0001").Dec("Quantity")
             TestSupport.BeginOnUi(Sub() p.tsbChangeOrder.PerformClick())
             Dim f As frmChangeOrder = WaitForForm(Of frmChangeOrder)()
-            WaitLoaded(f)
+            TestSupport.WaitLoaded(f)
             ' The change-order information (02/01) and history (02/02) of the PO.
             Assert.Equal(po("PohxVeNo").Trim, TestSupport.OnUi(Function() f.txtVendor.Text.Trim))
             Assert.Equal(before, Decimal.Parse(TestSupport.OnUi(Function() f.txtPOTotal.Text), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture))

@@ -104,6 +104,7 @@ Public Class RequisitionTests
                          End Sub)
         showing = TestSupport.BeginOnUi(Sub() Main.tsbInspect.PerformClick())
         Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
+        TestSupport.WaitLoaded(form)
         TestSupport.WaitUntil(Function() form.txtReqNum.Text.Trim = prNo AndAlso Not modGlobal._IsProcessing AndAlso form.Enabled,
                               "the inspect form shows requisition " & prNo)
         Return form
@@ -121,6 +122,7 @@ Public Class RequisitionTests
     Private Function OpenAddForm(ByRef adding As IAsyncResult) As frmRQInspect
         adding = TestSupport.BeginOnUi(Sub() Main.tsbAdd.PerformClick())
         Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
+        TestSupport.WaitLoaded(form)
         TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*" AndAlso
                                   Field(Of Requisition)(form, "CurrentReq").BugetCheckingInitized, "the add form is ready")
         Return form
@@ -185,6 +187,7 @@ Public Class RequisitionTests
         TestSupport.FindRequisitions(Main, prNo, prNo)
         showing = TestSupport.BeginOnUi(Sub() Invoke(Main, "InspectReq", " "))
         Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
+        TestSupport.WaitLoaded(form)
         TestSupport.WaitUntil(Function() form.txtReqNum.Text.Trim = prNo AndAlso Not modGlobal._IsProcessing AndAlso form.Enabled,
                               "the inspect form shows requisition " & prNo)
         Return form
@@ -203,6 +206,7 @@ Public Class RequisitionTests
                          End Sub)
         TestSupport.BeginOnUi(Sub() copy.tsbReturn.PerformClick())
         Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
+        TestSupport.WaitLoaded(form)
         TestSupport.WaitUntil(Function() form.Enabled AndAlso Not modGlobal._IsProcessing AndAlso form.txtReqNum.Text = "*New*", "the add form shows the copy")
         Return form
     End Function
@@ -351,6 +355,7 @@ Public Class RequisitionTests
         Assert.True(found.Count >= 3, String.Join(",", found))
         Dim showing As IAsyncResult = TestSupport.BeginOnUi(Sub() Invoke(Main, "InspectReq", " "))
         Dim form As frmRQInspect = TestSupport.WaitForForm(Of frmRQInspect)()
+        TestSupport.WaitLoaded(form)
         Dim shows = Sub(button As ToolStripButton, prNo As String)
                         If button IsNot Nothing Then TestSupport.OnUi(Sub() button.PerformClick())
                         TestSupport.WaitUntil(Function() form.txtReqNum.Text.Trim = prNo AndAlso Not modGlobal._IsProcessing AndAlso form.Enabled,

@@ -283,6 +283,21 @@ Public Module TestSupport
         Loop
     End Sub
 
+    ''' <summary>
+    ''' On the test thread: waits until the form's Load and Shown have run (Mono's Form.shown_raised) and the
+    ''' form is enabled again (the forms disable themselves while they fill their fields): the form is open
+    ''' once its server calls, made in nested message loops, are all done, and a test acts no earlier.
+    ''' </summary>
+    Public Sub WaitLoaded(ByVal f As Form)
+        Dim shown As FieldInfo = GetType(Form).GetField("shown_raised", BindingFlags.Instance Or BindingFlags.NonPublic)
+        WaitUntil(Function() (shown Is Nothing OrElse CBool(shown.GetValue(f))) AndAlso f.Enabled AndAlso Not modGlobal._IsProcessing,
+                  "the " & f.GetType.Name & " is loaded")
+        ' Then the messages queued behind Load and Shown: a call queued after them has run.
+        Dim reached As Boolean = False
+        OnUi(Sub() f.BeginInvoke(New Action(Sub() reached = True)))
+        WaitUntil(Function() reached AndAlso f.Enabled AndAlso Not modGlobal._IsProcessing, "the " & f.GetType.Name & " is loaded")
+    End Sub
+
     ''' <summary>On the test thread: waits until a form of the type is open and returns it.</summary>
     Public Function WaitForForm(Of TForm As Form)(Optional ByVal timeoutMs As Integer = DefaultTimeoutMs) As TForm
         Dim found As TForm = Nothing
