@@ -18,7 +18,8 @@
 '   PROSET, ...) or "*" for any; App:="QHRE" narrows it to one Task_App. A handler for the exact
 '   module wins over "*". AllowMultiple, so one method can serve several commands. Nothing else is to
 '   be edited: the core finds the handlers by reflection on first use. (Tests can also add one at
-'   run time: AppServer.Register(module, command, option, handler) wins over the marked methods.)
+'   run time: AppServer.Register(module, command, option, handler) wins over the marked methods; a
+'   handler of Nothing leaves the command unanswered.)
 ' - Most commands answer 01 start, 02 data..., 03 end (or 01, 04 error text); a few callers act on
 '   the first message only and need one message with status 00 (e.g. 36/01: reply.Message("00", ...)).
 '   Read the caller's handler before choosing the shape.
@@ -304,11 +305,16 @@ Namespace TELTANORSystem.AppServer
             End Try
         End Sub
 
-        ''' <summary>Adds a handler at run time (tests); it is preferred to the marked methods for its command.</summary>
+        ''' <summary>
+        ''' Adds a handler at run time (tests); it is preferred to the marked methods for its command.
+        ''' A handler of Nothing leaves the command unanswered, so the caller sees a timeout.
+        ''' </summary>
         Public Shared Sub Register(ByVal taskModule As String, ByVal command As String, ByVal cmdOption As String, ByVal handler As Action(Of ServerRequest, ServerReply))
+            Dim method As HandlerMethod = Nothing
+            If handler IsNot Nothing Then method = Sub(r, p) handler(r, p)
             SyncLock _Lock
                 _Registered.Insert(0, New HandlerEntry With {.Attr = New ServerCommandAttribute(taskModule, command, cmdOption),
-                                   .Name = "registered " & command & "/" & cmdOption, .Method = Sub(r, p) handler(r, p)})
+                                   .Name = "registered " & command & "/" & cmdOption, .Method = method})
             End SyncLock
         End Sub
 
@@ -366,7 +372,7 @@ Namespace TELTANORSystem.AppServer
             SyncLock _Lock
                 Log.Add(req)
                 Dim h As HandlerEntry = FindHandler(req)
-                If h Is Nothing Then
+                If h Is Nothing OrElse h.Method Is Nothing Then
                     Trace.WriteLine("AppServer: no handler for " & req.ToString)
                     WriteLog(req.ToString & " -> no handler (timeout)")
                     Return Nothing
