@@ -339,8 +339,8 @@ Public Class frmRefer
     ''' <summary>
     ''' Rebuilds _strCommentArray from txtComments as the lines the server stores. A carriage return
     ''' ends a line and line feeds are dropped, so a CRLF pair counts once. When the current line
-    ''' reaches 51 characters it is broken after its last space, and the part after that space
-    ''' starts the next line. An empty box still leaves one empty element.
+    ''' reaches 51 characters it is broken after its last space in the first 50 (else at 50), and
+    ''' the part after the break starts the next line. An empty box still leaves one empty element.
     ''' </summary>
     Private Sub LoadCommentsIntoArray()
         Dim strTemp As String = txtComments.Text
@@ -381,8 +381,8 @@ Public Class frmRefer
             ' start of the next line.
             If intCharStart > 50 Then
                 intOrigint = InStrRev(strComment, " ")
-                If intOrigint = 0 Then
-                    ' No white space characters so break at 50
+                If intOrigint = 0 OrElse intOrigint > 50 Then
+                    ' No white space characters in the first 50 so break at 50
                     strLeftover = Mid(strComment, 51, 1)
                     strComment = Mid(strComment, 1, 50)
                     booAddToArray = True
@@ -835,7 +835,7 @@ Public Class frmRefer
                 With (sb2)
                     Dim intR As Integer = 0
                     For intR = 0 To UBound(_strCommentArray)
-                        .Append(String.Format(_strCommentArray(intR).PadRight(50, " "c)))
+                        .Append(_strCommentArray(intR).PadRight(50, " "c))
                     Next
                 End With
                 ' A Mid$ assignment never lengthens strBuffer, so the 556-character size bounds
@@ -847,8 +847,10 @@ Public Class frmRefer
 
         End Try
         '
-        'Mark Is Processing
+        'Mark Is Processing. The form stays disabled until the reply, so a second Save pumped in
+        'by the waits can't send the referral again.
         '
+        Me.Enabled = False
         Do While _IsProcessing
             System.Windows.Forms.Application.DoEvents()
         Loop
@@ -889,6 +891,7 @@ Public Class frmRefer
         Do While _IsProcessing
             System.Windows.Forms.Application.DoEvents()
         Loop
+        Me.Enabled = True
 
     End Function
 End Class
