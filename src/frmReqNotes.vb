@@ -302,14 +302,14 @@ Public Class frmReqNotes
                 ctr = ctr + 1
             End If
             [rem] = ""
-            ' s now holds 51 characters. With no space, 50 are kept and the 51st is carried over.
+            ' s now holds 51 characters. With no space in the first 50, 50 are kept and the 51st is carried over.
             ' With the last space at position 46, characters 1-46 (ending in the space) are kept
             ' and the 5 characters from 47 to 51 are carried.
             If ctr > 50 Then
                 ' See if there's a space on this line.
                 space = InStrRev(s, " ")
-                If space = 0 Then
-                    ' There is no space in the line. Split anywhere.
+                If space = 0 OrElse space > 50 Then
+                    ' There is no space in the first 50. Split anywhere.
                     [rem] = Mid$(s, 51, 1)
                     s = Mid$(s, 1, 50)
                     newline = True
@@ -586,7 +586,7 @@ Public Class frmReqNotes
                 Dim sb As New System.Text.StringBuilder()
                 With sb
                     For intArrayIndex = 0 To UBound(_strCommentArray)
-                        .Append(String.Format((_strCommentArray(intArrayIndex)).PadRight(50, " ")))
+                        .Append((_strCommentArray(intArrayIndex)).PadRight(50, " "))
                     Next intArrayIndex
                 End With
 
@@ -596,7 +596,10 @@ Public Class frmReqNotes
         Catch ex As Exception
         End Try
 
-        ' Waits for any earlier request on the shared callback to finish before claiming it.
+        ' Waits for any earlier request on the shared callback to finish before claiming it. The
+        ' form stays disabled until the reply, so a second Save pumped in by the waits can't send
+        ' the approval again.
+        Me.Enabled = False
         Do While _IsProcessing = True
             Application.DoEvents()
         Loop
@@ -636,6 +639,7 @@ Public Class frmReqNotes
         Do While _IsProcessing = True
             Application.DoEvents()
         Loop
+        Me.Enabled = True
 
         Return ReqInformation
     End Function
