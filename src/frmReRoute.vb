@@ -607,9 +607,9 @@ Public Class frmReRoute
     ''' Wraps the comment box into lines of at most 50 characters. A carriage return breaks the line
     ''' only when at least two characters follow it, so a trailing CR LF adds no line; line feeds
     ''' are dropped. A line that passes 50 characters breaks after its last space, and the rest
-    ''' carries to the next line; with no space the word is cut at 50. For example, when the 51st
-    ''' character arrives and the last space is at 45, the line keeps 45 characters (ending in the
-    ''' space) and the next starts with the 6 after it.
+    ''' carries to the next line; with no space in its first 50 the word is cut at 50. For example,
+    ''' when the 51st character arrives and the last space is at 45, the line keeps 45 characters
+    ''' (ending in the space) and the next starts with the 6 after it.
     ''' </summary>
     Private Sub LoadCommentsIntoArray()
         Dim strComments As String = txtComments.Text
@@ -644,8 +644,8 @@ Public Class frmReRoute
             ' kept character.
             If intCharacterPosition > 50 Then
                 intNextSpacePosition = InStrRev(strTempLine, " ")
-                If intNextSpacePosition = 0 Then
-                    'if no space between here and the beginning of the line, then i have to
+                If intNextSpacePosition = 0 OrElse intNextSpacePosition > 50 Then
+                    'if no space in the first 50 characters of the line, then i have to
                     '...wordwrap by dividing the word at the 50th character.
                     strTempExtra = Mid(strTempLine, 51, 1)
                     strTempLine = Mid(strTempLine, 1, 50)
@@ -876,10 +876,10 @@ Public Class frmReRoute
         End Try
 
         Try
+            _RouteCol.Items.Clear()
             If _ValidRoutes.Count > 0 Then
 
                 Dim intLoop As ValidRoutes
-                _RouteCol.Items.Clear()
                 For Each intLoop In _ValidRoutes
                     _RouteCol.Items.Add(intLoop.RouteCode & " " & intLoop.RouteDescription)
                 Next
@@ -1137,6 +1137,9 @@ Public Class frmReRoute
 
         _SearchSocket.TaskInfo = New ServerTaskInfo("GLD", "GLPXCM", "GENERAL")
 
+        ' Only the reply's start marks the requisition editable, so one that never answers leaves
+        ' it read-only.
+        _booEditableReq = False
         CI = New ServerCommandInfo(_SearchSocket.TaskInfo, "03", "09", "00", "N", sCommandString)
 
         With _SearchSocket
@@ -1212,7 +1215,7 @@ Public Class frmReRoute
                 With strCommentLine
                     Dim intLoop As Integer = 0
                     For intLoop = 0 To UBound(_strCommentArray)
-                        .Append(String.Format(_strCommentArray(intLoop).PadRight(50, " ")))
+                        .Append(_strCommentArray(intLoop).PadRight(50, " "))
                     Next
                 End With
 
