@@ -637,7 +637,9 @@ Public Class frmAssignPONote
 
         End Try
 
-        ' Wait until the prior command is complete
+        ' Wait until the prior command is complete. The form stays disabled until the reply, so a
+        ' second Save pumped in by the waits can't send the request again.
+        Me.Enabled = False
         Do While _IsProcessing
             Application.DoEvents()
         Loop
@@ -680,6 +682,7 @@ Public Class frmAssignPONote
         Do While _IsProcessing
             Application.DoEvents()
         Loop
+        Me.Enabled = True
 
         Return strRes
     End Function
