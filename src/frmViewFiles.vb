@@ -1552,6 +1552,9 @@ Public Class frmViewFiles
         Catch ex As Exception
         End Try
 
+        ' A request that got no answer failed, whichever of the three it was.
+        hadDBError = True
+        holdDBError = "The server did not respond."
         _IsProcessing = False
 
         Try

@@ -1718,6 +1718,9 @@ nxtRec:
         Catch ex As Exception
 
         End Try
+        ' A request that got no answer failed, whichever of the three it was.
+        hadDBError = True
+        holdDBError = "The server did not respond."
         _IsProcessing = False
         Try
             TELTANORSystem.TELTANORNetBase.TELTANORGlobal.CloseProgress()
