@@ -1560,6 +1560,7 @@ Public NotInheritable Class GlobalServerCalls
         While _IsProcessing
             System.Windows.Forms.Application.DoEvents()
         End While
+        _IsProcessing = True
         Dim Criteria As String = Spec.ToString
         'Initialize the socket and server call back
         _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
@@ -1584,8 +1585,6 @@ Public NotInheritable Class GlobalServerCalls
             System.Windows.Forms.Application.DoEvents()
         End While
 
-        ' _IsProcessing is not raised before sending here. The handler raises it on entry and
-        ' clears it when parsing ends, so this loop covers only the parsing.
         While _IsProcessing
             Application.DoEvents()
         End While
@@ -1640,6 +1639,7 @@ Public NotInheritable Class GlobalServerCalls
         While _IsProcessing
             System.Windows.Forms.Application.DoEvents()
         End While
+        _IsProcessing = True
         Dim Criteria As String = Spec.ToString
 
         'Initialize the socket and server call back
