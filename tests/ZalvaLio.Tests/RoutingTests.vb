@@ -615,6 +615,58 @@ Public Class RoutingTests
     End Sub
 
     <Fact>
+    Public Sub ViewAttachments_ADeleteForGoodTheServerDoesNotAnswerIsReported_AndTheRowStays()
+        ' 101 marked deleted: the superuser's delete is then the one for good, which takes the row off the grid.
+        DataStore.Update("attachments", Function(r) r("DocID") = "000000101", Sub(r) r("Deleted") = "Y")
+        AppServer.Register("GLPXCM", "14", "04", Nothing)
+        Try
+            Dim f As frmViewFiles = OpenDialog(Of frmViewFiles)(Sub() Main.mnuViewAttachments.PerformClick(), Function(x) x.cboFileType.DataSource IsNot Nothing)
+            TestSupport.OnUi(Sub()
+                                 f.cboDocType.SelectedValue = "REQ"
+                                 f.txtKey.Text = "000102"
+                                 f.tsbSearch.PerformClick()
+                                 f.grdMain.GoToRow(0)
+                             End Sub)
+            Dim rows As List(Of String) = ViewFilesRows(f)
+            Assert.Equal("000000101|Y", rows(0))
+            TestSupport.BeginOnUi(Sub() f.tsbDelete.PerformClick())
+            Assert.Equal("Are you sure you want to permanently delete this attachment?", AnswerMessageBox(DialogResult.Yes))
+            Assert.Equal("The server did not respond.", AnswerMessageBox())
+            TestSupport.WaitUntil(Function() f.Enabled AndAlso Not modGlobal._IsProcessing, "the delete ends")
+            Assert.Equal(rows, ViewFilesRows(f))
+            CloseForm(f)
+        Finally
+            AppServer.ClearRegistered()
+            DataStore.Update("attachments", Function(r) r("DocID") = "000000101", Sub(r) r("Deleted") = "N")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub QuickAttachments_ADeleteTheServerDoesNotAnswerIsReported_AndTheFileStays()
+        AppServer.Register("GLPXCM", "14", "04", Nothing)
+        Try
+            CheckQueueRow("000101")
+            Dim quick As frmViewFilesQuick = OpenDialog(Of frmViewFilesQuick)(Sub()
+                                                                                  Main.QueueRowSelected(False)
+                                                                                  Main.cmnuAttachments2.PerformClick()
+                                                                              End Sub)
+            Dim rows As Func(Of List(Of String)) = Function() TestSupport.OnUi(Function() Enumerable.Range(0, quick.grdMain.RowCount).Select(Function(i) CStr(quick.grdMain.GetCellValue(1, i)) & "|" & CStr(quick.grdMain.GetCellValue(12, i))).ToList)
+            Assert.Contains("000000104|N", rows())
+            Dim row As Integer = rows().IndexOf("000000104|N")
+            TestSupport.BeginOnUi(Sub()
+                                      quick.grdMain.GoToRow(row)
+                                      quick.tsbDelete.PerformClick()
+                                  End Sub)
+            Assert.Equal("The server did not respond.", AnswerMessageBox())
+            TestSupport.WaitUntil(Function() quick.Enabled AndAlso Not modGlobal._IsProcessing, "the quick view reads its attachments again")
+            Assert.Contains("000000104|N", rows())
+            CloseForm(quick)
+        Finally
+            AppServer.ClearRegistered()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ChangeReference_RewritesAURLAttachment()
         Dim f As frmUploadFileChange = OpenDialog(Of frmUploadFileChange)(Sub() Call New frmUploadFileChange("01", "000000104", "REQ", "Supplier catalog page").ShowDialog(Main), Function(x) x.txtURL.Text <> "")
         Assert.Equal("https://www.example.com/catalog/classroom-supplies", TestSupport.OnUi(Function() f.txtURL.Text))
