@@ -159,6 +159,16 @@ Public Class RoutingTests
     Private Shared Function StoredBytes(ByVal docID As String) As Byte()
         Return Convert.FromBase64String(DataStore.Find("attachments", Function(r) r.Int("DocID") = CInt(docID))("Content"))
     End Function
+
+    ''' <summary>Clicks a navigation button of the re-route form and waits until the requisition it moved to is read (a message box on the way is answered).</summary>
+    Private Sub ReRouteMoveTo(ByVal f As frmReRoute, ByVal button As ToolStripButton)
+        TestSupport.BeginOnUi(Sub() button.PerformClick())
+        TestSupport.WaitUntil(Function()
+                                  Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "MessageBoxForm" AndAlso x.Visible)
+                                  If box IsNot Nothing Then box.DialogResult = DialogResult.OK
+                                  Return box Is Nothing AndAlso f.Enabled AndAlso Not modGlobal._IsProcessing
+                              End Function, "the re-route form has read the requisition")
+    End Sub
 #End Region
 
 #Region "Approve"
@@ -332,6 +342,75 @@ Public Class RoutingTests
         Assert.Equal("You must select a node to insert/replace with a route/queue.", AnswerMessageBox())
         CloseForm(f)
         Assert.Equal(1, Route("000105").Max(Function(r) r.Int("Series")))
+    End Sub
+
+    <Fact>
+    Public Sub ReRoute_ToAQueue_StoresTheCommentAsTyped()
+        ShowQueue("TECHDIR")
+        PutWaitingAt("000103", 1)
+        DataStore.Update("route", Function(r) r("PrNo") = "000103" AndAlso r("Year") = "27", Sub(r) r("Comment") = "")
+        TestSupport.OnUi(Sub() Invoke(Main, "RefreshQueue"))
+        CheckQueueRow("000103")
+        Dim f As frmReRoute = OpenDialog(Of frmReRoute)(Sub() Main.mnuReRoute.PerformClick(),
+                                                       Function(x) CType(x.grdQueue.Columns("Queue"), DataGridViewComboBoxColumn).Items.Count > 0)
+        ' A brace, and a full first line whose 51st character is a space.
+        Dim first As String = "Budget code {TECH-27} covers the laptops and cases"
+        Dim second As String = "once the buyer has checked the price."
+        TestSupport.OnUi(Sub()
+                             f.rbtQueue.Checked = True
+                             f.grdMain.Item("Action", 0).Value = "After"
+                             ' Picked in the cell's list, as the user does: the grid's open edit, ended on Save, keeps only that.
+                             f.grdQueue.CurrentCell = f.grdQueue.Item("Queue", 0)
+                             f.grdQueue.BeginEdit(False)
+                             Dim list As ComboBox = CType(f.grdQueue.EditingControl, ComboBox)
+                             list.SelectedItem = list.Items.Cast(Of String).First(Function(s) s.StartsWith("BUYREV"))
+                             f.txtComments.Text = first & " " & second
+                             f.tsbSave.PerformClick()
+                         End Sub)
+        WaitClosed(f)
+
+        Dim steps As List(Of StoreRow) = Route("000103")
+        Assert.Equal({"TECHDIR", "BUYREV", "BUDGET", "PURCH"}, steps.Where(Function(r) r.Int("Series") = 2).Select(Function(r) r("Queue")))
+        Assert.Equal(first & vbLf & second, steps.Single(Function(r) r.Int("Series") = 1 AndAlso r("Queue") = "TECHDIR")("Comment"))
+    End Sub
+
+    <Fact>
+    Public Sub ReRoute_MovingToTheNextRequisition_ShowsOnlyWhatTheServerSentForIt()
+        ' 000103 and 000105 both wait at BUDGET; the user checks both and re-routes.
+        PutWaitingAt("000103", 2)
+        PutWaitingAt("000105", 2)
+        Try
+            ShowQueue("BUDGET")
+            Dim reqs As List(Of String) = QueueReqs().Where(Function(n) n = "000103" OrElse n = "000105").ToList
+            TestSupport.OnUi(Sub()
+                                 Dim grid = Main.grdQueueResults
+                                 For i As Integer = 0 To grid.RowCount - 1
+                                     grid.SetCellValue(0, i, reqs.Contains(CStr(grid.GetCellValue(2, i)).Trim))
+                                 Next
+                                 grid.EndEdit()
+                             End Sub)
+            Dim routeItems = Function(x As frmReRoute) CType(x.grdRoute.Columns("Route"), DataGridViewComboBoxColumn).Items
+            Dim f As frmReRoute = OpenDialog(Of frmReRoute)(Sub() Main.mnuReRoute.PerformClick(), Function(x) routeItems(x).Count > 0)
+
+            ' The next requisition has no routes: the first one's are no longer offered.
+            AppServer.Register("*", "03", "10", Sub(r, p) p.SendRecords(New List(Of String), 62))
+            ReRouteMoveTo(f, f.tsbNext)
+            Assert.Equal(reqs(1), TestSupport.OnUi(Function() Main.QueueSelectedReq.Trim))
+            Assert.Empty(TestSupport.OnUi(Function() routeItems(f).Cast(Of Object).ToList))
+
+            ' The previous requisition's steps never come: none are shown and it can't be saved.
+            AppServer.ClearRegistered()
+            AppServer.Register("*", "03", "09", Nothing)
+            ReRouteMoveTo(f, f.tsbPrevious)
+            Assert.Equal(reqs(0), TestSupport.OnUi(Function() Main.QueueSelectedReq.Trim))
+            Assert.Equal(0, TestSupport.OnUi(Function() f.grdMain.RowCount))
+            Assert.False(TestSupport.OnUi(Function() f.tsbSave.Enabled))
+            CloseForm(f)
+        Finally
+            AppServer.ClearRegistered()
+            PutWaitingAt("000105", 1)
+            PutWaitingAt("000103", 2)
+        End Try
     End Sub
 #End Region
 
