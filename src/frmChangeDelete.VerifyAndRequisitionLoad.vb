@@ -215,12 +215,12 @@ Partial Public Class frmChangeDelete
             End If
             strHoldChars = ""
             ' Once a line passes 36 characters it is broken at its last space, and the space
-            ' stays on the line. The rest is carried over; with no space, the 37th character
-            ' is carried. Example: with the last space at position 30, characters 31 to 37
+            ' stays on the line. The rest is carried over; with no space in the first 36, the
+            ' 37th character is carried. Example: with the last space at position 30, characters 31 to 37
             ' start the next line with a count of 7.
             If intCharCount > 36 Then
                 intLastSpace = InStrRev(strCurrentLine, " ")
-                If intLastSpace = 0 Then
+                If intLastSpace = 0 OrElse intLastSpace > 36 Then
                     strHoldChars = Mid(strCurrentLine, 37, 1)
                     strCurrentLine = Mid(strCurrentLine, 1, 36)
                     blnCRFound = True
@@ -239,8 +239,8 @@ Partial Public Class frmChangeDelete
                 strCurrentLine = ""
             End If
             ' A carry made only of spaces is dropped and the count stays at zero. If the 37th
-            ' character is itself the last space, nothing is carried and the stored line is 37
-            ' characters ending in that space.
+            ' character is itself the last space, it is that carry, and the stored line is the
+            ' first 36 characters.
             If strHoldChars.Trim <> "" Then
                 strCurrentLine = strHoldChars
                 intCharCount = Len(strHoldChars)
@@ -296,7 +296,7 @@ Partial Public Class frmChangeDelete
             strHoldChars = ""
             If intCharCount > intMaxWidth Then
                 intLastSpace = InStrRev(strCurrentLine, " ")
-                If intLastSpace = 0 Then
+                If intLastSpace = 0 OrElse intLastSpace > intMaxWidth Then
                     strHoldChars = Mid(strCurrentLine, intMaxWidth + 1, 1)
                     strCurrentLine = Mid(strCurrentLine, 1, intMaxWidth)
                     blnCRFound = True
