@@ -220,9 +220,9 @@ Partial Public Class frmChangeDescription
             ' position 30, the line keeps 30 characters and characters 31 to 37 carry over.
             If j > 36 Then
                 lngPosition = InStrRev(strLine, " ")
-                ' With no space at all, the line is cut hard at 36 and only the 37th character
-                ' carries over.
-                If lngPosition = 0 Then
+                ' With no space in the first 36, the line is cut hard at 36 and only the 37th
+                ' character carries over.
+                If lngPosition = 0 OrElse lngPosition > 36 Then
                     strPhraseHoldForRight = Mid(strLine, 37, 1)
                     strLine = Mid(strLine, 1, 36)
                     bytLoadFlag = True
@@ -295,7 +295,7 @@ Partial Public Class frmChangeDescription
             strPhraseHoldForRight = ""
             If j > intLenAllowed Then
                 lngPosition = InStrRev(strLine, " ")
-                If lngPosition = 0 Then
+                If lngPosition = 0 OrElse lngPosition > intLenAllowed Then
                     strPhraseHoldForRight = Mid(strLine, intLenAllowed + 1, 1)
                     strLine = Mid(strLine, 1, intLenAllowed)
                     bytLoadFlag = True
