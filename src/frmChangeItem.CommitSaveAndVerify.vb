@@ -516,9 +516,9 @@ Partial Public Class frmChangeItem
             '--- if we have more than 36 chacters then split line
             If intCounter2 > 36 Then
                 pos = InStrRev(strLine, " ")
-                ' With no space to break on, the line is cut hard after 36 characters and the 37th
-                ' starts the next line.
-                If pos = 0 Then
+                ' With no space in the first 36 to break on, the line is cut hard after 36 characters
+                ' and the 37th starts the next line.
+                If pos = 0 OrElse pos > 36 Then
                     strExtraWord = (Mid$(strLine, 37, 1))
                     strLine = (Mid$(strLine, 1, 36))
                     booSplitLine = True
