@@ -460,9 +460,9 @@ Partial Public Class frmRQItem
             ExtraString = ""
             If LineLen > 36 Then
                 CommasLoc = InStrRev(Line, " ")
-                If CommasLoc = 0 Then
-                    ' With no space, the first 36 characters are kept and the 37th starts the next
-                    ' line.
+                If CommasLoc = 0 OrElse CommasLoc > 36 Then
+                    ' With no space in the first 36, the first 36 characters are kept and the 37th
+                    ' starts the next line.
                     ExtraString = Mid(Line, 37, 1)
                     Line = Mid(Line, 1, 36)
                     booCrLf = True
@@ -541,7 +541,7 @@ Partial Public Class frmRQItem
             ExtraString = ""
             If LineLen > intSystemLength Then
                 CommasLoc = InStrRev(Line, " ")
-                If CommasLoc = 0 Then
+                If CommasLoc = 0 OrElse CommasLoc > intSystemLength Then
                     ExtraString = Mid(Line, intSystemLength + 1, 1)
                     Line = Mid(Line, 1, intSystemLength)
                     booCrLf = True
