@@ -983,6 +983,51 @@ Public Class RequisitionTests
     End Sub
 
     <Fact>
+    Public Sub ADescriptionLineWhose61stCharacterIsASpaceShowsAgainAndSavesAsTwoLines()
+        ' The user's description length is 60: the 61st character typed is the space before a full second line.
+        Dim first As String = "CONSTRUCTION PAPER, 9 X 12, ASSORTED COLORS, 500 SHEETS, RED"
+        Dim second As String = "ACID-FREE HEAVY STOCK THAT KEEPS ITS COLORS BRIGHT FOR YEARS"
+        NewRequisition("000311", "000101", "")
+        Dim showing As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenFromSearch("000311", showing)
+        Try
+            TestSupport.OnUi(Sub() form.tsbChange.PerformClick())
+            Dim items As IAsyncResult = TestSupport.BeginOnUi(Sub() form.tsbItems.PerformClick())
+            Dim item As frmRQItem = TestSupport.WaitForForm(Of frmRQItem)()
+            Try
+                TestSupport.WaitUntil(Function() item.grdItems.RowCount = 2 AndAlso item.Enabled AndAlso Not modGlobal._IsProcessing, "the item form lists the items")
+                TestSupport.OnUi(Sub()
+                                     item.tsbNext.PerformClick()
+                                     item.txtDesc.Text = ""
+                                     TestSupport.TypeKeys(item.txtDesc, first & " " & second)
+                                 End Sub)
+                ' Previous saves the item (asked, Yes), Next shows it again: two lines, and a new quantity.
+                Dim moving As IAsyncResult = TestSupport.BeginOnUi(Sub() item.tsbPrevious.PerformClick())
+                Assert.StartsWith("You have unsaved changes on this item", AnswerMessageBox(DialogResult.Yes))
+                TestSupport.EndOnUi(moving)
+                TestSupport.OnUi(Sub() item.tsbNext.PerformClick())
+                Assert.Equal({first & vbCrLf & second, "58 lines remaining."}, TestSupport.OnUi(Function() {item.txtDesc.Text, item.lblLinesRemaining.Text}))
+                TestSupport.OnUi(Sub() item.txtQuantity.ClipText = "30")
+                ' Save Item/Main/Save: the item, then the requisition.
+                TestSupport.BeginOnUi(Sub() item.tsbCommitUpdate.PerformClick())
+                TestSupport.WaitUntil(Function() items.IsCompleted OrElse Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible),
+                                      "the item form closes or says why not")
+                If Not items.IsCompleted Then Assert.Fail(AnswerMessageBox())
+                TestSupport.EndOnUi(items)
+            Finally
+                If items.IsCompleted Then DisposeClosed(item)
+            End Try
+            TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso form.Enabled, "the save ends")
+        Finally
+            If TestSupport.OnUi(Function() Not Application.OpenForms.OfType(Of frmRQItem).Any(Function(f) f.Visible)) Then CloseInspect(form, showing)
+        End Try
+
+        Assert.Equal({first, second},
+                     DataStore.FindAll("po_req_desc", "RefYear", "27", "PrNo", "000311").Where(Function(r) r.Int("LineNo") = 2).
+                         OrderBy(Function(r) r("Seq")).Select(Function(r) r("Desc").Trim).ToArray)
+    End Sub
+
+    <Fact>
     Public Sub POQuickViewOnTheInspectFormShowsTheRequisitionWithItsPO()
         ' 000106 is on PO 000501.
         Dim showing As IAsyncResult = Nothing
