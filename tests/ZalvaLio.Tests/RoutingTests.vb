@@ -169,6 +169,35 @@ Public Class RoutingTests
                                   Return box Is Nothing AndAlso f.Enabled AndAlso Not modGlobal._IsProcessing
                               End Function, "the re-route form has read the requisition")
     End Sub
+
+    ''' <summary>A comment whose first line fills 50 characters just before a space, and whose next line holds braces.</summary>
+    Private Const BracedComment As String = "Please recheck the supplies balance before the end of the month {per board policy}."
+    Private Const BracedCommentStored As String = "Please recheck the supplies balance before the end" & vbLf & "of the month {per board policy}."
+
+    ''' <summary>Test set-up and clean-up: the requisition loses the referral steps and the comments the tests gave it.</summary>
+    Private Shared Sub ClearReferralsAndComments(ByVal prNo As String)
+        DataStore.Delete("route", Function(r) r("PrNo") = prNo AndAlso r("Year") = "27" AndAlso r.Int("Suffix") <> 0)
+        DataStore.Update("route", Function(r) r("PrNo") = prNo AndAlso r("Year") = "27", Sub(r) r("Comment") = "")
+    End Sub
+
+    ''' <summary>
+    ''' Clicks the form's Save while the server leaves command 03 with the option unanswered, and again while the
+    ''' first waits; returns how many times the command was sent once the wait has timed out.
+    ''' </summary>
+    Private Function SentWhenSavedTwice(ByVal f As Form, ByVal save As ToolStripButton, ByVal cmdOption As String) As Integer
+        Dim sent As Func(Of Integer) = Function() AppServer.Log.Where(Function(r) r.Command = "03" AndAlso r.CmdOption = cmdOption).Count
+        Dim before As Integer = TestSupport.OnUi(sent)
+        AppServer.Register("*", "03", cmdOption, Nothing)
+        Try
+            TestSupport.BeginOnUi(Sub() ClickWithMouse(save))
+            TestSupport.WaitUntil(Function() sent() > before, "the command is sent")
+            TestSupport.OnUi(Sub() ClickWithMouse(save))
+            TestSupport.WaitUntil(Function() f.Enabled AndAlso Not modGlobal._IsProcessing, "the wait times out")
+            Return TestSupport.OnUi(sent) - before
+        Finally
+            AppServer.ClearRegistered()
+        End Try
+    End Function
 #End Region
 
 #Region "Approve"
@@ -193,6 +222,36 @@ Public Class RoutingTests
         Assert.Equal("PURCH", Header("000104")("QueueCode"))
         ' The queue was read again: the requisition now waits in the user's Purchasing queue.
         Assert.Contains("000104", QueueReqs())
+    End Sub
+
+    <Fact>
+    Public Sub ApproveWithNote_KeepsABraceInTheComment_AndASpaceTypedAfterFiftyCharactersStartsNoLine()
+        PutWaitingAt("000104", 1)
+        ClearReferralsAndComments("000104")
+        Try
+            TestSupport.OnUi(Sub() Invoke(Main, "RefreshQueue"))
+            CheckQueueRow("000104")
+            Dim f As frmReqNotes = OpenDialog(Of frmReqNotes)(Sub() Main.mnuApproveWithNote.PerformClick())
+            TestSupport.OnUi(Sub()
+                                 TypeKeys(f.txtComments, BracedComment)
+                                 f.tsbSave.PerformClick()
+                             End Sub)
+            WaitClosed(f)
+            Assert.Equal(BracedCommentStored, Route("000104")(0)("Comment"))
+        Finally
+            ClearReferralsAndComments("000104")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ApproveWithNote_SavedAgainWhileTheServerHasNotAnswered_SendsTheApprovalOnce()
+        PutWaitingAt("000104", 1)
+        TestSupport.OnUi(Sub() Invoke(Main, "RefreshQueue"))
+        CheckQueueRow("000104")
+        Dim f As frmReqNotes = OpenDialog(Of frmReqNotes)(Sub() Main.mnuApproveWithNote.PerformClick())
+        Assert.Equal(1, SentWhenSavedTwice(f, f.tsbSave, "06"))
+        CloseForm(f)
+        Assert.Equal("BUYREV", Waiting("000104")("Queue"))
     End Sub
 
     <Fact>
@@ -302,6 +361,37 @@ Public Class RoutingTests
         Assert.False(TestSupport.OnUi(Function() f.tsbSave.Enabled))
         CloseForm(f)
         Assert.Equal("ATHDIR", Waiting("000105")("Queue"))
+    End Sub
+
+    <Fact>
+    Public Sub Refer_KeepsABraceInTheComment_AndASpaceTypedAfterFiftyCharactersStartsNoLine()
+        PutWaitingAt("000104", 2)
+        ClearReferralsAndComments("000104")
+        Try
+            TestSupport.OnUi(Sub() Invoke(Main, "RefreshQueue"))
+            CheckQueueRow("000104")
+            Dim f As frmRefer = OpenDialog(Of frmRefer)(Sub() Main.mnuRefer.PerformClick())
+            TestSupport.OnUi(Sub()
+                                 TypeKeys(f.txtComments, BracedComment)
+                                 f.tsbSave.PerformClick()
+                             End Sub)
+            WaitClosed(f)
+            Assert.Equal("BUYREV", Waiting("000104")("Queue"))
+            Assert.Equal(BracedCommentStored, Route("000104").Single(Function(r) r("Queue") = "PURCH")("Comment"))
+        Finally
+            ClearReferralsAndComments("000104")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Refer_SavedAgainWhileTheServerHasNotAnswered_SendsTheReferralOnce()
+        PutWaitingAt("000104", 2)
+        TestSupport.OnUi(Sub() Invoke(Main, "RefreshQueue"))
+        CheckQueueRow("000104")
+        Dim f As frmRefer = OpenDialog(Of frmRefer)(Sub() Main.mnuRefer.PerformClick())
+        Assert.Equal(1, SentWhenSavedTwice(f, f.tsbSave, "08"))
+        CloseForm(f)
+        Assert.Equal("PURCH", Waiting("000104")("Queue"))
     End Sub
 #End Region
 

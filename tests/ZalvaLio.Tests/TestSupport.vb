@@ -381,6 +381,19 @@ Public Module TestSupport
         Next
     End Sub
 
+    ''' <summary>
+    ''' On the UI thread: clicks the tool strip button with the mouse, as a user does (the pointer moves onto it, the
+    ''' left button goes down and up). A disabled button, or one on a disabled form, ignores it; Mono's PerformClick
+    ''' clicks it all the same.
+    ''' </summary>
+    Public Sub ClickWithMouse(ByVal item As ToolStripItem)
+        Dim strip As ToolStrip = item.Owner
+        Dim at As New IntPtr(((item.Bounds.Y + item.Bounds.Height \ 2) << 16) Or (item.Bounds.X + item.Bounds.Width \ 2))
+        For Each msg As Integer In {&H200, &H201, &H202}
+            Invoke(strip, "WndProc", Message.Create(strip.Handle, msg, New IntPtr(If(msg = &H201, 1, 0)), at))
+        Next
+    End Sub
+
     ''' <summary>The open windows and the last server command, for a failure message.</summary>
     Private Function Diagnosis() As String
         Dim text As String = ""
