@@ -393,6 +393,41 @@ Public Class PurchaseOrderTests
     End Sub
 
     <Fact>
+    Public Sub AssignPOSavedAgainWhileTheServerHasNotAnsweredSendsTheAssignmentOnce()
+        ' 000111 waits in the Purchasing queue, which assigns POs.
+        Dim purchStep As Func(Of StoreRow, Boolean) = Function(r) r("PrNo") = "000111" AndAlso r("Year") = "27" AndAlso r("Queue") = "PURCH"
+        Dim header As Func(Of StoreRow, Boolean) = Function(h) h("PrNo") = "000111" AndAlso h("PrRefYear") = "27"
+        DataStore.Update("route", purchStep, Sub(r) r("Status") = "W")
+        DataStore.Update("po_req_header", header, Sub(h) h("QueueCode") = "PURCH")
+        Dim sent As Func(Of Integer) = Function() AppServer.Log.Where(Function(r) r.Command = "03" AndAlso r.CmdOption = "13").Count
+        Dim f As frmAssignPONote = Nothing
+        Try
+            WaitMainIdle()
+            TestSupport.OnUi(Sub()
+                                 Main.tsbQueueMgt.PerformClick()
+                                 Main.tsbRefresh.PerformClick()
+                             End Sub)
+            CheckQueueRow("000111")
+            TestSupport.BeginOnUi(Sub() Main.mnuAssnPO.PerformClick())
+            f = TestSupport.WaitForForm(Of frmAssignPONote)()
+            TestSupport.WaitLoaded(f)
+            Dim before As Integer = TestSupport.OnUi(sent)
+            ' The server leaves the assignment unanswered: Save is clicked again while the form waits for it.
+            AppServer.Register("*", "03", "13", Nothing)
+            TestSupport.BeginOnUi(Sub() ClickWithMouse(f.tsbSave))
+            TestSupport.WaitUntil(Function() sent() > before, "the assignment is sent")
+            TestSupport.OnUi(Sub() ClickWithMouse(f.tsbSave))
+            WaitIdle(f)
+            Assert.Equal(before + 1, TestSupport.OnUi(sent))
+        Finally
+            AppServer.ClearRegistered()
+            If f IsNot Nothing Then CloseForm(f)
+            DataStore.Update("route", purchStep, Sub(r) r("Status") = "P")
+            DataStore.Update("po_req_header", header, Sub(h) h("QueueCode") = "")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ShowApprovedPOsListsAPONumberTypedWhereTheDistrictDoesNotNumber()
         Dim options As StoreRow = DataStore.Find("po_options", "District", "01", "Year", "27")
         options("AutoNumber") = "N"
