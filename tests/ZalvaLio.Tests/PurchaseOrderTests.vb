@@ -399,7 +399,6 @@ Public Class PurchaseOrderTests
         Dim header As Func(Of StoreRow, Boolean) = Function(h) h("PrNo") = "000111" AndAlso h("PrRefYear") = "27"
         DataStore.Update("route", purchStep, Sub(r) r("Status") = "W")
         DataStore.Update("po_req_header", header, Sub(h) h("QueueCode") = "PURCH")
-        Dim sent As Func(Of Integer) = Function() AppServer.Log.Where(Function(r) r.Command = "03" AndAlso r.CmdOption = "13").Count
         Dim f As frmAssignPONote = Nothing
         Try
             WaitMainIdle()
@@ -411,16 +410,9 @@ Public Class PurchaseOrderTests
             TestSupport.BeginOnUi(Sub() Main.mnuAssnPO.PerformClick())
             f = TestSupport.WaitForForm(Of frmAssignPONote)()
             TestSupport.WaitLoaded(f)
-            Dim before As Integer = TestSupport.OnUi(sent)
             ' The server leaves the assignment unanswered: Save is clicked again while the form waits for it.
-            AppServer.Register("*", "03", "13", Nothing)
-            TestSupport.BeginOnUi(Sub() ClickWithMouse(f.tsbSave))
-            TestSupport.WaitUntil(Function() sent() > before, "the assignment is sent")
-            TestSupport.OnUi(Sub() ClickWithMouse(f.tsbSave))
-            WaitIdle(f)
-            Assert.Equal(before + 1, TestSupport.OnUi(sent))
+            Assert.Equal(1, SentWhenSavedTwice(f, f.tsbSave, "13"))
         Finally
-            AppServer.ClearRegistered()
             If f IsNot Nothing Then CloseForm(f)
             DataStore.Update("route", purchStep, Sub(r) r("Status") = "P")
             DataStore.Update("po_req_header", header, Sub(h) h("QueueCode") = "")

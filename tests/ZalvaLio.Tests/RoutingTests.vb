@@ -156,6 +156,11 @@ Public Class RoutingTests
         Return TestSupport.OnUi(Function() Enumerable.Range(0, f.grdMain.RowCount).Select(Function(i) CStr(f.grdMain.GetCellValue(0, i)) & "|" & CStr(f.grdMain.GetCellValue(11, i))).ToList)
     End Function
 
+    ''' <summary>The rows of frmViewFilesQuick's grid: document and deleted flag.</summary>
+    Private Function QuickRows(ByVal quick As frmViewFilesQuick) As List(Of String)
+        Return TestSupport.OnUi(Function() Enumerable.Range(0, quick.grdMain.RowCount).Select(Function(i) CStr(quick.grdMain.GetCellValue(1, i)) & "|" & CStr(quick.grdMain.GetCellValue(12, i))).ToList)
+    End Function
+
     Private Shared Function StoredBytes(ByVal docID As String) As Byte()
         Return Convert.FromBase64String(DataStore.Find("attachments", Function(r) r.Int("DocID") = CInt(docID))("Content"))
     End Function
@@ -179,25 +184,6 @@ Public Class RoutingTests
         DataStore.Delete("route", Function(r) r("PrNo") = prNo AndAlso r("Year") = "27" AndAlso r.Int("Suffix") <> 0)
         DataStore.Update("route", Function(r) r("PrNo") = prNo AndAlso r("Year") = "27", Sub(r) r("Comment") = "")
     End Sub
-
-    ''' <summary>
-    ''' Clicks the form's Save while the server leaves command 03 with the option unanswered, and again while the
-    ''' first waits; returns how many times the command was sent once the wait has timed out.
-    ''' </summary>
-    Private Function SentWhenSavedTwice(ByVal f As Form, ByVal save As ToolStripButton, ByVal cmdOption As String) As Integer
-        Dim sent As Func(Of Integer) = Function() AppServer.Log.Where(Function(r) r.Command = "03" AndAlso r.CmdOption = cmdOption).Count
-        Dim before As Integer = TestSupport.OnUi(sent)
-        AppServer.Register("*", "03", cmdOption, Nothing)
-        Try
-            TestSupport.BeginOnUi(Sub() ClickWithMouse(save))
-            TestSupport.WaitUntil(Function() sent() > before, "the command is sent")
-            TestSupport.OnUi(Sub() ClickWithMouse(save))
-            TestSupport.WaitUntil(Function() f.Enabled AndAlso Not modGlobal._IsProcessing, "the wait times out")
-            Return TestSupport.OnUi(sent) - before
-        Finally
-            AppServer.ClearRegistered()
-        End Try
-    End Function
 #End Region
 
 #Region "Approve"
@@ -711,7 +697,7 @@ Public Class RoutingTests
                          End Sub)
         Assert.Equal("Y", DataStore.Find("attachments", Function(r) r("DocID") = docID)("Deleted"))
         ' The superuser still sees it, marked deleted.
-        Assert.Contains(docID & "|Y", TestSupport.OnUi(Function() Enumerable.Range(0, quick.grdMain.RowCount).Select(Function(i) CStr(quick.grdMain.GetCellValue(1, i)) & "|" & CStr(quick.grdMain.GetCellValue(12, i))).ToList))
+        Assert.Contains(docID & "|Y", QuickRows(quick))
         CloseForm(quick)
     End Sub
 
@@ -819,16 +805,15 @@ Public Class RoutingTests
                                                                                   Main.QueueRowSelected(False)
                                                                                   Main.cmnuAttachments2.PerformClick()
                                                                               End Sub)
-            Dim rows As Func(Of List(Of String)) = Function() TestSupport.OnUi(Function() Enumerable.Range(0, quick.grdMain.RowCount).Select(Function(i) CStr(quick.grdMain.GetCellValue(1, i)) & "|" & CStr(quick.grdMain.GetCellValue(12, i))).ToList)
-            Assert.Contains("000000104|N", rows())
-            Dim row As Integer = rows().IndexOf("000000104|N")
+            Assert.Contains("000000104|N", QuickRows(quick))
+            Dim row As Integer = QuickRows(quick).IndexOf("000000104|N")
             TestSupport.BeginOnUi(Sub()
                                       quick.grdMain.GoToRow(row)
                                       quick.tsbDelete.PerformClick()
                                   End Sub)
             Assert.Equal("The server did not respond.", AnswerMessageBox())
             TestSupport.WaitUntil(Function() quick.Enabled AndAlso Not modGlobal._IsProcessing, "the quick view reads its attachments again")
-            Assert.Contains("000000104|N", rows())
+            Assert.Contains("000000104|N", QuickRows(quick))
             CloseForm(quick)
         Finally
             AppServer.ClearRegistered()

@@ -394,6 +394,25 @@ Public Module TestSupport
         Next
     End Sub
 
+    ''' <summary>
+    ''' Clicks the form's Save while the server leaves command 03 with the option unanswered, and again while the
+    ''' first waits; returns how many times the command was sent once the wait has timed out.
+    ''' </summary>
+    Public Function SentWhenSavedTwice(ByVal f As Form, ByVal save As ToolStripButton, ByVal cmdOption As String) As Integer
+        Dim sent As Func(Of Integer) = Function() AppServer.Log.Where(Function(r) r.Command = "03" AndAlso r.CmdOption = cmdOption).Count
+        Dim before As Integer = OnUi(sent)
+        AppServer.Register("*", "03", cmdOption, Nothing)
+        Try
+            BeginOnUi(Sub() ClickWithMouse(save))
+            WaitUntil(Function() sent() > before, "the command is sent")
+            OnUi(Sub() ClickWithMouse(save))
+            WaitUntil(Function() f.Enabled AndAlso Not modGlobal._IsProcessing, "the wait times out")
+            Return OnUi(sent) - before
+        Finally
+            AppServer.ClearRegistered()
+        End Try
+    End Function
+
     ''' <summary>The open windows and the last server command, for a failure message.</summary>
     Private Function Diagnosis() As String
         Dim text As String = ""
