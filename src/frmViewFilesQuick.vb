@@ -1333,7 +1333,8 @@ Public Class frmViewFilesQuick
         End Function
 
         Public Function PercentComplete(ByVal pRecCount As Integer) As Integer
-
+            ' A header with a blank or zero record count shows no progress.
+            If holdEstimate = 0 Then Return 0
             Return pRecCount / holdEstimate * 100 + 0.5
         End Function
         Public Sub AddFileString(ByVal pData As String)
