@@ -1100,6 +1100,8 @@ Public Class frmViewFiles
         End Function
 
         Public Function PercentComplete(ByVal pRecCount As Integer) As Integer
+            ' A header with a blank or zero record count shows no progress.
+            If holdEstimate = 0 Then Return 0
             PercentComplete = CInt(pRecCount / holdEstimate * 100 + 0.5)
         End Function
 
