@@ -821,6 +821,53 @@ Public Class RoutingTests
     End Sub
 
     <Fact>
+    Public Sub Attachments_AFileWhoseHeaderHasNoRecordCountDownloadsWhole_InBothViewers()
+        ' Three records of content; the server leaves the header's record count (86-95) blank.
+        Dim content() As Byte = Text.Encoding.ASCII.GetBytes(New String("q"c, RouteHandlers.FileRecordSize * 2) & "end")
+        Dim doc As StoreRow = DataStore.Find("attachments", Function(r) r("DocID") = "000000101").Copy
+        doc("DocID") = "000000190"
+        doc("FileType") = "TXT"
+        doc("Key") = "000101"
+        doc("Content") = Convert.ToBase64String(content)
+        DataStore.Add("attachments", doc)
+        AppServer.Register("GLPXCM", "14", "02", Sub(req, reply)
+                                                     RouteHandlers.RetrieveAttachment(req, reply)
+                                                     reply.Messages(1).Info = reply.Messages(1).Info.Substring(0, 85) & Space(10)
+                                                 End Sub)
+        Dim downloadPath As String = Path.Combine(TELTANORSystem.TELTANORNetBase.TELTANORGlobal.TELTANORPathDataQCCUser, "temp", "000000190.TXT")
+        Try
+            Dim f As frmViewFiles = OpenDialog(Of frmViewFiles)(Sub() Main.mnuViewAttachments.PerformClick(), Function(x) x.cboFileType.DataSource IsNot Nothing)
+            TestSupport.OnUi(Sub()
+                                 f.cboDocType.SelectedValue = "REQ"
+                                 f.txtKey.Text = "000101"
+                                 f.tsbSearch.PerformClick()
+                             End Sub)
+            Dim row As Integer = ViewFilesRows(f).IndexOf("000000190|N")
+            TestSupport.OnUi(Sub()
+                                 f.grdMain.GoToRow(row)
+                                 f.tsbDisplayFile.PerformClick()
+                             End Sub)
+            Assert.Equal(content, Downloaded("000000190.TXT"))
+            CloseForm(f)
+
+            File.Delete(downloadPath)
+            CheckQueueRow("000101")
+            Dim quick As frmViewFilesQuick = OpenDialog(Of frmViewFilesQuick)(Sub()
+                                                                                  Main.QueueRowSelected(False)
+                                                                                  Main.cmnuAttachments2.PerformClick()
+                                                                              End Sub)
+            row = QuickRows(quick).IndexOf("000000190|N")
+            TestSupport.OnUi(Sub() quick.DisplaySelectedFile(row))
+            Assert.Equal(content, Downloaded("000000190.TXT"))
+            CloseForm(quick)
+        Finally
+            AppServer.ClearRegistered()
+            DataStore.Delete("attachments", Function(r) r("DocID") = "000000190")
+            File.Delete(downloadPath)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ChangeReference_RewritesAURLAttachment()
         Dim f As frmUploadFileChange = OpenDialog(Of frmUploadFileChange)(Sub() Call New frmUploadFileChange("01", "000000104", "REQ", "Supplier catalog page").ShowDialog(Main), Function(x) x.txtURL.Text <> "")
         Assert.Equal("https://www.example.com/catalog/classroom-supplies", TestSupport.OnUi(Function() f.txtURL.Text))
