@@ -594,6 +594,11 @@ Public Class frmReqNotes
             End If
 
         Catch ex As Exception
+            ' A record that could not be built is not sent, and the approval is not taken as done.
+            _booUpdateSuccess = False
+            _booEnterPONumber = False
+            MsgBox(ex.Message)
+            Return ReqInformation
         End Try
 
         ' Waits for any earlier request on the shared callback to finish before claiming it. The
