@@ -194,6 +194,38 @@ Public Class RequisitionTests
     End Function
 
     ''' <summary>
+    ''' Adds the requisition (a copy of 000101), opens it for change and opens its items. Once the
+    ''' item form lists them, edit works on it; then Save Item/Main/Save saves the item, then the
+    ''' requisition. A message box in place of the item form closing fails the test with its text.
+    ''' </summary>
+    Private Sub EditItemsAndSave(ByVal prNo As String, ByVal edit As Action(Of frmRQItem))
+        NewRequisition(prNo, "000101", "")
+        Dim showing As IAsyncResult = Nothing
+        Dim form As frmRQInspect = OpenFromSearch(prNo, showing)
+        Try
+            TestSupport.OnUi(Sub() form.tsbChange.PerformClick())
+            Dim items As IAsyncResult = TestSupport.BeginOnUi(Sub() form.tsbItems.PerformClick())
+            Dim item As frmRQItem = TestSupport.WaitForForm(Of frmRQItem)()
+            Try
+                ' Its Load waits for the fixed asset ranges (12/06) before it lists the items.
+                TestSupport.WaitUntil(Function() item.grdItems.RowCount = 2 AndAlso item.Enabled AndAlso Not modGlobal._IsProcessing, "the item form lists the items")
+                edit(item)
+                TestSupport.BeginOnUi(Sub() item.tsbCommitUpdate.PerformClick())
+                TestSupport.WaitUntil(Function() items.IsCompleted OrElse Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible),
+                                      "the item form closes or says why not")
+                If Not items.IsCompleted Then Assert.Fail(AnswerMessageBox())
+                TestSupport.EndOnUi(items)
+            Finally
+                ' Left open after a failure, the item form is closed by the class's Dispose.
+                If items.IsCompleted Then DisposeClosed(item)
+            End Try
+            TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso form.Enabled, "the save ends")
+        Finally
+            If TestSupport.OnUi(Function() Not Application.OpenForms.OfType(Of frmRQItem).Any(Function(f) f.Visible)) Then CloseInspect(form, showing)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Copy Requisition of the requisition, then Edit First: returns the add form once it shows the
     ''' copy, unsaved, and the Copy Requisition dialog's end.
     ''' </summary>
@@ -937,42 +969,20 @@ Public Class RequisitionTests
 
     <Fact>
     Public Sub ItemFormMovesToTheNextItemAndSavesItsDiscountAndDescription()
-        NewRequisition("000309", "000101", "")
-        Dim showing As IAsyncResult = Nothing
-        Dim form As frmRQInspect = OpenFromSearch("000309", showing)
-        Try
-            TestSupport.OnUi(Sub() form.tsbChange.PerformClick())
-            Dim items As IAsyncResult = TestSupport.BeginOnUi(Sub() form.tsbItems.PerformClick())
-            Dim item As frmRQItem = TestSupport.WaitForForm(Of frmRQItem)()
-            Try
-                ' Its Load waits for the fixed asset ranges (12/06) before it lists the items.
-                TestSupport.WaitUntil(Function() item.grdItems.RowCount = 2 AndAlso item.Enabled AndAlso Not modGlobal._IsProcessing, "the item form lists the items")
-                ' Next: the second item, 25 BX at 18.75, with its two description lines as stored, no blank line between.
-                TestSupport.OnUi(Sub() item.tsbNext.PerformClick())
-                Assert.Equal("Construction paper, 9 x 12, assorted colors" & vbCrLf & "500 sheets a box", TestSupport.OnUi(Function() item.txtDesc.Text))
-                ' Toggle Discount, 20 percent (the amount follows when the field is left), and a new second line.
-                TestSupport.OnUi(Sub()
-                                     item.mnuEditDiscount.PerformClick()
-                                     item.cboDiscountFlag.SelectedValue = "P"
-                                     item.txtDiscountPercent.ClipText = "20"
-                                     Invoke(item, "txtDiscountPercent_Validated", item.txtDiscountPercent, EventArgs.Empty)
-                                     item.txtDesc.Text = "Construction paper, 9 x 12, assorted colors" & vbCrLf & "250 sheets a box"
-                                 End Sub)
-                Assert.Equal("375.00", TestSupport.OnUi(Function() item.txtTotalCost.Text.Trim))
-                ' Save Item/Main/Save: the item, then the requisition.
-                TestSupport.BeginOnUi(Sub() item.tsbCommitUpdate.PerformClick())
-                TestSupport.WaitUntil(Function() items.IsCompleted OrElse Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible),
-                                      "the item form closes or says why not")
-                If Not items.IsCompleted Then Assert.Fail(AnswerMessageBox())
-                TestSupport.EndOnUi(items)
-            Finally
-                ' Left open after a failure, the item form is closed by the class's Dispose.
-                If items.IsCompleted Then DisposeClosed(item)
-            End Try
-            TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso form.Enabled, "the save ends")
-        Finally
-            If TestSupport.OnUi(Function() Not Application.OpenForms.OfType(Of frmRQItem).Any(Function(f) f.Visible)) Then CloseInspect(form, showing)
-        End Try
+        EditItemsAndSave("000309", Sub(item)
+                                       ' Next: the second item, 25 BX at 18.75, with its two description lines as stored, no blank line between.
+                                       TestSupport.OnUi(Sub() item.tsbNext.PerformClick())
+                                       Assert.Equal("Construction paper, 9 x 12, assorted colors" & vbCrLf & "500 sheets a box", TestSupport.OnUi(Function() item.txtDesc.Text))
+                                       ' Toggle Discount, 20 percent (the amount follows when the field is left), and a new second line.
+                                       TestSupport.OnUi(Sub()
+                                                            item.mnuEditDiscount.PerformClick()
+                                                            item.cboDiscountFlag.SelectedValue = "P"
+                                                            item.txtDiscountPercent.ClipText = "20"
+                                                            Invoke(item, "txtDiscountPercent_Validated", item.txtDiscountPercent, EventArgs.Empty)
+                                                            item.txtDesc.Text = "Construction paper, 9 x 12, assorted colors" & vbCrLf & "250 sheets a box"
+                                                        End Sub)
+                                       Assert.Equal("375.00", TestSupport.OnUi(Function() item.txtTotalCost.Text.Trim))
+                                   End Sub)
 
         Dim stored As StoreRow = DataStore.Find("po_req_item", "RefYear", "27", "PrNo", "000309", "LineNo", "0002")
         Assert.Equal({"P", "20", "93.75"}, {stored("DiscountFlag").Trim, stored.Dec("DiscountPct").ToString("0.##"), stored.Dec("DiscountAmt").ToString("0.00")})
@@ -987,40 +997,20 @@ Public Class RequisitionTests
         ' The user's description length is 60: the 61st character typed is the space before a full second line.
         Dim first As String = "CONSTRUCTION PAPER, 9 X 12, ASSORTED COLORS, 500 SHEETS, RED"
         Dim second As String = "ACID-FREE HEAVY STOCK THAT KEEPS ITS COLORS BRIGHT FOR YEARS"
-        NewRequisition("000311", "000101", "")
-        Dim showing As IAsyncResult = Nothing
-        Dim form As frmRQInspect = OpenFromSearch("000311", showing)
-        Try
-            TestSupport.OnUi(Sub() form.tsbChange.PerformClick())
-            Dim items As IAsyncResult = TestSupport.BeginOnUi(Sub() form.tsbItems.PerformClick())
-            Dim item As frmRQItem = TestSupport.WaitForForm(Of frmRQItem)()
-            Try
-                TestSupport.WaitUntil(Function() item.grdItems.RowCount = 2 AndAlso item.Enabled AndAlso Not modGlobal._IsProcessing, "the item form lists the items")
-                TestSupport.OnUi(Sub()
-                                     item.tsbNext.PerformClick()
-                                     item.txtDesc.Text = ""
-                                     TestSupport.TypeKeys(item.txtDesc, first & " " & second)
-                                 End Sub)
-                ' Previous saves the item (asked, Yes), Next shows it again: two lines, and a new quantity.
-                Dim moving As IAsyncResult = TestSupport.BeginOnUi(Sub() item.tsbPrevious.PerformClick())
-                Assert.StartsWith("You have unsaved changes on this item", AnswerMessageBox(DialogResult.Yes))
-                TestSupport.EndOnUi(moving)
-                TestSupport.OnUi(Sub() item.tsbNext.PerformClick())
-                Assert.Equal({first & vbCrLf & second, "58 lines remaining."}, TestSupport.OnUi(Function() {item.txtDesc.Text, item.lblLinesRemaining.Text}))
-                TestSupport.OnUi(Sub() item.txtQuantity.ClipText = "30")
-                ' Save Item/Main/Save: the item, then the requisition.
-                TestSupport.BeginOnUi(Sub() item.tsbCommitUpdate.PerformClick())
-                TestSupport.WaitUntil(Function() items.IsCompleted OrElse Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible),
-                                      "the item form closes or says why not")
-                If Not items.IsCompleted Then Assert.Fail(AnswerMessageBox())
-                TestSupport.EndOnUi(items)
-            Finally
-                If items.IsCompleted Then DisposeClosed(item)
-            End Try
-            TestSupport.WaitUntil(Function() Not modGlobal._IsProcessing AndAlso form.Enabled, "the save ends")
-        Finally
-            If TestSupport.OnUi(Function() Not Application.OpenForms.OfType(Of frmRQItem).Any(Function(f) f.Visible)) Then CloseInspect(form, showing)
-        End Try
+        EditItemsAndSave("000311", Sub(item)
+                                       TestSupport.OnUi(Sub()
+                                                            item.tsbNext.PerformClick()
+                                                            item.txtDesc.Text = ""
+                                                            TestSupport.TypeKeys(item.txtDesc, first & " " & second)
+                                                        End Sub)
+                                       ' Previous saves the item (asked, Yes), Next shows it again: two lines, and a new quantity.
+                                       Dim moving As IAsyncResult = TestSupport.BeginOnUi(Sub() item.tsbPrevious.PerformClick())
+                                       Assert.StartsWith("You have unsaved changes on this item", AnswerMessageBox(DialogResult.Yes))
+                                       TestSupport.EndOnUi(moving)
+                                       TestSupport.OnUi(Sub() item.tsbNext.PerformClick())
+                                       Assert.Equal({first & vbCrLf & second, "58 lines remaining."}, TestSupport.OnUi(Function() {item.txtDesc.Text, item.lblLinesRemaining.Text}))
+                                       TestSupport.OnUi(Sub() item.txtQuantity.ClipText = "30")
+                                   End Sub)
 
         Assert.Equal({first, second},
                      DataStore.FindAll("po_req_desc", "RefYear", "27", "PrNo", "000311").Where(Function(r) r.Int("LineNo") = 2).
