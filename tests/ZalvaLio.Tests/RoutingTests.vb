@@ -63,16 +63,16 @@ Public Class RoutingTests
         TestSupport.WaitUntil(Function() Main.Cursor IsNot Cursors.WaitCursor AndAlso Not modGlobal._IsProcessing, "the main window is idle")
     End Sub
 
-    ''' <summary>Checks the queue row of the requisition (and clears the others).</summary>
-    Private Sub CheckQueueRow(ByVal prNo As String)
+    ''' <summary>Checks the queue rows of the requisitions (and clears the others).</summary>
+    Private Sub CheckQueueRow(ByVal ParamArray prNos() As String)
         TestSupport.OnUi(Sub()
                              Dim grid = Main.grdQueueResults
                              For i As Integer = 0 To grid.RowCount - 1
-                                 grid.SetCellValue(0, i, CStr(grid.GetCellValue(2, i)).Trim = prNo)
+                                 grid.SetCellValue(0, i, prNos.Contains(CStr(grid.GetCellValue(2, i)).Trim))
                              Next
                              grid.EndEdit()
                          End Sub)
-        Assert.Contains(prNo, QueueReqs())
+        Assert.Subset(QueueReqs().ToHashSet, prNos.ToHashSet)
     End Sub
 
     ''' <summary>Shows the queue of another queue (Select Processing Queue, JBUYER is a routing superuser).</summary>
@@ -458,13 +458,7 @@ Public Class RoutingTests
         Try
             ShowQueue("BUDGET")
             Dim reqs As List(Of String) = QueueReqs().Where(Function(n) n = "000103" OrElse n = "000105").ToList
-            TestSupport.OnUi(Sub()
-                                 Dim grid = Main.grdQueueResults
-                                 For i As Integer = 0 To grid.RowCount - 1
-                                     grid.SetCellValue(0, i, reqs.Contains(CStr(grid.GetCellValue(2, i)).Trim))
-                                 Next
-                                 grid.EndEdit()
-                             End Sub)
+            CheckQueueRow(reqs.ToArray)
             Dim routeItems = Function(x As frmReRoute) CType(x.grdRoute.Columns("Route"), DataGridViewComboBoxColumn).Items
             Dim f As frmReRoute = OpenDialog(Of frmReRoute)(Sub() Main.mnuReRoute.PerformClick(), Function(x) routeItems(x).Count > 0)
 
